@@ -1,0 +1,7 @@
+namespace Zennelia
+{
+    /// <summary>
+    /// Datenbanktypen die von FL erkennbar sind
+    /// </summary>
+    public enum Database { Missing=0, Classic, Manager, SQL, Unknown };
+}

@@ -1,0 +1,8 @@
+namespace AlvaNo.Common
+{
+	internal interface IConnect
+	{
+		void Open();
+		void Close();
+	}
+}

@@ -1,0 +1,8 @@
+namespace AlvaNo.Common.Processor
+{
+	public enum Source 
+    {
+        File, 
+        Disk
+    }
+}

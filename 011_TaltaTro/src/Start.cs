@@ -1,0 +1,102 @@
+using System;
+using System.IO;
+using Microsoft.VisualBasic;
+
+namespace TaltaTro
+{
+    static class Start
+    {
+        [STAThread]
+        public static void Main()
+        {
+          
+            
+            if ( ! IsUserAdmin())
+            {
+                Interaction.MsgBox("Keine ADMIN-Rechte vorhanden - kein Update des GAC möglich.", MsgBoxStyle.OkOnly, null);
+                Environment.Exit(-1);
+            }
+          
+            
+            ServiceLoadToGAC();
+
+            Environment.Exit(0);
+        }
+
+        public static int AssAddToCache(string assnameFile, bool protokoll)
+        {
+            System.Diagnostics.Process assProcess = new System.Diagnostics.Process();
+            assProcess.StartInfo.FileName = System.IO.Path.Combine(Environment.CurrentDirectory, "GACUtil.EXE");
+            if (!File.Exists(assProcess.StartInfo.FileName))
+            {
+                return -1;
+            }
+
+            assProcess.StartInfo.Arguments = "/if" + " \"" + assnameFile + "\"";
+            assProcess.StartInfo.RedirectStandardOutput = true;
+            assProcess.StartInfo.CreateNoWindow = true;
+            assProcess.StartInfo.UseShellExecute = false;
+
+            assProcess.Start();
+
+            assProcess.WaitForExit(4000);
+
+            return assProcess.ExitCode;
+        }
+
+        private static int ServiceLoadToGAC()
+        {
+            string[] files;
+            int iAnswer = 0;
+            string path = Environment.CurrentDirectory;
+            try
+            {
+                files = System.IO.Directory.GetFiles(path, "FL.*.DLL", System.IO.SearchOption.AllDirectories);
+                LoadToGAC(files);
+
+            }
+            catch (Exception)
+            {
+            }
+
+            files = System.IO.Directory.GetFiles(path, "C1.*.DLL");
+
+            LoadToGAC(files);
+            
+            return iAnswer;
+        }
+
+        private static void LoadToGAC(string[] files)
+        {
+            string s;
+            string[] loopTo = files;
+            for (int index = 0, loopTo1 = loopTo.Length; (index < loopTo1); index++)
+            {
+                s = loopTo[index];
+                AssAddToCache(s, false);
+            }
+
+        }
+
+        public static bool IsUserAdmin()
+        {
+            bool isAdmin;
+            try
+            {
+                System.Security.Principal.WindowsIdentity user = System.Security.Principal.WindowsIdentity.GetCurrent();
+                System.Security.Principal.WindowsPrincipal principal = new System.Security.Principal.WindowsPrincipal(user);
+
+                isAdmin = principal.IsInRole(System.Security.Principal.WindowsBuiltInRole.Administrator);
+            }
+
+            catch (Exception ex)
+            {
+                Exception exc = ex;
+                Interaction.MsgBox(exc.Message, MsgBoxStyle.OkOnly, null);
+                isAdmin = false;
+            }
+
+            return isAdmin;
+        }
+    }
+}
