@@ -20,14 +20,14 @@ Module main
         End If
         ' Without this, the cut below would stop at the trailing backslash and leave the folder
         ' unchanged.
-        If fileRegistry.EndsWith("\") Then
+        If fileRegistry.EndsWith("\") OrElse fileRegistry.EndsWith("/") Then
             fileRegistry = fileRegistry.Substring(0, fileRegistry.Length - 1)
         End If
-        ' Parent of ExePath: "C:\A\Bin\" gives "C:\A".
-        dirRoot = fileRegistry.Substring(0, fileRegistry.LastIndexOf("\"))  ' Wert aus Registry nach root beschneiden
+        ' Parent of ExePath: "C:\A\Bin\" gives "C:\A", "/opt/A/Bin/" gives "/opt/A".
+        dirRoot = fileRegistry.Substring(0, fileRegistry.LastIndexOfAny("\/".ToCharArray()))  ' Wert aus Registry nach root beschneiden
         Dim dirService$ = Path.Combine(dirRoot, "Zennelia.Service")
         dirUser = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
-        dirCache = Path.Combine(dirUser, "Zennelia\___Cache")
+        dirCache = Path.Combine(dirUser, "Zennelia", "___Cache")
 
         ' Konfigurationsdateien
         configExe = Path.Combine(dirService, "ZenneliaConfig.exe.config")

@@ -1,5 +1,6 @@
 using System;
 using System.IO;
+using System.Linq;
 using Microsoft.VisualBasic;
 
 namespace TaltaTro
@@ -51,7 +52,7 @@ namespace TaltaTro
             string path = Environment.CurrentDirectory;
             try
             {
-                files = System.IO.Directory.GetFiles(path, "FL.*.DLL", System.IO.SearchOption.AllDirectories);
+                files = System.IO.Directory.GetFiles(path, "FL.*", System.IO.SearchOption.AllDirectories).Where(IsDll).ToArray();
                 LoadToGAC(files);
 
             }
@@ -59,11 +60,17 @@ namespace TaltaTro
             {
             }
 
-            files = System.IO.Directory.GetFiles(path, "C1.*.DLL");
+            files = System.IO.Directory.GetFiles(path, "C1.*").Where(IsDll).ToArray();
 
             LoadToGAC(files);
             
             return iAnswer;
+        }
+
+        // "*.DLL" in any case: file names are case-sensitive on Linux.
+        private static bool IsDll(string file)
+        {
+            return file.EndsWith(".DLL", StringComparison.OrdinalIgnoreCase);
         }
 
         private static void LoadToGAC(string[] files)
