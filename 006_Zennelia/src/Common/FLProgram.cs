@@ -7,7 +7,6 @@ using System.Drawing;
 using System.Drawing.Imaging;
 using System.Runtime.InteropServices;
 
-using Zennelia.Tools;
 
 namespace Zennelia.Common
 {
@@ -40,6 +39,8 @@ namespace Zennelia.Common
 			Student				= 0x20000000,
 			Unknown				= 0x40000000,
 			Demo				= int.MinValue,
+			STUDENTEN			= Student,
+			DEMO				= Demo,
 		}
 
 		protected static uint SUSPEND						= 0x80000000;
@@ -51,7 +52,7 @@ namespace Zennelia.Common
 		protected Process _prgExec;
 		protected bool _exist;
 		protected bool _purchased;
-		protected bool _zennelia;
+		protected internal bool _zennelia;
 		internal	int			_key;				//Programmkennung
 		protected uint			_ctrl;			//Steuerbits
 		protected int			_iconID;		//Id innerhalb der IconListe
@@ -62,6 +63,9 @@ namespace Zennelia.Common
 		protected string		_fileName;		//Dateiname der Anwendung *.exe
 		protected string		_arguments;		//Parameter
 		protected string		_version;		//Version
+		protected string		_iconFile;		//Icon-Datei (FLKeys)
+		private int[]			_refProgs;		//referenzierte Programme
+		private int[]			_refData;		//referenzierte Daten
 		private static readonly string quot = new string('"', 1);
 
 		#endregion
@@ -115,6 +119,28 @@ namespace Zennelia.Common
 			_ctrl = ctrl;
 			_version = version;
 			_purchased = (_version != null);
+			_zennelia = true;
+		}
+
+		/// <summary>
+		/// Programm aus FLKeys.INI / FLKeys.XML
+		/// </summary>
+		public FLProgram(int key, string shortName, string name, string dataName, string exeName, string icon,
+			string arguments, string version, string group, bool silent)
+		{
+			_key = key;
+			_name = dataName;
+			_shortName = shortName;
+			_description = name;
+			_fileName = Environment.ExePath + (Path.HasExtension(exeName) ? exeName : exeName + ".exe");
+			_exist = File.Exists(_fileName);
+			_arguments = arguments;
+			_group = group;
+			_ctrl = silent ? 1u : 0u;
+			_version = version;
+			_iconFile = icon;
+			_iconID = -1;
+			_purchased = Zennelia.API.FLDisk.ProgramVersion(key) != null;
 			_zennelia = true;
 		}
 
@@ -173,10 +199,8 @@ namespace Zennelia.Common
 		{
 			if (File.Exists(iconFile))
 			{
-				Icon iconSmall = Icon.FromHandle(
-					LoadImage(IntPtr.Zero, iconFile, 1, 16, 16, 0x00000010));
-				Icon iconLarge = Icon.FromHandle(
-					LoadImage(IntPtr.Zero, iconFile, 1, 32, 32, 0x00000010));
+				Icon iconSmall = new Icon(iconFile, 16, 16);
+				Icon iconLarge = new Icon(iconFile, 32, 32);
 				_iconID = icons.Add(iconSmall, iconLarge);
 			}
 		}
@@ -187,13 +211,14 @@ namespace Zennelia.Common
 		/// <returns>Icon oder null</returns>
 		public static Icon IconFromFile(string fileName)
 		{
-			Icon icon = null;
-			IntPtr pIcon = ExtractIcon(IntPtr.Zero, fileName, 0); 
-			if (IntPtr.Zero != pIcon )
+			try
 			{
-				icon = Icon.FromHandle( pIcon );
+				return File.Exists(fileName) ? Icon.ExtractAssociatedIcon(fileName) : null;
 			}
-			return icon;
+			catch (Exception)
+			{
+				return null;
+			}
 		}
 
 		public void CreateIconID(ProgramList programList)
@@ -378,6 +403,21 @@ namespace Zennelia.Common
 		public int IconID
 		{
 			get {return _iconID;}
+			set {_iconID = value;}
+		}
+		public string IconFile
+		{
+			get {return _iconFile;}
+		}
+		public int[] RefProgs
+		{
+			get {return _refProgs;}
+			set {_refProgs = value;}
+		}
+		public int[] RefData
+		{
+			get {return _refData;}
+			set {_refData = value;}
 		}
 		public string Version
 		{
@@ -411,6 +451,17 @@ namespace Zennelia.Common
 		public bool Purchased
 		{
 			get {return _purchased;}
+		}
+		public bool Licensed
+		{
+			get {return _purchased;}
+		}
+		/// <summary>
+		/// Das "nicht erkannte Programm" wird nicht angezeigt
+		/// </summary>
+		public bool IsVisible
+		{
+			get {return _key != ProgramList._unknownKey;}
 		}
 		public bool IsZennelia
 		{

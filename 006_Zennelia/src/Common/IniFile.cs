@@ -37,7 +37,7 @@ namespace Zennelia.Common
 			return (string[])_keys[index];
 		}
 	}
-	public class IniFile
+	public partial class IniFile
 	{
 		ArrayList _sections;
 		bool _silent;
@@ -69,7 +69,7 @@ namespace Zennelia.Common
 
 		public void Write(string iniPath)
 		{
-			Zennelia.Tools.IniFile iniFile = new Zennelia.Tools.IniFile(iniPath);
+			IniFile iniFile = new IniFile(iniPath);
 			iniFile.WriteValue("Options", "Client", "Manager");
 			if (_silent)
 			{

@@ -52,7 +52,9 @@ namespace Zennelia.Common
         {
             None,
             Network,
-            Local
+            Local,
+            ldNetworkPath = Network,
+            UNC = Network
         };
         public static ShareType CheckPathShared(string path)
         {

@@ -1,4 +1,4 @@
-using System;
+﻿using System;
 using System.IO;
 using System.Text;
 using System.Xml;
@@ -127,6 +127,15 @@ namespace Zennelia.Common
         public void Save()
         {
             _xmlDocument.Save(_filePath); 
+        }
+
+        /// <summary>
+        /// Profildatei löschen.
+        /// </summary>
+        public void Delete()
+        {
+            if (_filePath != null && File.Exists(_filePath))
+                File.Delete(_filePath);
         }
 
         /// <summary>

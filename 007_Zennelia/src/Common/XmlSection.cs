@@ -1,4 +1,4 @@
-using System;
+﻿using System;
 using System.Text;
 using System.Drawing;
 using System.Drawing.Imaging;
@@ -105,6 +105,11 @@ namespace Zennelia.Common
             }
 
             return new XmlSection(xNode);
+        }
+
+        public void AssureChildString(string childName, string value)
+        {
+            AssureChild(childName, value);
         }
 
         public void AssureChild(string childName, object value)

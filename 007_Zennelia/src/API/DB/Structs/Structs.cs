@@ -103,4 +103,39 @@ namespace Zennelia.API.DB.Structs
         public PAGEINFO Page;
         public POSINFOEX Extend;
     }
+
+    [StructLayout(LayoutKind.Sequential, Pack = 2)]
+    public struct POSINFOEX
+    {
+        [MarshalAs(UnmanagedType.ByValTStr, SizeConst = 42)]        //42
+        public string Name;
+        [MarshalAs(UnmanagedType.ByValTStr, SizeConst = 256)]       //256
+        public string Description;
+    };
+
+    /// <summary>
+    /// Austauschdaten einer Position zwischen Projektverwaltung und Programm.
+    /// </summary>
+    [StructLayout(LayoutKind.Sequential, Pack = 2)]
+    public struct EXCHANGE
+    {
+        [MarshalAs(UnmanagedType.ByValTStr, SizeConst = 260)]       //260
+        public string DataPath;
+        [MarshalAs(UnmanagedType.ByValTStr, SizeConst = 42)]        //42
+        public string ProjectName;
+        [MarshalAs(UnmanagedType.ByValTStr, SizeConst = 30)]        //30
+        public string Author;
+        [MarshalAs(UnmanagedType.ByValTStr, SizeConst = 42)]        //42
+        public string PositionName;
+        [MarshalAs(UnmanagedType.ByValTStr, SizeConst = 42)]        //42
+        public string ProgramName;
+        [MarshalAs(UnmanagedType.ByValTStr, SizeConst = 40)]        //40
+        public string Synopsis;
+        [MarshalAs(UnmanagedType.ByValTStr, SizeConst = 256)]       //256
+        public string Description;
+        [MarshalAs(UnmanagedType.ByValTStr, SizeConst = 260)]       //260
+        public string TmpPath;
+        [MarshalAs(UnmanagedType.ByValTStr, SizeConst = 260)]       //260
+        public string TmpFile;
+    };
 }
