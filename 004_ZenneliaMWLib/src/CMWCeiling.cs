@@ -8,8 +8,6 @@ using JALDERO.Forms;
 
 using Zennelia.MWLib;
 using Zennelia.MWLib.Calculation;
-using Zennelia.MWLib.DesignData;
-using Zennelia.MWLib.ResultData;
 using Zennelia.MWLib.Helper;
 using Zennelia.MWLib.Interfaces;
 

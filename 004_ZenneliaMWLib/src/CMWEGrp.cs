@@ -153,7 +153,7 @@ namespace Zennelia.MWLib
 			psi1	= this.Psi1.ToString("F4").PadLeft(10);
 			psi2	= this.Psi2.ToString("F4").PadLeft(10);
 
-			tw.WriteLine("@MW_EWGRP {0} {1} {2} {3} {4} {5} {6} {7} {8}",
+			tw.WriteLine(" MW_EWGRP {0} {1} {2} {3} {4} {5} {6} {7} {8}",
             nr, typ, gfip, gfsp, gfia, gfsa, psi0, psi1, psi2);
 			return true;
 		}

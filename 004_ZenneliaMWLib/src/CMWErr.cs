@@ -326,7 +326,7 @@ namespace Zennelia.MWLib
                         }
                     case  eMWErrNumber.CeilingInvalidSys:
                         {
-                            return m_ResMan.GetString("ERR_SYS_CEIL_SYS");
+                            return m_ResMan.GetString("ERR_SYS_CEIL_SYSTEM");
                         }
                     case eMWErrNumber.CeilingInvalidType:
                         {
@@ -334,7 +334,7 @@ namespace Zennelia.MWLib
                         }
                     case eMWErrNumber.CeilingInvalidMinali:
                         {
-                            return m_ResMan.GetString("ERR_SYS_CEIL_MinAli");
+                            return m_ResMan.GetString("ERR_SYS_CEIL_MInAli");
                         }
                     case eMWErrNumber.CeilingInvalidMinare:
                         {
@@ -346,7 +346,7 @@ namespace Zennelia.MWLib
                         }
                     case eMWErrNumber.CeilingInvalidMaxare:
                         {
-                            return m_ResMan.GetString("ERR_SYS_CEIL_MaxAre");
+                            return m_ResMan.GetString("ERR_SYS_CEIL_MAxAre");
                         }
                     case eMWErrNumber.CeilingInvalidOverlapped:
                         {
@@ -374,19 +374,19 @@ namespace Zennelia.MWLib
                         }
                     case eMWErrNumber.CeilingInvalidMinlliCant:
                         {
-                            return m_ResMan.GetString("ERR_SYS_CEIL_MinLliCant");
+                            return m_ResMan.GetString("ERR_SYS_CEIL_MinLli");
                         }
                     case eMWErrNumber.CeilingInvalidMinlliOrd:
                         {
-                            return m_ResMan.GetString("ERR_SYS_CEIL_MinLliOrd");
+                            return m_ResMan.GetString("ERR_SYS_CEIL_MinLli");
                         }
                     case eMWErrNumber.CeilingInvalidMinlreCant:
                         {
-                            return m_ResMan.GetString("ERR_SYS_CEIL_MinLreCant");
+                            return m_ResMan.GetString("ERR_SYS_CEIL_MinLre");
                         }
                     case eMWErrNumber.CeilingInvalidMinlreOrd:
                         {
-                            return m_ResMan.GetString("ERR_SYS_CEIL_MinLreOrd");
+                            return m_ResMan.GetString("ERR_SYS_CEIL_MinLre");
                         }
                     case eMWErrNumber.CeilingInvalidSupportli:
                         {
@@ -406,7 +406,7 @@ namespace Zennelia.MWLib
                         }
                     case eMWErrNumber.CeilingCountIsNull:
                         {
-                            return m_ResMan.GetString("ERR_SYS_CEILINGS");
+                            return m_ResMan.GetString("ERR_SYS_CEILS");
                         }
                     case eMWErrNumber.WallLoadInvalidType:
                         {
@@ -418,7 +418,7 @@ namespace Zennelia.MWLib
                         }
                     case eMWErrNumber.WallLoadInvalidGl:
                         {
-                            return m_ResMan.GetString("ERR_LOAD_VERT_GLI");
+                            return m_ResMan.GetString("ERR_LOAD_VERT_GL");
                         }
                     case eMWErrNumber.WallLoadInvalidMaxA:
                         {

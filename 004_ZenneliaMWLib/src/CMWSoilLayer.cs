@@ -2,10 +2,8 @@
 
 using System.Windows.Forms;
 using System.Runtime.InteropServices;
-using R=JALDERO.KernelResources.Resource;
 using System.IO;
 
-using JALDERO.KernelResources;
 using JALDERO.Forms;
 using Zennelia.MWLib.Helper;
 using Zennelia.MWLib.Interfaces;

@@ -329,7 +329,7 @@ namespace Zennelia.MWLib.Calculation
     }
 
 
-    public struct MWReaction
+    public unsafe struct MWReaction
     {
         public int LcID;
         public int nSteps;
@@ -338,41 +338,11 @@ namespace Zennelia.MWLib.Calculation
         public double Vy;			            // shear..[kN/m']
         public double ex;
         public double ey;
-        public g xi;                            //location of footing
-        public n xj;                            //location of footing
-        public q Nz;                            //internal N
-        public r Vx;                            //internal Q
-        public aa My;                           //internal M
-        [StructLayout(LayoutKind.Sequential, Size=200)]
-        [System.Runtime.CompilerServices.UnsafeValueType()]
-        public struct aa
-        {
-            public double FixedElementField;
-        }
-        [StructLayout(LayoutKind.Sequential, Size=200)]
-        [System.Runtime.CompilerServices.UnsafeValueType()]
-        public struct q
-        {
-            public double FixedElementField;
-        }
-        [StructLayout(LayoutKind.Sequential, Size=200)]
-        [System.Runtime.CompilerServices.UnsafeValueType()]
-        public struct r
-        {
-            public double FixedElementField;
-        }
-        [StructLayout(LayoutKind.Sequential, Size=200)]
-        [System.Runtime.CompilerServices.UnsafeValueType()]
-        public struct g
-        {
-            public double FixedElementField;
-        }
-        [StructLayout(LayoutKind.Sequential, Size=200)]
-        [System.Runtime.CompilerServices.UnsafeValueType()]
-        public struct n
-        {
-            public double FixedElementField;
-        }
+        public fixed double xi[25];             //location of footing
+        public fixed double xj[25];             //location of footing
+        public fixed double Nz[25];             //internal N
+        public fixed double Vx[25];             //internal Q
+        public fixed double My[25];             //internal M
     }
 
 

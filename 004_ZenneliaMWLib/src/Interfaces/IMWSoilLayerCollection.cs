@@ -24,7 +24,7 @@ namespace Zennelia.MWLib.Interfaces
 		///</summary>
 		[DispId(0)]
 		[Description("Ruft das Element am angegebenen Index ab oder legt dieses fest.")]
-		Zennelia.MWLib.Material.CMWSoilLayer this[int index]
+		Zennelia.MWLib.CMWSoilLayer this[int index]
 		{
 			get;
 			set;

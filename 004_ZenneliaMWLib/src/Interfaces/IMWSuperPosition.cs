@@ -1,7 +1,6 @@
 using System.ComponentModel;
 using System.Runtime.InteropServices;
 using System.Security;
-using Zennelia.MWLib.Model;
 using Zennelia.MWLib.Calculation;
 
 namespace Zennelia.MWLib.Interfaces

@@ -4,7 +4,6 @@ using System.Data.OleDb;
 using System.Resources;
 using System.Runtime.InteropServices;
 
-using Zennelia.MWLib.Loads;
 using Zennelia.MWLib.Calculation;
 using Zennelia.MWLib.Material;
 

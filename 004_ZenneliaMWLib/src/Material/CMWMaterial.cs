@@ -1,3 +1,9 @@
+using System;
+using System.IO;
+using System.Runtime.InteropServices;
+using System.Text;
+using Zennelia.MWLib.Helper;
+using Zennelia.MWLib.Interfaces;
 using System.Data;
 
 namespace Zennelia.MWLib.Material
@@ -375,5 +381,344 @@ namespace Zennelia.MWLib.Material
 		/// Eignungsgeprüfter Mörtel.
 		/// </summary>
 		Designed = 2
+	}
+
+	/// <summary>
+	/// Mauerwerk (Stein und Mörtel) mit den Kennwerten nach DIN 1053-1, DIN 1053-100 oder EN 1996;
+	/// eine Zeile MW_MAT der Positionsdatei.
+	/// </summary>
+	[ClassInterface(ClassInterfaceType.None), ProgId("Zennelia.MWLib.CMWMaterial")]
+	[ComDefaultInterface(typeof(IMWMaterial))]
+	public class CMWMaterial : IMWMaterial
+	{
+		public CMWMaterial()
+		{
+			Clear();
+		}
+		public int ID { get; set; }
+		public eMWNorm Norm { get; set; }
+		public eMWNA NA { get; set; }
+		public eMWMTyp MWTyp { get; set; }
+		public bool IsNormDIN10531 { get; set; }
+		public bool IsNormDIN1053100 { get; set; }
+		public bool IsNormEN1996 { get; set; }
+		public bool IsDesignMethodSM { get; set; }
+		public bool IsDesignMethodGM { get; set; }
+		public eMWCategory Category { get; set; }
+		public int Group { get; set; }
+		public string Name { get; set; }
+		public string TypName { get; set; }
+		public double Gamma { get; set; }
+		public string Text { get; set; }
+		public int Producer { get; set; }
+		public string ProducerName { get; set; }
+		public int Product { get; set; }
+		public string ProductCode { get; set; }
+		public string ProductName { get; set; }
+		public eMWSTyp STyp { get; set; }
+		public eMWTyp Typ { get; set; }
+		public eMWStFk StFk { get; set; }
+		public eMWMG MG { get; set; }
+		public eMWRk Rk { get; set; }
+		public bool Plan { get; set; }
+		public eMWMortarType MortarType { get; set; }
+		public double Sigma0 { get; set; }
+		public double BetaR { get; set; }
+		public double Sigma0HS { get; set; }
+		public double BetaRHS { get; set; }
+		public double BetaRZ { get; set; }
+		public double BetaNst { get; set; }
+		public double MaxSigmaZ { get; set; }
+		public double MaxTauS { get; set; }
+		public double FacZulSigmaZ { get; set; }
+		public double FacZulTau { get; set; }
+		public double fk { get; set; }
+		public double fb { get; set; }
+		public double fm { get; set; }
+		public double fbk { get; set; }
+		public double fbz { get; set; }
+		public double fvk0 { get; set; }
+		public double fxk1 { get; set; }
+		public double fxk2 { get; set; }
+		public double maxfvk { get; set; }
+		public double maxfxk1 { get; set; }
+		public double maxfxk2 { get; set; }
+		public double Facfxk1 { get; set; }
+		public double Facfxk2 { get; set; }
+		public double Facfvk { get; set; }
+		public double Alpha { get; set; }
+		public double Es { get; set; }
+		public double El { get; set; }
+		public double Ek { get; set; }
+		public double Gk { get; set; }
+		public double ef { get; set; }
+		public double phi { get; set; }
+		public double aT { get; set; }
+		public eMWCtrlSf Ctrlsf { get; set; }
+
+		public void Clear()
+		{
+			ID = 0;
+			Norm = eMWNorm.Undefined;
+			NA = eMWNA.Undefined;
+			MWTyp = eMWMTyp.Undefined;
+			IsNormDIN10531 = false;
+			IsNormDIN1053100 = false;
+			IsNormEN1996 = false;
+			IsDesignMethodSM = false;
+			IsDesignMethodGM = false;
+			Category = eMWCategory.Undefined;
+			Group = 0;
+			Name = "";
+			TypName = "";
+			Gamma = 0.0;
+			Text = "";
+			Producer = 0;
+			ProducerName = "";
+			Product = 0;
+			ProductCode = "";
+			ProductName = "";
+			STyp = eMWSTyp.Undefined;
+			Typ = eMWTyp.Undefined;
+			StFk = eMWStFk.Undefined;
+			MG = eMWMG.Undefined;
+			Rk = eMWRk.Undefined;
+			Plan = false;
+			MortarType = eMWMortarType.Undefined;
+			Sigma0 = 0.0;
+			BetaR = 0.0;
+			Sigma0HS = 0.0;
+			BetaRHS = 0.0;
+			BetaRZ = 0.0;
+			BetaNst = 0.0;
+			MaxSigmaZ = 0.0;
+			MaxTauS = 0.0;
+			FacZulSigmaZ = 0.0;
+			FacZulTau = 0.0;
+			fk = 0.0;
+			fb = 0.0;
+			fm = 0.0;
+			fbk = 0.0;
+			fbz = 0.0;
+			fvk0 = 0.0;
+			fxk1 = 0.0;
+			fxk2 = 0.0;
+			maxfvk = 0.0;
+			maxfxk1 = 0.0;
+			maxfxk2 = 0.0;
+			Facfxk1 = 0.0;
+			Facfxk2 = 0.0;
+			Facfvk = 0.0;
+			Alpha = 0.0;
+			Es = 0.0;
+			El = 0.0;
+			Ek = 0.0;
+			Gk = 0.0;
+			ef = 0.0;
+			phi = 0.0;
+			aT = 0.0;
+			Ctrlsf = eMWCtrlSf.Undefined;
+		}
+
+		/// <summary>
+		/// Kopiert die Daten der Instanz in m und gibt m zurück.
+		/// </summary>
+		public CMWMaterial Copy(CMWMaterial m)
+		{
+			m.ID = ID;
+			m.Norm = Norm;
+			m.NA = NA;
+			m.MWTyp = MWTyp;
+			m.IsNormDIN10531 = IsNormDIN10531;
+			m.IsNormDIN1053100 = IsNormDIN1053100;
+			m.IsNormEN1996 = IsNormEN1996;
+			m.IsDesignMethodSM = IsDesignMethodSM;
+			m.IsDesignMethodGM = IsDesignMethodGM;
+			m.Category = Category;
+			m.Group = Group;
+			m.Name = Name;
+			m.TypName = TypName;
+			m.Gamma = Gamma;
+			m.Text = Text;
+			m.Producer = Producer;
+			m.ProducerName = ProducerName;
+			m.Product = Product;
+			m.ProductCode = ProductCode;
+			m.ProductName = ProductName;
+			m.STyp = STyp;
+			m.Typ = Typ;
+			m.StFk = StFk;
+			m.MG = MG;
+			m.Rk = Rk;
+			m.Plan = Plan;
+			m.MortarType = MortarType;
+			m.Sigma0 = Sigma0;
+			m.BetaR = BetaR;
+			m.Sigma0HS = Sigma0HS;
+			m.BetaRHS = BetaRHS;
+			m.BetaRZ = BetaRZ;
+			m.BetaNst = BetaNst;
+			m.MaxSigmaZ = MaxSigmaZ;
+			m.MaxTauS = MaxTauS;
+			m.FacZulSigmaZ = FacZulSigmaZ;
+			m.FacZulTau = FacZulTau;
+			m.fk = fk;
+			m.fb = fb;
+			m.fm = fm;
+			m.fbk = fbk;
+			m.fbz = fbz;
+			m.fvk0 = fvk0;
+			m.fxk1 = fxk1;
+			m.fxk2 = fxk2;
+			m.maxfvk = maxfvk;
+			m.maxfxk1 = maxfxk1;
+			m.maxfxk2 = maxfxk2;
+			m.Facfxk1 = Facfxk1;
+			m.Facfxk2 = Facfxk2;
+			m.Facfvk = Facfvk;
+			m.Alpha = Alpha;
+			m.Es = Es;
+			m.El = El;
+			m.Ek = Ek;
+			m.Gk = Gk;
+			m.ef = ef;
+			m.phi = phi;
+			m.aT = aT;
+			m.Ctrlsf = Ctrlsf;
+			return m;
+		}
+
+		public CMWMaterial Clone()
+		{
+			return Copy(new CMWMaterial());
+		}
+
+		/// <summary>
+		/// Schreibt die Zeile MW_MAT in der Spaltenfolge des Kopfes von CMWMaterialCollection.AsciiWrite.
+		/// </summary>
+		internal bool AsciiWrite(TextWriter tw)
+		{
+			StringBuilder sb = new StringBuilder(" MW_MAT");
+			sb.Append(' ').Append((ID.ToString()).PadLeft(10));
+			sb.Append(' ').Append((((int)Norm).ToString()).PadLeft(10));
+			sb.Append(' ').Append((((int)NA).ToString()).PadLeft(10));
+			sb.Append(' ').Append((((int)MWTyp).ToString()).PadLeft(10));
+			sb.Append(' ').Append(((Plan ? 1 : 0).ToString()).PadLeft(10));
+			sb.Append(' ').Append(((IsNormDIN10531 ? 1 : 0).ToString()).PadLeft(10));
+			sb.Append(' ').Append(((IsNormDIN1053100 ? 1 : 0).ToString()).PadLeft(10));
+			sb.Append(' ').Append(((IsNormEN1996 ? 1 : 0).ToString()).PadLeft(10));
+			sb.Append(' ').Append(((IsDesignMethodSM ? 1 : 0).ToString()).PadLeft(10));
+			sb.Append(' ').Append(((IsDesignMethodGM ? 1 : 0).ToString()).PadLeft(10));
+			sb.Append(' ').Append((((int)Category).ToString()).PadLeft(10));
+			sb.Append(' ').Append((Group.ToString()).PadLeft(10));
+			sb.Append(' ').Append(("'" + Name + "'").PadLeft(26));
+			sb.Append(' ').Append(("'" + TypName + "'").PadLeft(26));
+			sb.Append(' ').Append((Producer.ToString()).PadLeft(10));
+			sb.Append(' ').Append((Product.ToString()).PadLeft(10));
+			sb.Append(' ').Append(("'" + ProducerName + "'").PadLeft(26));
+			sb.Append(' ').Append(("'" + ProductName + "'").PadLeft(26));
+			sb.Append(' ').Append(("'" + ProductCode + "'").PadLeft(26));
+			sb.Append(' ').Append((((int)STyp).ToString()).PadLeft(10));
+			sb.Append(' ').Append((((int)Typ).ToString()).PadLeft(10));
+			sb.Append(' ').Append((((int)StFk).ToString()).PadLeft(10));
+			sb.Append(' ').Append((((int)MG).ToString()).PadLeft(10));
+			sb.Append(' ').Append((((int)Rk).ToString()).PadLeft(10));
+			sb.Append(' ').Append((((int)MortarType).ToString()).PadLeft(10));
+			sb.Append(' ').Append((Sigma0.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((BetaR.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((Sigma0HS.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((BetaRHS.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((BetaRZ.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((BetaNst.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((MaxSigmaZ.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((MaxTauS.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((FacZulSigmaZ.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((FacZulTau.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((fk.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((fb.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((fm.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((fbk.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((fbz.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((fvk0.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((maxfvk.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((maxfxk1.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((maxfxk2.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((Facfxk1.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((Facfxk2.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((Facfvk.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((Alpha.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((Es.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((El.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((Ek.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((ef.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((phi.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((aT.ToString("R")).PadLeft(10));
+			tw.WriteLine(sb.ToString());
+			return true;
+		}
+
+		/// <summary>
+		/// Liest eine Zeile MW_MAT (ohne das Schlüsselwort), wie AsciiWrite sie schreibt.
+		/// </summary>
+		internal bool AsciiRead(string line)
+		{
+			object[] v = TextHelper.GetValues(line, 54);
+			int i = 0;
+			ID = Convert.ToInt32(v[i++]);
+			Norm = (eMWNorm)Convert.ToInt32(v[i++]);
+			NA = (eMWNA)Convert.ToInt32(v[i++]);
+			MWTyp = (eMWMTyp)Convert.ToInt32(v[i++]);
+			Plan = Convert.ToInt32(v[i++]) != 0;
+			IsNormDIN10531 = Convert.ToInt32(v[i++]) != 0;
+			IsNormDIN1053100 = Convert.ToInt32(v[i++]) != 0;
+			IsNormEN1996 = Convert.ToInt32(v[i++]) != 0;
+			IsDesignMethodSM = Convert.ToInt32(v[i++]) != 0;
+			IsDesignMethodGM = Convert.ToInt32(v[i++]) != 0;
+			Category = (eMWCategory)Convert.ToInt32(v[i++]);
+			Group = Convert.ToInt32(v[i++]);
+			Name = v[i++].ToString();
+			TypName = v[i++].ToString();
+			Producer = Convert.ToInt32(v[i++]);
+			Product = Convert.ToInt32(v[i++]);
+			ProducerName = v[i++].ToString();
+			ProductName = v[i++].ToString();
+			ProductCode = v[i++].ToString();
+			STyp = (eMWSTyp)Convert.ToInt32(v[i++]);
+			Typ = (eMWTyp)Convert.ToInt32(v[i++]);
+			StFk = (eMWStFk)Convert.ToInt32(v[i++]);
+			MG = (eMWMG)Convert.ToInt32(v[i++]);
+			Rk = (eMWRk)Convert.ToInt32(v[i++]);
+			MortarType = (eMWMortarType)Convert.ToInt32(v[i++]);
+			Sigma0 = Convert.ToDouble(v[i++]);
+			BetaR = Convert.ToDouble(v[i++]);
+			Sigma0HS = Convert.ToDouble(v[i++]);
+			BetaRHS = Convert.ToDouble(v[i++]);
+			BetaRZ = Convert.ToDouble(v[i++]);
+			BetaNst = Convert.ToDouble(v[i++]);
+			MaxSigmaZ = Convert.ToDouble(v[i++]);
+			MaxTauS = Convert.ToDouble(v[i++]);
+			FacZulSigmaZ = Convert.ToDouble(v[i++]);
+			FacZulTau = Convert.ToDouble(v[i++]);
+			fk = Convert.ToDouble(v[i++]);
+			fb = Convert.ToDouble(v[i++]);
+			fm = Convert.ToDouble(v[i++]);
+			fbk = Convert.ToDouble(v[i++]);
+			fbz = Convert.ToDouble(v[i++]);
+			fvk0 = Convert.ToDouble(v[i++]);
+			maxfvk = Convert.ToDouble(v[i++]);
+			maxfxk1 = Convert.ToDouble(v[i++]);
+			maxfxk2 = Convert.ToDouble(v[i++]);
+			Facfxk1 = Convert.ToDouble(v[i++]);
+			Facfxk2 = Convert.ToDouble(v[i++]);
+			Facfvk = Convert.ToDouble(v[i++]);
+			Alpha = Convert.ToDouble(v[i++]);
+			Es = Convert.ToDouble(v[i++]);
+			El = Convert.ToDouble(v[i++]);
+			Ek = Convert.ToDouble(v[i++]);
+			ef = Convert.ToDouble(v[i++]);
+			phi = Convert.ToDouble(v[i++]);
+			aT = Convert.ToDouble(v[i++]);
+			return true;
+		}
 	}
 } //end of Namespace

@@ -3,7 +3,6 @@ using System.ComponentModel;
 using System.Data;
 using System.Drawing;
 using System.Windows.Forms;
-using JALDERO.Forms.Graphics;
 using JALDERO.Forms.TextBox;
 using JALDERO.Forms.Messages;
 

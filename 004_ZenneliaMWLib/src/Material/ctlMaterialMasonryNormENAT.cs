@@ -5,7 +5,6 @@ using System.Data;
 using System.Windows.Forms;
 using JALDERO.Forms.Interfaces;
 using JALDERO.Forms.Messages;
-using JALDERO.Forms.Statics;
 using Zennelia.MWLib.Helper;
 using Zennelia.MWLib.Properties;
 
@@ -232,13 +231,13 @@ namespace Zennelia.MWLib.Material
 
         private void FillSTyp()
         {
-            cbSTyp.Items.Add(new ObjectHelper(Resources.MAT_EN_STYP_MAUERZIEGEL, (int)eMWSTyp.MAUERZIEGEL));
-            cbSTyp.Items.Add(new ObjectHelper(Resources.MAT_EN_STYP_KS, (int)eMWSTyp.KS));
-            cbSTyp.Items.Add(new ObjectHelper(Resources.MAT_EN_STYP_BTN, (int)eMWSTyp.BTN));
-            cbSTyp.Items.Add(new ObjectHelper(Resources.MAT_EN_STYP_LB, (int)eMWSTyp.LB));
-            cbSTyp.Items.Add(new ObjectHelper(Resources.MAT_EN_STYP_PB, (int)eMWSTyp.PB));
-            cbSTyp.Items.Add(new ObjectHelper(Resources.MAT_EN_STYP_BTNW, (int)eMWSTyp.BTNW));
-            cbSTyp.Items.Add(new ObjectHelper(Resources.MAT_EN_STYP_NWS, (int)eMWSTyp.NWS));
+            cbSTyp.Items.Add(new ObjectHelper(Resources.MAT_EN_STYP_MAUERZIEGEL, (int)eMWSTyp.Mauerziegel));
+            cbSTyp.Items.Add(new ObjectHelper(Resources.MAT_EN_STYP_KS, (int)eMWSTyp.Kalksandsteine));
+            cbSTyp.Items.Add(new ObjectHelper(Resources.MAT_EN_STYP_BTN, (int)eMWSTyp.Normalbetonsteine));
+            cbSTyp.Items.Add(new ObjectHelper(Resources.MAT_EN_STYP_LB, (int)eMWSTyp.Leichtbetonsteine));
+            cbSTyp.Items.Add(new ObjectHelper(Resources.MAT_EN_STYP_PB, (int)eMWSTyp.Porenbetonsteine));
+            cbSTyp.Items.Add(new ObjectHelper(Resources.MAT_EN_STYP_BTNW, (int)eMWSTyp.Betonwerksteine));
+            cbSTyp.Items.Add(new ObjectHelper(Resources.MAT_EN_STYP_NWS, (int)eMWSTyp.Naturwerksteine));
         }
         private void SelectSTyp()
         {
@@ -258,8 +257,8 @@ namespace Zennelia.MWLib.Material
         }
         private void FillCategory()
         {
-            cbCategory.Items.Add(new ObjectHelper(Resources.MAT_EN_CAT_I, (int)eMWCategory.CAT_I));
-            cbCategory.Items.Add(new ObjectHelper(Resources.MAT_EN_CAT_II, (int)eMWCategory.CAT_II));
+            cbCategory.Items.Add(new ObjectHelper(Resources.MAT_EN_CAT_I, (int)eMWCategory.Category_I));
+            cbCategory.Items.Add(new ObjectHelper(Resources.MAT_EN_CAT_II, (int)eMWCategory.Category_II));
         }
         private void SelectCategory()
         {
@@ -312,10 +311,10 @@ namespace Zennelia.MWLib.Material
         }
         private void FillMortar()
         {
-            cbMG.Items.Add(new ObjectHelper(Resources.MAT_EN_MOTAR_GP, (int)eMWMG.MG_I));
-            cbMG.Items.Add(new ObjectHelper(Resources.MAT_EN_MOTAR_TL, (int)eMWMG.MG_III));
-            cbMG.Items.Add(new ObjectHelper(Resources.MAT_EN_MOTAR_LW_1, (int)eMWMG.LW_I));
-            cbMG.Items.Add(new ObjectHelper(Resources.MAT_EN_MOTAR_LW_2, (int)eMWMG.LW_II));
+            cbMG.Items.Add(new ObjectHelper(Resources.MAT_EN_MOTAR_GP, (int)eMWMG.MGI));
+            cbMG.Items.Add(new ObjectHelper(Resources.MAT_EN_MOTAR_TL, (int)eMWMG.MGDM));
+            cbMG.Items.Add(new ObjectHelper(Resources.MAT_EN_MOTAR_LW_1, (int)eMWMG.MGLM21));
+            cbMG.Items.Add(new ObjectHelper(Resources.MAT_EN_MOTAR_LW_2, (int)eMWMG.MGLM36));
         }
         private void SelectMortar()
         {
@@ -335,8 +334,8 @@ namespace Zennelia.MWLib.Material
         }
         private void FillMortarType()
         {
-            cbMortarType.Items.Add(new ObjectHelper(Resources.MAT_EN_MOTARTYPE_R, (int)eMWMortarType.R));
-            cbMortarType.Items.Add(new ObjectHelper(Resources.MAT_EN_MOTARTYPE_E, (int)eMWMortarType.G));
+            cbMortarType.Items.Add(new ObjectHelper(Resources.MAT_EN_MOTARTYPE_R, (int)eMWMortarType.Prescibed));
+            cbMortarType.Items.Add(new ObjectHelper(Resources.MAT_EN_MOTARTYPE_E, (int)eMWMortarType.Designed));
         }
         private void SelectMortarType()
         {
