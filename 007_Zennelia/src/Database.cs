@@ -3,5 +3,5 @@ namespace Zennelia
     /// <summary>
     /// Datenbanktypen die von FL erkennbar sind
     /// </summary>
-    public enum Database { Missing=0, Classic, Manager, SQL, Unknown };
+    public enum Database { Missing=0, Classic, Manager, SQL, Unknown, Express = Classic, DocumentManagement = Manager, CustomerAndContactManagement = SQL };
 }

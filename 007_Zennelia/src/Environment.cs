@@ -23,15 +23,6 @@ namespace Zennelia
         public static bool IsSSV { get { return _isSSV; } }
         public static int CountLicenses { get { return _licenses; } }
 
-        [DllImport("Shell32.dll")]
-        static extern bool SHGetSpecialFolderPath(
-            IntPtr hwndOwner, [Out] System.Text.StringBuilder lpszPath, int nFolder,
-            bool fCreate);
-
-        [DllImport("Shell32.dll")]
-        static extern int SHChangeNotify(
-            int eventId, int flags, IntPtr item1, IntPtr item2);
-
 		static Environment()
 		{
             try
@@ -89,6 +80,10 @@ namespace Zennelia
 			get
 			{
 				return Zennelia.Common.Facilities.RemoveBackslash(FLDisk.RegTmpPath());
+			}
+			set
+			{
+				FLDisk.TmpPath = value;
 			}
 		}
 
@@ -149,6 +144,10 @@ namespace Zennelia
 			get
 			{
 				return _basePath;
+			}
+			set
+			{
+				_basePath = value;
 			}
 		}
 
@@ -247,9 +246,15 @@ namespace Zennelia
         /// </summary>
         public static string GetSpecialFolderPath(SpecialFolder specialFolder)
         {
-            System.Text.StringBuilder szPath = new System.Text.StringBuilder(260);
-            SHGetSpecialFolderPath(IntPtr.Zero, szPath, (int)specialFolder, false);
-            return szPath.ToString();
+            // The CSIDL values are those of System.Environment.SpecialFolder. A folder that this
+            // system does not have (the start menus, the common folders) is kept under the user's data folder.
+            string path = System.Environment.GetFolderPath((System.Environment.SpecialFolder)(int)specialFolder);
+            if (string.IsNullOrEmpty(path))
+            {
+                path = Path.Combine(Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.LocalApplicationData), "Zennelia"), specialFolder.ToString());
+                Directory.CreateDirectory(path);
+            }
+            return path;
         }
 
         /// <summary>
@@ -328,6 +333,13 @@ namespace Zennelia
             FLAG_DONT_UNEXPAND = 0x2000,   // combine with CSIDL_ value to avoid unexpanding environment variables 
             FLAG_NO_ALIAS = 0x1000,   // combine with CSIDL_ value to insure non-alias versions of the pidl 
             FLAG_PER_USER_INIT = 0x0800,   // combine with CSIDL_ value to indicate per-user init (eg. upgrade) 
+            // names of the callers
+            Desktop = DESKTOP,
+            Programs = PROGRAMS,
+            CommonDesktopdirectory = COMMON_DESKTOPDIRECTORY,
+            CommonPrograms = COMMON_PROGRAMS,
+            CommonStartmenu = COMMON_STARTMENU,
+            AllUsersStartMenu = COMMON_STARTMENU,
         }
         
         public static string CurrentOSName()
@@ -387,9 +399,11 @@ namespace Zennelia
             return version;
         }
 
+        /// <summary>
+        /// Lets the desktop show changed links; the desktops here watch their folders themselves.
+        /// </summary>
         public static void RefreshDesktop()
         {
-            SHChangeNotify(0x08000000, 0x0000 | 0x1000, IntPtr.Zero, IntPtr.Zero);
         }
     }
 }

@@ -323,7 +323,23 @@ namespace Zennelia.Common
 			}
 			return result;
 		}
-    }
+    
+        /// <summary>
+        /// Meldung mit OK-Schaltfläche.
+        /// </summary>
+        public static void MessageBoxOK(string message)
+        {
+            MessageBox.Show(message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information);
+        }
+
+        /// <summary>
+        /// Meldung, dass eine Funktion noch nicht zur Verfügung steht.
+        /// </summary>
+        public static void MessageCommingSoon(string function)
+        {
+            MessageBoxOK(string.Format("Die Funktion \"{0}\" steht in Kürze zur Verfügung.", function));
+        }
+	}
 
 
 }

@@ -137,5 +137,13 @@ namespace Zennelia.API.DB.Structs
         public string TmpPath;
         [MarshalAs(UnmanagedType.ByValTStr, SizeConst = 260)]       //260
         public string TmpFile;
+
+        /// <summary>
+        /// Kopie einer Austauschstruktur.
+        /// </summary>
+        public EXCHANGE(ref EXCHANGE exchange)
+        {
+            this = exchange;
+        }
     };
 }
