@@ -38,7 +38,7 @@ namespace Zennelia.Common
                 if (line >= 0 && val == null)
                     lines.RemoveAt(line);
                 else if (line >= 0)
-                    lines[line] = key + "=" + val;
+                    lines[line] = lines[line].Substring(0, lines[line].IndexOf('=') + 1) + val;
                 else if (val != null)
                     lines.Insert(end, key + "=" + val);
             }

@@ -1,6 +1,7 @@
 namespace Zennelia.Common
 {
     using System;
+    using System.Collections.Generic;
     using System.Diagnostics;
     using System.IO;
 
@@ -21,8 +22,11 @@ namespace Zennelia.Common
             WindowStyle = ProcessWindowStyle.Normal;
             if (!File.Exists(linkPath))
                 return;
-            IniFile ini = new IniFile(linkPath);
-            string exec = ini.ReadValue(Section, "Exec", "").Trim();
+            Dictionary<string, string> entry = new Dictionary<string, string>();
+            foreach (string line in File.ReadAllLines(linkPath))
+                if (line.IndexOf('=') > 0)
+                    entry[line.Substring(0, line.IndexOf('='))] = line.Substring(line.IndexOf('=') + 1);
+            string exec = Value(entry, "Exec");
             if (exec.StartsWith("\"") && exec.IndexOf('"', 1) > 0)
             {
                 Path = exec.Substring(1, exec.IndexOf('"', 1) - 1);
@@ -32,10 +36,17 @@ namespace Zennelia.Common
             {
                 Path = exec;
             }
-            Description = ini.ReadValue(Section, "Comment", "");
-            WorkingDirectory = ini.ReadValue(Section, "Path", "");
-            IconPath = ini.ReadValue(Section, "Icon", "");
-            IconIndex = ini.ReadValue(Section, "X-IconIndex", 0);
+            Description = Value(entry, "Comment");
+            WorkingDirectory = Value(entry, "Path");
+            IconPath = Value(entry, "Icon");
+            int index;
+            IconIndex = int.TryParse(Value(entry, "X-IconIndex"), out index) ? index : 0;
+        }
+
+        private static string Value(Dictionary<string, string> entry, string key)
+        {
+            string value;
+            return entry.TryGetValue(key, out value) ? value : "";
         }
 
         /// <summary>Target of the link.</summary>
@@ -50,16 +61,15 @@ namespace Zennelia.Common
         /// <summary>Writes the link file.</summary>
         public void Save()
         {
-            if (File.Exists(_linkPath))
-                File.Delete(_linkPath);
-            IniFile ini = new IniFile(_linkPath);
-            ini.WriteValue(Section, "Type", "Application");
-            ini.WriteValue(Section, "Name", System.IO.Path.GetFileNameWithoutExtension(_linkPath));
-            ini.WriteValue(Section, "Exec", ("\"" + Path + "\" " + Arguments).Trim());
-            ini.WriteValue(Section, "Comment", Description);
-            ini.WriteValue(Section, "Path", WorkingDirectory);
-            ini.WriteValue(Section, "Icon", IconPath);
-            ini.WriteValue(Section, "X-IconIndex", IconIndex);
+            File.WriteAllLines(_linkPath, new string[] {
+                "[" + Section + "]",
+                "Type=Application",
+                "Name=" + System.IO.Path.GetFileNameWithoutExtension(_linkPath),
+                "Exec=" + ("\"" + Path + "\" " + Arguments).Trim(),
+                "Comment=" + Description,
+                "Path=" + WorkingDirectory,
+                "Icon=" + IconPath,
+                "X-IconIndex=" + IconIndex });
         }
     }
 }
