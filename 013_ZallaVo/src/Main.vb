@@ -97,7 +97,7 @@ Module Main
 
         Try
             Dim commonAppdata As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
-            commonAppdata = System.IO.Path.Combine(commonAppdata, "Zennelia\DBSSV.CCR")
+            commonAppdata = System.IO.Path.Combine(commonAppdata, "Zennelia", "DBSSV.CCR")
             ' Either the licence file in common application data or a positive registry value
             ' triggers the refresh. Errors from the refresh are ignored so setup still continues.
             If System.IO.File.Exists(commonAppdata) Or li > 0 Then
@@ -125,7 +125,7 @@ Module Main
                 ' directory.
                 Case "/i", "/I"
                     Try
-                        pr.StartInfo.FileName = Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "JalbeRa.EXE")
+                        pr.StartInfo.FileName = Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "JalbeRa.exe")
                         If Not File.Exists(pr.StartInfo.FileName) Then
                             Dim st As String = My.Resources.ProgramNotFound
                             MsgBox(st.Replace("%s", pr.StartInfo.FileName))
@@ -142,7 +142,7 @@ Module Main
                 Case "/c", "/C"
                     ' Unlike the installer, this name is relative. It is not checked for existence
                     ' first.
-                    pr.StartInfo.FileName = "ZenneliaConfig.EXE"
+                    pr.StartInfo.FileName = "ZenneliaConfig.exe"
                     pr.Start()
                     Environment.ExitCode = 0
                 Case Else

@@ -143,7 +143,7 @@ Module Service
             End Select
         Next
         'Prüfung ob die Servervariablen schon existieren und unvollständig sind
-        Dim keyname As String = IO.Path.Combine(mC_RY_Key_HKLM, mC_RY_Key_ZenneliaDirectories)
+        Dim keyname As String = mC_RY_Key_HKLM & "\" & mc_RY_Key_ZenneliaDirectories
         Dim valuename As String = mC_RY_Item_ExePath
         Dim ExePath As String
         Try
@@ -173,24 +173,24 @@ Module Service
 
     End Function
     ''' <summary>
-    ''' Appends exactly one backslash when it is missing, e.g. C:\Zennelia becomes C:\Zennelia\.
+    ''' Appends exactly one path separator when it is missing, e.g. C:\Zennelia becomes C:\Zennelia\.
     ''' Empty and Nothing are returned unchanged.
     ''' </summary>
     Public Function cs(ByVal path As String) As String
         If Not String.IsNullOrEmpty(path) Then
-            If Not path.EndsWith("\") Then
-                path = path & "\"
+            If Not path.EndsWith(IO.Path.DirectorySeparatorChar) Then
+                path = path & IO.Path.DirectorySeparatorChar
             End If
         End If
         Return path
     End Function
 
     ''' <summary>
-    ''' Removes only one trailing backslash, so C:\x\\ becomes C:\x\.
+    ''' Removes only one trailing path separator, so C:\x\\ becomes C:\x\.
     ''' </summary>
     Public Function rs(ByVal path As String) As String
         If Not String.IsNullOrEmpty(path) Then
-            If path.EndsWith("\") Then
+            If path.EndsWith(IO.Path.DirectorySeparatorChar) Then
                 path = path.Substring(0, path.Length - 1)
             End If
         End If

@@ -65,9 +65,9 @@ Public Class frmInstallAdaptation
         ' replaced. The box shows the parent folder without the trailing program subfolder.
         If _movePrograms <> 0 Then
             cmdSetExe.Visible = True
-            txExe.Text = _exePathZenneliaAktuell.Replace("\Zennelia.Aktuell", "")
+            txExe.Text = _exePathZenneliaAktuell.Replace(IO.Path.DirectorySeparatorChar & "Zennelia.Aktuell", "")
         Else
-            txExe.Text = (_exePath.Replace("\Zennelia.Aktuell", ""))
+            txExe.Text = (_exePath.Replace(IO.Path.DirectorySeparatorChar & "Zennelia.Aktuell", ""))
         End If
 
         If _moveBase <> 0 Then
@@ -251,7 +251,7 @@ Public Class frmInstallAdaptation
         If Not String.IsNullOrEmpty(_rootPath) Then
             ' A root under Program Files or without write access is dropped, and
             ' GetZenneliaDataRoot supplies a new one. Contains is case-sensitive here.
-            If _rootPath.Contains(ProgramPath) Then _rootPath = Nothing
+            If ProgramPath <> "" AndAlso _rootPath.Contains(ProgramPath) Then _rootPath = Nothing
 
             If Not String.IsNullOrEmpty(_rootPath) Then
                 If Not AdminStatus(_rootPath) Then _rootPath = Nothing
@@ -528,20 +528,20 @@ Public Class frmInstallAdaptation
         ' root. Each value has its own Try, so a failed first write does not skip the second.
         ' Writing HKLM needs administrator rights.
         Try
-            pathUserLM = CType(Microsoft.Win32.Registry.GetValue(System.IO.Path.Combine("HKEY_LOCAL_MACHINE", "Software\Example Vendor\Globals\Directories"), "UserPath", Nothing), String)
+            pathUserLM = CType(Microsoft.Win32.Registry.GetValue(mC_RY_Key_HKLM & "\" & mc_RY_Key_ZenneliaDirectories, "UserPath", Nothing), String)
             If String.IsNullOrEmpty(pathUserLM) Then
                 testPath = System.IO.Path.Combine(_zenneliaDataRoot, "User")
-                Microsoft.Win32.Registry.SetValue(System.IO.Path.Combine("HKEY_LOCAL_MACHINE", "Software\Example Vendor\Globals\Directories"), "UserPath", cs(testPath))
+                Microsoft.Win32.Registry.SetValue(mC_RY_Key_HKLM & "\" & mc_RY_Key_ZenneliaDirectories, "UserPath", cs(testPath))
                 System.IO.Directory.CreateDirectory(testPath)
             End If
         Catch ex As Exception
             ListBoxInfo.Items.Add(ex.Message)
         End Try
         Try
-            pathUserLM = CType(Microsoft.Win32.Registry.GetValue(System.IO.Path.Combine("HKEY_LOCAL_MACHINE", "Software\Example Vendor\Globals\Directories"), "TmpPath", Nothing), String)
+            pathUserLM = CType(Microsoft.Win32.Registry.GetValue(mC_RY_Key_HKLM & "\" & mc_RY_Key_ZenneliaDirectories, "TmpPath", Nothing), String)
             If String.IsNullOrEmpty(pathUserLM) Then
                 testPath = System.IO.Path.Combine(_zenneliaDataRoot, "Tmp")
-                Microsoft.Win32.Registry.SetValue(System.IO.Path.Combine("HKEY_LOCAL_MACHINE", "Software\Example Vendor\Globals\Directories"), "TmpPath", cs(testPath))
+                Microsoft.Win32.Registry.SetValue(mC_RY_Key_HKLM & "\" & mc_RY_Key_ZenneliaDirectories, "TmpPath", cs(testPath))
                 System.IO.Directory.CreateDirectory(testPath)
             End If
         Catch ex As Exception
@@ -573,7 +573,7 @@ Public Class frmInstallAdaptation
         If _moveUser = 3 Then
             ' Create User Folder
             Try
-                Microsoft.Win32.Registry.SetValue(System.IO.Path.Combine("HKEY_LOCAL_MACHINE", "Software\Example Vendor\Globals\Directories"), "UserPath", cs(_pathUserNeu))
+                Microsoft.Win32.Registry.SetValue(mC_RY_Key_HKLM & "\" & mc_RY_Key_ZenneliaDirectories, "UserPath", cs(_pathUserNeu))
             Catch ex As Exception
                 ListBoxInfo.Items.Add(ex.Message)
             End Try
@@ -640,7 +640,7 @@ Public Class frmInstallAdaptation
         ' The registry is updated even when single files failed to move. Those failures show only
         ' in the log.
         Try
-            Microsoft.Win32.Registry.SetValue(System.IO.Path.Combine("HKEY_LOCAL_MACHINE", "Software\Example Vendor\Globals\Directories"), "UserPath", cs(_pathUserNeu))
+            Microsoft.Win32.Registry.SetValue(mC_RY_Key_HKLM & "\" & mc_RY_Key_ZenneliaDirectories, "UserPath", cs(_pathUserNeu))
         Catch ex As Exception
             ListBoxInfo.Items.Add(ex.Message)
         End Try
@@ -694,7 +694,7 @@ Public Class frmInstallAdaptation
         Catch ex As Exception
         End Try
         Try
-            Microsoft.Win32.Registry.SetValue(System.IO.Path.Combine("HKEY_LOCAL_MACHINE", "Software\Example Vendor\Globals\Directories"), "BasePath", cs(_pathBaseNeu))
+            Microsoft.Win32.Registry.SetValue(mC_RY_Key_HKLM & "\" & mc_RY_Key_ZenneliaDirectories, "BasePath", cs(_pathBaseNeu))
         Catch ex As Exception
             ListBoxInfo.Items.Add(ex.Message)
         End Try
@@ -762,7 +762,7 @@ Public Class frmInstallAdaptation
 
         Try
             ' The temp path is stored per user in HKCU, unlike the machine-wide paths.
-            Microsoft.Win32.Registry.SetValue(System.IO.Path.Combine("HKEY_CURRENT_USER", "Software\Example Vendor\Globals\Directories"), "TmpPath", CreateTempPath)
+            Microsoft.Win32.Registry.SetValue(mC_RY_Key_HKCU & "\" & mc_RY_Key_ZenneliaDirectories, "TmpPath", CreateTempPath)
         Catch ex As Exception
             ListBoxInfo.Items.Add(ex.Message)
         End Try
@@ -780,8 +780,8 @@ Public Class frmInstallAdaptation
             Try
                 ' ExePath goes to HKLM and HKCU before any file moves. If this fails, nothing is
                 ' moved and _StartInstallation becomes False.
-                Microsoft.Win32.Registry.SetValue(System.IO.Path.Combine("HKEY_LOCAL_MACHINE", "Software\Example Vendor\Globals\Directories"), "ExePath", _exePathZenneliaAktuell)
-                Microsoft.Win32.Registry.SetValue(System.IO.Path.Combine("HKEY_CURRENT_USER", "Software\Example Vendor\Globals\Directories"), "ExePath", CType(_exePathZenneliaAktuell, String))
+                Microsoft.Win32.Registry.SetValue(mC_RY_Key_HKLM & "\" & mc_RY_Key_ZenneliaDirectories, "ExePath", _exePathZenneliaAktuell)
+                Microsoft.Win32.Registry.SetValue(mC_RY_Key_HKCU & "\" & mc_RY_Key_ZenneliaDirectories, "ExePath", CType(_exePathZenneliaAktuell, String))
                 Dim message As String = "<%s> als neuen Exe-Path in Registry eingetragen"
                 ListBoxInfo.Items.Add(message.Replace("%s", _exePathZenneliaAktuell))
             Catch ex As Exception
@@ -795,7 +795,7 @@ Public Class frmInstallAdaptation
             ' Modify Registry entries
             Try
                 ' A failed RootPath write is only logged, and the move continues.
-                Microsoft.Win32.Registry.SetValue(System.IO.Path.Combine("HKEY_LOCAL_MACHINE", "Software\Example Vendor\Globals\Directories"), "RootPath", _rootPath)
+                Microsoft.Win32.Registry.SetValue(mC_RY_Key_HKLM & "\" & mc_RY_Key_ZenneliaDirectories, "RootPath", _rootPath)
             Catch ex As Exception
                 ListBoxInfo.Items.Add("Fehler beim Eintragen des RootPath in die Registry")
                 ListBoxInfo.Items.Add(ex.Message)
@@ -1124,9 +1124,9 @@ Public Class frmInstallAdaptation
             lb.Items.Add("Analyse der Zennelia Umgebung vor der Anpassung")
         End If
         lb.Items.Add(_line)
-        ' Path.Combine supplies the backslash after the hive name. One exception stops the
+        ' One exception stops the
         ' remaining reads, and those fields keep what an earlier call stored.
-        Dim GlobalPath As String = System.IO.Path.Combine("HKEY_LOCAL_MACHINE", "Software\Example Vendor\Globals\Directories")
+        Dim GlobalPath As String = mC_RY_Key_HKLM & "\" & mc_RY_Key_ZenneliaDirectories
         Try
             Dim KeyName As String
             KeyName = "ExePath"
@@ -1142,7 +1142,7 @@ Public Class frmInstallAdaptation
             _rootPath = GetRegEntry(GlobalPath, KeyName)
             lb.Items.Add("LocalMachine/RootPath" & vbTab & _rootPath)
 
-            GlobalPath = System.IO.Path.Combine("HKEY_CURRENT_USER", "Software\Example Vendor\Globals\Directories")
+            GlobalPath = mC_RY_Key_HKCU & "\" & mc_RY_Key_ZenneliaDirectories
             KeyName = "UserPath"
             _cu_userPath = GetRegEntry(GlobalPath, KeyName)
             lb.Items.Add("CurrentUser/UserPath" & vbTab & _cu_userPath)
@@ -1496,7 +1496,7 @@ Public Class frmInstallAdaptation
             If String.IsNullOrEmpty(_exePath) Then Return (False)
 
             Dim filenames As String()
-            filenames = IO.Directory.GetFiles(path, "*.LNK", searchoption)
+            filenames = IO.Directory.GetFiles(path, "*.lnk", searchoption)
             If filenames.Length = 0 Then Return (False)
 
             Dim thisFilename, targetPath, targetPathNew As String
