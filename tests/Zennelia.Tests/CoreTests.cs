@@ -46,7 +46,7 @@ namespace Zennelia.Tests
             Assert.Equal(new[] { 0x407u, 0x40Cu, 0u }, new[] { first, second, FLDisk.NextLanguageID() });
             FLDisk.SetLanguageShell(0x40C);
             Assert.Equal(0x40Cu, FLDisk.LanguageShellID());
-            Assert.Equal(Path.Combine(Machine.ExePath, "Fra") + "\\", Zennelia.Environment.LanguageShellPath);
+            Assert.Equal(Path.Combine(Machine.ExePath, "Fra") + "/", Zennelia.Environment.LanguageShellPath);
             FLDisk.SetLanguageShell(0x407);
         }
 

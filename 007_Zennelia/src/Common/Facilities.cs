@@ -102,7 +102,7 @@ namespace Zennelia.Common
 		public static string AssureBackslash(string path)
 		{
 			if (path.Length > 0 && !path.EndsWith(@"\") && !path.EndsWith("/"))
-				path = path + @"\";
+				path = path + Path.DirectorySeparatorChar;
 
 			return path;
 		}
@@ -268,27 +268,26 @@ namespace Zennelia.Common
 		/// </summary>
 		public static string GetUncPath(string localPath)
 		{
-            // Create mem block.
-            uint size = 255;
-            IntPtr ptrSpace = Marshal.AllocCoTaskMem((int)size);
-
-            uint result = WNetGetUniversalName(localPath, UniInfoLevels.Universal, ptrSpace, ref size);
-            if (result != 0)
+            // The network file systems mounted here (/proc/mounts: cifs, smb, nfs) take the place of
+            // mapped drives: the path below a mount point is named after the mount's source.
+            string full = Path.GetFullPath(localPath), mount = "", path = "";
+            foreach (string line in File.Exists("/proc/mounts") ? File.ReadAllLines("/proc/mounts") : new string[0])
             {
-			    Marshal.FreeCoTaskMem(ptrSpace);
-                // path can't be read (disconnected network drive)
+                string[] fields = line.Split(' ');
+                string point = fields.Length < 3 ? "" : fields[1].Replace("\\040", " ").TrimEnd('/');
+                if ((fields.Length < 3 || !(fields[2].StartsWith("cifs") || fields[2].StartsWith("smb") || fields[2].StartsWith("nfs")))
+                    || !(full == point || full.StartsWith(point + "/")) || point.Length < mount.Length)
+                    continue;
+                mount = point;
+                string source = fields[0].Contains(":/") ? "//" + fields[0].Replace(":/", "/") : fields[0];
+                path = source.TrimEnd('/') + full.Substring(point.Length);
+            }
+            if (path.Length == 0)
+            {
+                // path can't be read (no network drive)
                 throw new VolumeAccessException();
             }
-
-
-			UniversalNameInfo uni = (UniversalNameInfo)Marshal.PtrToStructure(ptrSpace, typeof(UniversalNameInfo));
-
-			Marshal.FreeCoTaskMem(ptrSpace);
-
-			string path = uni.NetworkPath;
-            if (!path.EndsWith(@"\"))
-                path = path + @"\";
-			return path;
+            return AssureBackslash(path);
 		}
 
 
