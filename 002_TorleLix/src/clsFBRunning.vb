@@ -43,7 +43,7 @@ Friend Class clsFBRunning
         Dim aState() As String
         Dim sState As String
         Dim proc As New Process
-        Dim fbApp As String = "bin\instsvc.exe"
+        Dim fbApp As String = IO.Path.Combine("bin", "instsvc.exe")
         Dim fullpath As String
 
         ' Looks first in the firebird folder under the installation environment path, then in the

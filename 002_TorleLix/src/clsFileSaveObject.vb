@@ -28,7 +28,7 @@ Friend Class clsFileSaveObject
     ''' Setting with check True, the default, ignores the value and re-tests the file on disk. Only
     ''' check False stores the given value.
     ''' </summary>
-    Public Property Exist(Optional ByVal check As Boolean = True) As Boolean
+    Public Default Property Exist(ByVal check As Boolean) As Boolean
         Get
             Return _exist
         End Get

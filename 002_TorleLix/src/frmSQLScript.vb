@@ -45,7 +45,7 @@ Friend Class frmSQLScript
         Else
             Dim runProcess As New Process
 
-            runProcess.StartInfo.FileName = Addpath(GetFBRunningPath, "bin\isql.exe")
+            runProcess.StartInfo.FileName = Addpath(GetFBRunningPath, IO.Path.Combine("bin", "isql.exe"))
             runProcess.StartInfo.CreateNoWindow = True
             runProcess.StartInfo.RedirectStandardOutput = True
             runProcess.StartInfo.RedirectStandardError = True
