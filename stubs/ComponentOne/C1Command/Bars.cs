@@ -114,7 +114,7 @@ namespace C1.Win.C1Command
 
         public C1MainMenu()
         {
-            _links.Changed += delegate { LinkViews.Fill(Items, _links, false); };
+            _links.Changed += delegate { LinkViews.Fill(Items, _links, true); };
         }
 
         public C1CommandHolder CommandHolder { get; set; }
@@ -167,15 +167,18 @@ namespace C1.Win.C1Command
         public C1CommandDock()
         {
             Dock = DockStyle.Top;
+            Height = 28;
         }
 
         public int Id { get; set; }
 
-        protected override void OnControlAdded(ControlEventArgs e)
+        /// <summary>As high as its highest tool bar.</summary>
+        protected override void OnLayout(LayoutEventArgs e)
         {
-            base.OnControlAdded(e);
-            if (Dock == DockStyle.Top || Dock == DockStyle.Bottom)
-                Height = Math.Max(Height, e.Control.Height);
+            base.OnLayout(e);
+            int h = 0;
+            foreach (Control c in Controls) if (c.Visible) h = Math.Max(h, c.Bottom);
+            if (h > 0 && (Dock == DockStyle.Top || Dock == DockStyle.Bottom) && Height != h) Height = h;
         }
 
         void ISupportInitialize.BeginInit() { }

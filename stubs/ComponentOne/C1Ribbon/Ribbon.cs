@@ -74,7 +74,8 @@ namespace C1.Win.C1Ribbon
             if (Click != null) Click(this, e);
         }
 
-        internal void PerformClick()
+        /// <summary>Clicks the item as the user would.</summary>
+        public void PerformClick()
         {
             if (_enabled) OnClick(EventArgs.Empty);
         }
@@ -477,6 +478,7 @@ namespace C1.Win.C1Ribbon
 
         public C1StatusBar()
         {
+            LayoutStyle = ToolStripLayoutStyle.HorizontalStackWithOverflow;
             LeftPaneItems = new RibbonItemCollection();
             RightPaneItems = new RibbonItemCollection();
             LeftPaneItems.Changed += delegate { Rebuild(); };
