@@ -231,6 +231,28 @@ namespace C1.Win.C1PrintPreview
 
         public void AddPage(Image page) { _pages.Add(page); }
 
+        /// <summary>The page shown at the top (1-based); setting it scrolls there.</summary>
+        public int StartPage
+        {
+            get
+            {
+                int y = 10, top = -AutoScrollPosition.Y;
+                for (int i = 0; i < _pages.Count; i++)
+                {
+                    y += PageHeight(_pages[i]) + 10;
+                    if (y > top) return i + 1;
+                }
+                return _pages.Count == 0 ? 0 : _pages.Count;
+            }
+            set
+            {
+                int y = 0;
+                for (int i = 0; i < value - 1 && i < _pages.Count; i++) y += PageHeight(_pages[i]) + 10;
+                AutoScrollPosition = new Point(0, y);
+                Invalidate();
+            }
+        }
+
         internal void OnPagesChanged()
         {
             int y = 10;

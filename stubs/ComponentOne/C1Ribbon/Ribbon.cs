@@ -243,28 +243,34 @@ namespace C1.Win.C1Ribbon
         internal override ToolStripItem MakeView(bool inMenu)
         {
             var box = new ToolStripComboBox { DropDownStyle = ComboBoxStyle.DropDownList };
-            box.SelectedIndexChanged += delegate { if (box.SelectedIndex >= 0) SelectedIndex = box.SelectedIndex; };
+            box.SelectedIndexChanged += delegate { if (!_updating && box.SelectedIndex >= 0) SelectedIndex = box.SelectedIndex; };
             return box;
         }
 
+        private bool _updating;
+
+        /// <summary>Shows the items and the current one; only a pick by the user raises SelectedIndexChanged.</summary>
         internal override void UpdateView(ToolStripItem view)
         {
             var box = (ToolStripComboBox)view;
-            box.Enabled = Enabled;
-            box.Visible = Visible;
-            if (box.Items.Count != _items.Count)
+            _updating = true;
+            try
             {
-                box.Items.Clear();
-                foreach (RibbonButton item in _items) box.Items.Add(item.Text);
+                box.Enabled = Enabled;
+                box.Visible = Visible;
+                if (box.Items.Count != _items.Count)
+                {
+                    box.Items.Clear();
+                    foreach (RibbonButton item in _items) box.Items.Add(item.Text);
+                }
+                if (_selectedIndex < 0 || _selectedIndex >= _items.Count || _items[_selectedIndex].Text != Text)
+                {
+                    _selectedIndex = -1;
+                    for (int i = 0; i < _items.Count; i++) if (_items[i].Text == Text) _selectedIndex = i;
+                }
+                if (box.SelectedIndex != _selectedIndex && _selectedIndex < box.Items.Count) box.SelectedIndex = _selectedIndex;
             }
-            int index = _selectedIndex;
-            if (index < 0)
-                for (int i = 0; i < _items.Count; i++) if (_items[i].Text == Text) index = i;
-            if (box.SelectedIndex != index && index < box.Items.Count)
-            {
-                box.SelectedIndex = index;
-                _selectedIndex = index;
-            }
+            finally { _updating = false; }
         }
 
         public class ComboItems : Collection<RibbonButton>
