@@ -536,7 +536,7 @@ namespace Zennelia.MWLib
             sXik = xi.ToString("F4").PadLeft(10);
             sXaq = xk.ToString("F4").PadLeft(10);
 
-            tw.WriteLine(" MW_SOILLAYER {0} {1} {2} {3} {4} {5} {6} {7} {8}",
+            tw.WriteLine(" MW_SOILLAYER {0} {1} {2} {3} {4} {5} {6} {7} '{8}'",
                 sID, sGamma, sGammaw, sPhi, sCohesion, sDelta, sXik, sXaq, Name);
 
             return true;
@@ -551,7 +551,7 @@ namespace Zennelia.MWLib
             Gammaw = (double)vals[2];
             phi = (double)vals[3];
             c = (double)vals[4];
-            int isfr = (int)vals[5];
+            delta = (double)vals[5];
             xi = (double)vals[6];
             xk = (double)vals[7];
             Name = vals[8] != null ? vals[8].ToString() : "";

@@ -316,7 +316,7 @@ namespace Zennelia.MWLib
 			d1 = this.d1.ToString("F4").PadLeft(10);
 			d2 = this.d2.ToString("F4").PadLeft(10);
 
-            tw.WriteLine(" MW_WALL_PARAM {0} {1} {2} {3} {4} {5} {6} {7} {8} {9} {10}",
+            tw.WriteLine(" MW_WALL_PARAM {0} {1} {2} {3} {4} {5} {6} {7} {8} {9} '{10}'",
                nr, typ, supp, hs, ds, l, leff, nrw, d1, d2, Name);
 			return true;
 		}

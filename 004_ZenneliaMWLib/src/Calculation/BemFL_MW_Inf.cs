@@ -232,7 +232,7 @@ namespace Zennelia.MWLib.Calculation
         /// <summary>
         /// material name.
         /// </summary>
-        [MarshalAs(UnmanagedType.BStr)]
+        [MarshalAs(UnmanagedType.LPWStr)]
         public string Name;
         /// <summary>
         /// actual used national annex.

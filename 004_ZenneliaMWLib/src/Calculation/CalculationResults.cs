@@ -591,13 +591,13 @@ namespace Zennelia.MWLib.Calculation
 		public int SectionNumber;
 		[MarshalAs(UnmanagedType.I4)]
 		public int Dummy;
-		[MarshalAs(UnmanagedType.BStr)]
+		[MarshalAs(UnmanagedType.LPWStr)]
 		public string Message;
-		[MarshalAs(UnmanagedType.BStr)]
+		[MarshalAs(UnmanagedType.LPWStr)]
 		public string Condition;
-		[MarshalAs(UnmanagedType.BStr)]
+		[MarshalAs(UnmanagedType.LPWStr)]
 		public string DesignSection;
-		[MarshalAs(UnmanagedType.BStr)]
+		[MarshalAs(UnmanagedType.LPWStr)]
 		public string TargetSite;
 		[MarshalAs(UnmanagedType.R8)]
 		public double zi;

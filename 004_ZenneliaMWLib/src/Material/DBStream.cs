@@ -1,13 +1,13 @@
 using System;
 using System.Data;
-using System.Data.OleDb;
+using Mono.Data.Sqlite;
 
 namespace Zennelia.MWLib.Material
 {
 	internal class DBStream
 	{
 		// Verbindung
-		private OleDbConnection m_cn;
+		private SqliteConnection m_cn;
 		
 		// Datenquelle
 		private DataSet m_DataSet;
@@ -17,7 +17,7 @@ namespace Zennelia.MWLib.Material
 		// Konstruktor:
 		public DBStream()
 		{
-			m_cn = new OleDbConnection();
+			m_cn = new SqliteConnection();
 			m_DataSet = new DataSet("MatMW");
 		}
 
@@ -83,7 +83,7 @@ namespace Zennelia.MWLib.Material
 		{
 			try
 			{
-				m_cn = new OleDbConnection(GetConnectionString());
+				m_cn = new SqliteConnection(GetConnectionString());
 				return true;
 			}
 			catch (Exception ex)
@@ -123,7 +123,7 @@ namespace Zennelia.MWLib.Material
 						System.Windows.Forms.MessageBox.Show(ex.Message);
 						return false;
 					}
-					catch (OleDbException ex)
+					catch (SqliteException ex)
 					{
 						System.Windows.Forms.MessageBox.Show(ex.Message);
 						return false;
@@ -146,7 +146,7 @@ namespace Zennelia.MWLib.Material
 				System.Windows.Forms.MessageBox.Show(ex.Message);
 				return true;
 			}
-			catch (OleDbException ex)
+			catch (SqliteException ex)
 			{
 				System.Windows.Forms.MessageBox.Show(ex.Message);
 				return false;
@@ -156,10 +156,7 @@ namespace Zennelia.MWLib.Material
 		// Verbindungszeichenfolge aufbauen
 		private string GetConnectionString()
 		{
-			string strProviderPath = "Provider=Microsoft.Jet.OLEDB.4.0";
-			string strUser = "User ID=Admin";
-
-			return strProviderPath + ";" + strUser + ";;Data Source=" + FileName + ";";
+			return "Data Source=" + FileName + ";Version=3;Read Only=True;";
 		}
 
 		// Data Tables holen:
@@ -169,7 +166,7 @@ namespace Zennelia.MWLib.Material
 			if (!m_DataSet.Tables.Contains("Hersteller"))
 			{
 				string strSQL = "SELECT * FROM Hersteller";
-				OleDbDataAdapter adp = new OleDbDataAdapter(strSQL, m_cn);
+				SqliteDataAdapter adp = new SqliteDataAdapter(strSQL, m_cn);
 				adp.Fill(m_DataSet, "Hersteller");
 
 				DataTable tbl = m_DataSet.Tables["Hersteller"];
@@ -181,7 +178,7 @@ namespace Zennelia.MWLib.Material
 			if (!m_DataSet.Tables.Contains("Produkte"))
 			{
 				string strSQL = "SELECT * FROM Produkte";
-				OleDbDataAdapter adp = new OleDbDataAdapter(strSQL, m_cn);
+				SqliteDataAdapter adp = new SqliteDataAdapter(strSQL, m_cn);
 				adp.Fill(m_DataSet, "Produkte");
 
 				DataTable tbl = m_DataSet.Tables["Produkte"];
@@ -194,7 +191,7 @@ namespace Zennelia.MWLib.Material
 			if (!m_DataSet.Tables.Contains("Steinarten"))
 			{
 				string strSQL = "SELECT * FROM Steinarten";
-				OleDbDataAdapter adp = new OleDbDataAdapter(strSQL, m_cn);
+				SqliteDataAdapter adp = new SqliteDataAdapter(strSQL, m_cn);
 				adp.Fill(m_DataSet,"Steinarten");
 
 				DataTable tbl = m_DataSet.Tables["Steinarten"];
@@ -207,7 +204,7 @@ namespace Zennelia.MWLib.Material
 			if (!m_DataSet.Tables.Contains("Steintypen"))
 			{
 				string strSQL = "SELECT * FROM Steintypen";
-				OleDbDataAdapter adp = new OleDbDataAdapter(strSQL, m_cn);
+				SqliteDataAdapter adp = new SqliteDataAdapter(strSQL, m_cn);
 				adp.Fill(m_DataSet, "Steintypen");
 
 				DataTable tbl = m_DataSet.Tables["Steintypen"];
@@ -220,7 +217,7 @@ namespace Zennelia.MWLib.Material
 			if (!m_DataSet.Tables.Contains("Steinfestigkeitsklassen"))
 			{
 				string strSQL = "SELECT * FROM Steinfestigkeitsklassen";
-				OleDbDataAdapter adp = new OleDbDataAdapter(strSQL, m_cn);
+				SqliteDataAdapter adp = new SqliteDataAdapter(strSQL, m_cn);
 				adp.Fill(m_DataSet, "Steinfestigkeitsklassen");
 
 				DataTable tbl = m_DataSet.Tables["Steinfestigkeitsklassen"];
@@ -233,7 +230,7 @@ namespace Zennelia.MWLib.Material
 			if (!m_DataSet.Tables.Contains("Mörtelgruppen"))
 			{
 				string strSQL = "SELECT * FROM Mörtelgruppen";
-				OleDbDataAdapter adp = new OleDbDataAdapter(strSQL, m_cn);
+				SqliteDataAdapter adp = new SqliteDataAdapter(strSQL, m_cn);
 				adp.Fill(m_DataSet, "Mörtelgruppen");
 
 				DataTable tbl = m_DataSet.Tables["Mörtelgruppen"];
@@ -246,7 +243,7 @@ namespace Zennelia.MWLib.Material
 			if (!m_DataSet.Tables.Contains("Rohdichteklassen"))
 			{
 				string strSQL = "SELECT * FROM Rohdichteklassen";
-				OleDbDataAdapter adp = new OleDbDataAdapter(strSQL, m_cn);
+				SqliteDataAdapter adp = new SqliteDataAdapter(strSQL, m_cn);
 				adp.Fill(m_DataSet, "Rohdichteklassen");
 
 				DataTable tbl = m_DataSet.Tables["Rohdichteklassen"];
@@ -269,7 +266,7 @@ namespace Zennelia.MWLib.Material
 			if (!m_DataSet.Tables.Contains("Materialdaten"))
 			{
 				string strSQL = "SELECT * FROM " + strMatTableA;
-				OleDbDataAdapter adp = new OleDbDataAdapter(strSQL, m_cn);
+				SqliteDataAdapter adp = new SqliteDataAdapter(strSQL, m_cn);
 				adp.Fill(m_DataSet, "Materialdaten");
 
 				DataTable tbl = m_DataSet.Tables["Materialdaten"];
