@@ -7,6 +7,8 @@ namespace Zennelia.Common
     {
         [Description("Kein Rand")]
             None = 0,
+        [Description("Kein Rand")]
+            Empty = None,
         [Description("Linker Rand")]
             Left = 0x0001,// 1,
         [Description("Oberer Rand")]
