@@ -182,7 +182,7 @@ namespace C1.Win.C1Command
 
         internal virtual void UpdateItem(C1CommandLink link, ToolStripItem item, bool inMenu)
         {
-            string text = link.Text ?? _text;
+            string text = string.IsNullOrEmpty(link.Text) ? _text : link.Text;
             item.Enabled = _enabled;
             item.Visible = _visible;
             item.ToolTipText = link.ToolTipText ?? ToolTipText;

@@ -9,6 +9,7 @@ using System.ComponentModel;
 using System.Drawing;
 using System.Drawing.Printing;
 using System.Globalization;
+using System.Text;
 using System.Windows.Forms;
 
 namespace C1.Win.C1FlexGrid
@@ -261,38 +262,88 @@ namespace C1.Win.C1FlexGrid
             Invalidate();
         }
 
-        /// <summary>Gets or sets the column layout as text: one "name:width" part per column.</summary>
+        /// <summary>The column layout as text, as the designer code writes it:
+        /// "count,fixed,0,0,0,defaultWidth,Columns:" then per column "index{Key:Value;...}" and a tab.</summary>
         public string ColumnInfo
         {
             get
             {
-                var parts = new List<string>();
-                foreach (Column c in _cols) parts.Add((c.Name ?? "") + ":" + c.Width + ":" + (c.Visible ? 1 : 0) + ":" + c.Caption);
-                return _cols.Fixed + "|" + string.Join("|", parts.ToArray());
+                var text = new StringBuilder();
+                text.Append(_cols.Count).Append(',').Append(_cols.Fixed).Append(",0,0,0,").Append(_cols.DefaultSize).Append(",Columns:");
+                for (int i = 0; i < _cols.Count; i++)
+                {
+                    Column c = _cols[i];
+                    text.Append(i).Append('{');
+                    if (c.Name != null) text.Append("Name:\"").Append(c.Name).Append("\";");
+                    if (!string.IsNullOrEmpty(c.Caption)) text.Append("Caption:\"").Append(c.Caption).Append("\";");
+                    if (c.SizeValue >= 0) text.Append("Width:").Append(c.SizeValue).Append(';');
+                    if (!c.Visible) text.Append("Visible:False;");
+                    text.Append("}\t");
+                }
+                return text.ToString();
             }
             set
             {
                 if (string.IsNullOrEmpty(value)) return;
-                string[] parts = value.Split('|');
-                int fixedCount;
-                if (!int.TryParse(parts[0], out fixedCount)) return;
-                _cols.Count = parts.Length - 1;
-                _cols.Fixed = fixedCount;
-                for (int i = 1; i < parts.Length; i++)
+                int colon = value.IndexOf(":", StringComparison.Ordinal);
+                string[] head = (colon < 0 ? value : value.Substring(0, colon)).Split(',');
+                int n;
+                if (head.Length > 0 && int.TryParse(head[0], out n)) _cols.Count = n;
+                if (head.Length > 1 && int.TryParse(head[1], out n)) _cols.Fixed = n;
+                if (head.Length > 5 && int.TryParse(head[5], out n) && n > 0) _cols.DefaultSize = n;
+                if (colon < 0) return;
+                foreach (string entry in value.Substring(colon + 1).Split('\t'))
                 {
-                    string[] f = parts[i].Split(new[] { ':' }, 4);
-                    Column c = _cols[i - 1];
-                    c.Name = f[0].Length == 0 ? null : f[0];
-                    int n;
-                    if (f.Length > 1 && int.TryParse(f[1], out n)) c.Width = n;
-                    if (f.Length > 2) c.Visible = f[2] != "0";
-                    if (f.Length > 3 && _rows.Count > 0) c.Caption = f[3];
+                    int brace = entry.IndexOf('{');
+                    if (brace <= 0 || !int.TryParse(entry.Substring(0, brace), out n) || n >= _cols.Count) continue;
+                    Column c = _cols[n];
+                    foreach (KeyValuePair<string, string> p in StyleText.Pairs(entry.Substring(brace + 1).TrimEnd('}')))
+                    {
+                        switch (p.Key)
+                        {
+                            case "Name": c.Name = p.Value; break;
+                            case "Caption": if (_rows.Count > 0) c.Caption = p.Value; break;
+                            case "Width": if (int.TryParse(p.Value, out n)) c.Width = n; break;
+                            case "Visible": c.Visible = p.Value != "False"; break;
+                            case "AllowEditing": c.AllowEditing = p.Value != "False"; break;
+                            case "AllowSorting": c.AllowSorting = p.Value != "False"; break;
+                            case "DataType": c.DataType = Type.GetType(p.Value); break;
+                            case "Style":
+                            case "StyleFixed":
+                                var style = new CellStyle("");
+                                StyleText.Apply(style, p.Value);
+                                if (style.HasTextAlign)
+                                {
+                                    if (p.Key == "Style") c.TextAlign = style.TextAlign; else c.TextAlignFixed = style.TextAlign;
+                                }
+                                if (p.Key == "Style" && style.DataType != null) c.DataType = style.DataType;
+                                break;
+                        }
+                    }
                 }
+                OnLayoutChanged();
             }
         }
 
-        /// <summary>Kept as given; the styles themselves are set through Styles.</summary>
-        public string StyleInfo { get; set; }
+        private string _styleInfo;
+
+        /// <summary>The named styles as text, "Name{Key:Value;...}" each followed by a tab.</summary>
+        public string StyleInfo
+        {
+            get { return _styleInfo; }
+            set
+            {
+                _styleInfo = value;
+                if (string.IsNullOrEmpty(value)) return;
+                foreach (string entry in value.Split('\t'))
+                {
+                    int brace = entry.IndexOf('{');
+                    if (brace <= 0) continue;
+                    StyleText.Apply(_styles.Add(entry.Substring(0, brace).Trim()), entry.Substring(brace + 1).TrimEnd('}'));
+                }
+                Invalidate();
+            }
+        }
         #endregion
 
         #region Settings
@@ -1306,6 +1357,62 @@ namespace C1.Win.C1FlexGrid
             return e.HasMorePages ? row : 0;
         }
         #endregion
+    }
+}
+
+namespace C1.Win.C1FlexGrid
+{
+    /// <summary>Reads the "Key:Value;" texts of StyleInfo and ColumnInfo (values may be in quotes).</summary>
+    internal static class StyleText
+    {
+        public static IEnumerable<KeyValuePair<string, string>> Pairs(string text)
+        {
+            int i = 0;
+            while (i < text.Length)
+            {
+                int colon = text.IndexOf(':', i);
+                if (colon < 0) yield break;
+                string key = text.Substring(i, colon - i).Trim();
+                string value;
+                if (colon + 1 < text.Length && text[colon + 1] == '"')
+                {
+                    int close = text.IndexOf('"', colon + 2);
+                    if (close < 0) close = text.Length;
+                    value = text.Substring(colon + 2, close - colon - 2);
+                    i = text.IndexOf(';', Math.Min(close, text.Length - 1));
+                    i = i < 0 ? text.Length : i + 1;
+                }
+                else
+                {
+                    int semi = text.IndexOf(';', colon + 1);
+                    if (semi < 0) semi = text.Length;
+                    value = text.Substring(colon + 1, semi - colon - 1);
+                    i = semi + 1;
+                }
+                yield return new KeyValuePair<string, string>(key, value);
+            }
+        }
+
+        public static void Apply(CellStyle style, string text)
+        {
+            foreach (KeyValuePair<string, string> p in Pairs(text))
+            {
+                try
+                {
+                    switch (p.Key)
+                    {
+                        case "BackColor": style.BackColor = (Color)new ColorConverter().ConvertFromInvariantString(p.Value); break;
+                        case "ForeColor": style.ForeColor = (Color)new ColorConverter().ConvertFromInvariantString(p.Value); break;
+                        case "Font": style.Font = (Font)new FontConverter().ConvertFromInvariantString(p.Value); break;
+                        case "TextAlign": style.TextAlign = (TextAlignEnum)Enum.Parse(typeof(TextAlignEnum), p.Value); style.HasTextAlign = true; break;
+                        case "WordWrap": style.WordWrap = p.Value == "True"; break;
+                        case "DataType": style.DataType = Type.GetType(p.Value); break;
+                        case "Format": style.Format = p.Value; break;
+                    }
+                }
+                catch (Exception) { }   // a value this stand-in cannot read keeps the default
+            }
+        }
     }
 }
 
