@@ -56,10 +56,9 @@ Module Basis
         Dim strKey As String
         Dim strValue As String
 
-        ' The hive name has no trailing separator, so Combine gives
-        ' "HKEY_LOCAL_MACHINE\Software\...\Uninstall\Zennelia". The uninstall command becomes
+        ' The key is "HKEY_LOCAL_MACHINE\Software\...\Uninstall\Zennelia". The uninstall command becomes
         ' "<service path>\ZenneliaConfig /u".
-        strPath = Path.Combine("HKEY_LOCAL_MACHINE", "Software\Microsoft\Windows\CurrentVersion\Uninstall\Zennelia")
+        strPath = mC_RY_Key_HKLM & "\" & mC_RY_Key_UnInstall
         strKey = "UninstallString"
         strValue = Path.Combine(GetZenneliaServicePath(), "ZenneliaConfig")
         strValue &= " /u"

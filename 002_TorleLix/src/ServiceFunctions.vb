@@ -211,6 +211,8 @@ Module ServiceFunctions
         Dim sysD As String = System.Environment.SystemDirectory
         Dim subDirs As String()
 
+        ' Without a system directory (Mono) there is no Windows GAC folder to search.
+        If sysD.Length = 0 Then Return Nothing
         subDirs = sysD.Split("\")
         ' The GAC folder comes from the system directory: C:\Windows\System32 gives
         ' C:\Windows\Assembly.

@@ -18,7 +18,7 @@ Friend Class clsFirebird
     Private _adminUser As String = "sysdba"
     Private _adminPassword As String = "<ADMIN_PASSWORD>"
 
-    Private _zenneliaUser As String = "frilostd"
+    Private _zenneliaUser As String = mC_FB_ZenneliaUser.ToLower
     Private _zenneliaPW As String = "<DB_USER_PASSWORD>"
 
     Private _securityDB As String = "security2.fdb"

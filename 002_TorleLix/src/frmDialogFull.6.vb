@@ -152,8 +152,13 @@ Partial Friend Class frmDialogFull
         Dim Other As Boolean
         Dim spalten As String()
 
-        ' A single snapshot; the status column is not updated while the list is shown.
-        Dim ServiceList() As ServiceController = ServiceController.GetServices()
+        ' A single snapshot; the status column is not updated while the list is shown. Where the
+        ' system lists no services (Mono), the list stays empty.
+        Dim ServiceList() As ServiceController = {}
+        Try
+            ServiceList = ServiceController.GetServices()
+        Catch ex As Exception
+        End Try
         ZENNELIA = True : Other = True
 
         grpVarious.Text = My.Resources.Service
@@ -221,7 +226,7 @@ Partial Friend Class frmDialogFull
     Private Sub ReadServerList()
         Dim lPath As String
 
-        lPath = GlobalFunctions.Addpath(GlobalDefinition.m_PathUserCU, "serverlist.fml")
+        lPath = GlobalFunctions.Addpath(GlobalDefinition.m_PathUserCU, "serverList.fml")
         ' Runs before the existence check. It is called with False here and with True in
         ' SaveServerList after writing.
         ServiceFunctions.CodingXML(lPath, False, Nothing)

@@ -281,7 +281,7 @@ Friend Class frmSaveRestore
         _FileList.Add(New clsFileSaveObject("AlvaNoLayout.xml", GlobalDefinition.eFilesLocation.base, "AlvaNo Layout"))
         _FileList.Add(New clsFileSaveObject("FLProjekte.CFG", GlobalDefinition.eFilesLocation.baseCU, "AlvaNo Projektliste"))
         _FileList.Add(New clsFileSaveObject("AlvaNoSettings.xml", GlobalDefinition.eFilesLocation.userCU, "AlvaNo Window"))
-        _FileList.Add(New clsFileSaveObject("ServerList.CCR", GlobalDefinition.eFilesLocation.userCU, "SQL Serverliste"))
+        _FileList.Add(New clsFileSaveObject("serverList.CCR", GlobalDefinition.eFilesLocation.userCU, "SQL Serverliste"))
         ' The base licence is listed only if it exists in the base path.
         If System.IO.File.Exists(IO.Path.Combine(GlobalFunctions.GetBasePath(True), "FLDISK.FLZ")) Then
             _FileList.Add(New clsFileSaveObject("FLDISK.FLZ", GlobalDefinition.eFilesLocation.base, "Zennelia Basis Lizenz"))

@@ -1,4 +1,4 @@
-#!/bin/sh
+#!/bin/bash
 # Starts Debian's Firebird 3 server (firebird3.0-server) on 127.0.0.1:3050 for the configuration
 # (TorleLix) and its tests, and gives the configuration's database user the right to create
 # databases. Run as root. Used by .ci/run and by hand before trying ZenneliaConfig.
@@ -6,10 +6,11 @@ set -e
 pid=/run/firebird3.0/default.pid
 mkdir -p /run/firebird3.0 && chown firebird:firebird /run/firebird3.0
 if [ -f "$pid" ] && kill -0 "$(cat "$pid")" 2>/dev/null; then kill "$(cat "$pid")"; sleep 2; fi
-sysdba=$(sed -n 's/^ISC_PASSWORD="\(.*\)"/\1/p' /etc/firebird/3.0/SYSDBA.password)
-# The user and password that ServerInfo connects with (zenneliaSTD); set up while the server is down.
+# The users and passwords that the configuration uses (clsFirebird's administrator for gsec,
+# ServerInfo's zenneliaSTD for the connections); set up while the server is down.
 sql=$(mktemp); chmod 644 "$sql"
 cat > "$sql" <<SQL
+ALTER USER SYSDBA PASSWORD '<ADMIN_PASSWORD>';
 CREATE OR ALTER USER ZENNELIASTD PASSWORD '<FIREBIRD_PASSWORD>';
 GRANT CREATE DATABASE TO USER ZENNELIASTD;
 COMMIT;
