@@ -11,7 +11,7 @@ using Crownwood.DotNetMagic.Common;
 
 namespace Crownwood.DotNetMagic.Common
 {
-    public enum VisualStyle { IDE, Plain, Office2003 }
+    public enum VisualStyle { IDE, Office2003 }
 }
 
 namespace Crownwood.DotNetMagic.Controls
@@ -193,7 +193,7 @@ namespace Crownwood.DotNetMagic.Controls
         private readonly PictureBox _picture = new PictureBox();
         private readonly Button _back = new Button(), _next = new Button(), _finish = new Button(), _cancel = new Button();
         private int _selected = -1;
-        private Status _enableNext = Status.Default, _enableFinish = Status.Default, _enableBack = Status.Default, _enableCancel = Status.Default;
+        private Status _enableNext = Status.Default, _enableFinish = Status.Default;
         private string _wizardTitle = "";
 
         public WizardControl()
@@ -226,7 +226,7 @@ namespace Crownwood.DotNetMagic.Controls
             }
             _trailer.Resize += delegate { PlaceButtons(); };
             _back.Click += delegate { Step(-1); };
-            _next.Click += delegate { if (NextClick != null) NextClick(this, new CancelEventArgs()); Step(1); };
+            _next.Click += delegate { Step(1); };
             _finish.Click += delegate { if (FinishClick != null) FinishClick(this, EventArgs.Empty); };
             _cancel.Click += delegate { if (CancelClick != null) CancelClick(this, EventArgs.Empty); };
             _pages.Changed += delegate { if (_selected < 0 && _pages.Count > 0) SelectedIndex = 0; else UpdateState(); };
@@ -237,9 +237,7 @@ namespace Crownwood.DotNetMagic.Controls
         public Panel HeaderPanel { get { return _header; } }
         public Panel TrailerPanel { get { return _trailer; } }
         public Button NextButton { get { return _next; } }
-        public Button BackButton { get { return _back; } }
         public Button FinishButton { get { return _finish; } }
-        public Button CancelButton { get { return _cancel; } }
         public bool AssignDefaultButton { get; set; }
 
         public string Title
@@ -260,12 +258,9 @@ namespace Crownwood.DotNetMagic.Controls
 
         public Status EnableNextButton { get { return _enableNext; } set { _enableNext = value; UpdateState(); } }
         public Status EnableFinishButton { get { return _enableFinish; } set { _enableFinish = value; UpdateState(); } }
-        public Status EnableBackButton { get { return _enableBack; } set { _enableBack = value; UpdateState(); } }
-        public Status EnableCancelButton { get { return _enableCancel; } set { _enableCancel = value; UpdateState(); } }
 
         public event WizardPageHandler WizardPageEnter;
         public event WizardPageHandler WizardPageLeave;
-        public event CancelEventHandler NextClick;
         public event EventHandler FinishClick;
         public event EventHandler CancelClick;
 
@@ -299,10 +294,9 @@ namespace Crownwood.DotNetMagic.Controls
             _title.Text = page != null && !string.IsNullOrEmpty(page.Title) ? page.Title : _wizardTitle;
             _subTitle.Text = page != null ? page.SubTitle : "";
             bool last = _selected >= _pages.Count - 1;
-            _back.Enabled = _enableBack == Status.Yes || _enableBack == Status.Default && _selected > 0;
+            _back.Enabled = _selected > 0;
             _next.Enabled = _enableNext == Status.Yes || _enableNext == Status.Default && !last;
             _finish.Enabled = _enableFinish == Status.Yes || _enableFinish == Status.Default && last;
-            _cancel.Enabled = _enableCancel != Status.No;
             if (AssignDefaultButton && FindForm() != null)
                 FindForm().AcceptButton = _next.Enabled ? _next : _finish;
         }

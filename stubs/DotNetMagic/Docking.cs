@@ -12,7 +12,7 @@ using Crownwood.DotNetMagic.Common;
 
 namespace Crownwood.DotNetMagic.Docking
 {
-    public enum State { Floating, DockTop, DockBottom, DockLeft, DockRight }
+    public enum State { DockLeft }
 
     /// <summary>A control that can be docked, with its caption.</summary>
     public class Content
@@ -44,19 +44,17 @@ namespace Crownwood.DotNetMagic.Docking
             DisplaySize = new Size(200, 200);
         }
 
-        public Control Control { get; private set; }
-        public string Title { get; private set; }
+        internal Control Control { get; private set; }
+        internal string Title { get; private set; }
         public bool HideButton { get; set; }
         public Size DisplaySize { get; set; }
-        public bool Visible { get { return Frame.Visible; } }
-
         public bool CloseButton
         {
             get { return _close.Visible; }
             set { _close.Visible = value; }
         }
 
-        public WindowContent ParentWindowContent { get; internal set; }
+        internal WindowContent ParentWindowContent;
     }
 
     public class ContentCollection : Collection<Content>
@@ -113,10 +111,8 @@ namespace Crownwood.DotNetMagic.Docking
         {
             _container = container;
             _contents = new ContentCollection(this);
-            Style = style;
         }
 
-        public VisualStyle Style { get; set; }
         public ContentCollection Contents { get { return _contents; } }
         /// <summary>The control that fills what the docked contents leave.</summary>
         public Control InnerControl { get; set; }
@@ -131,12 +127,9 @@ namespace Crownwood.DotNetMagic.Docking
             if (!_zones.TryGetValue(state, out zone))
             {
                 zone = new Zone();
-                DockStyle dock = state == State.DockTop ? DockStyle.Top : state == State.DockBottom ? DockStyle.Bottom
-                    : state == State.DockRight ? DockStyle.Right : DockStyle.Left;
-                zone.Dock = dock;
-                if (dock == DockStyle.Left || dock == DockStyle.Right) zone.Width = content.DisplaySize.Width;
-                else zone.Height = content.DisplaySize.Height;
-                var splitter = new Splitter { Dock = dock };
+                zone.Dock = DockStyle.Left;
+                zone.Width = content.DisplaySize.Width;
+                var splitter = new Splitter { Dock = DockStyle.Left };
                 // the splitter and zone go before the inner control so that it fills the rest
                 _container.Controls.Add(splitter);
                 _container.Controls.Add(zone);
@@ -165,15 +158,14 @@ namespace Crownwood.DotNetMagic.Docking
             if (content.ParentWindowContent != null) content.ParentWindowContent.ParentZone.Arrange();
         }
 
-        /// <summary>Writes each content's title, visibility and size, one line each.</summary>
+        /// <summary>Writes each content's title, whether it shows, and its zone's width, one line each.</summary>
         public void SaveConfigToStream(Stream stream, Encoding encoding)
         {
             var text = new StringBuilder();
             foreach (Content c in _contents)
             {
                 Zone zone = c.ParentWindowContent != null ? c.ParentWindowContent.ParentZone : null;
-                text.AppendFormat("{0}\t{1}\t{2}\t{3}\n", c.Title, c.Frame.Visible ? 1 : 0,
-                    zone != null ? zone.Width : 0, zone != null ? zone.Height : 0);
+                text.AppendFormat("{0}\t{1}\t{2}\n", c.Title, c.Frame.Visible ? 1 : 0, zone != null ? zone.Width : 0);
             }
             byte[] bytes = encoding.GetBytes(text.ToString());
             stream.Write(bytes, 0, bytes.Length);
@@ -185,15 +177,12 @@ namespace Crownwood.DotNetMagic.Docking
             foreach (string line in text.Split('\n'))
             {
                 string[] f = line.Split('\t');
-                if (f.Length < 4) continue;
+                if (f.Length < 3) continue;
                 Content c = _contents.FirstOrDefault(f[0]);
                 if (c == null) continue;
                 SetShown(c, f[1] == "1");
-                int w, h;
-                Zone zone = c.ParentWindowContent != null ? c.ParentWindowContent.ParentZone : null;
-                if (zone == null) continue;
-                if ((zone.Dock == DockStyle.Left || zone.Dock == DockStyle.Right) && int.TryParse(f[2], out w) && w > 20) zone.Width = w;
-                if ((zone.Dock == DockStyle.Top || zone.Dock == DockStyle.Bottom) && int.TryParse(f[3], out h) && h > 20) zone.Height = h;
+                int w;
+                if (c.ParentWindowContent != null && int.TryParse(f[2], out w) && w > 20) c.ParentWindowContent.ParentZone.Width = w;
             }
         }
     }

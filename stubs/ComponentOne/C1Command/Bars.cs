@@ -9,15 +9,15 @@ using System.Windows.Forms;
 namespace C1.Win.C1Command
 {
     [Flags]
-    public enum CustomizeOptionsFlags { None = 0, AllowAll = 0xFFFF }
+    public enum CustomizeOptionsFlags { None = 0 }
 
-    public enum ButtonLayoutEnum { LayoutHorizontal, LayoutVertical }
+    public enum ButtonLayoutEnum { LayoutHorizontal }
 
-    public enum VisualStyle { Custom, System, Office2007Blue, Office2007Black, Office2007Silver }
+    public enum VisualStyle { Custom, Office2007Blue }
 
-    public enum TabStyleEnum { Default, Office2007, OneNote }
+    public enum TabStyleEnum { Office2007, OneNote }
 
-    public enum TabSizeModeEnum { Normal, Fit, FillLength }
+    public enum TabSizeModeEnum { Normal, FillLength }
 
     /// <summary>Keeps the commands of a form or control, their images, and runs their shortcuts.</summary>
     public class C1CommandHolder : Component, ISupportInitialize
@@ -237,7 +237,7 @@ namespace C1.Win.C1Command
 
     public class C1DockingTabPageCollection : TabControl.TabPageCollection
     {
-        public C1DockingTabPageCollection(C1DockingTab owner) : base(owner) { }
+        internal C1DockingTabPageCollection(C1DockingTab owner) : base(owner) { }
 
         public void RemoveRange(int index, int count)
         {

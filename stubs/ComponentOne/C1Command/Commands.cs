@@ -16,7 +16,7 @@ namespace C1.Win.C1Command
     [Flags]
     public enum ButtonLookFlags { Default = 0, Text = 1, Image = 2 }
 
-    public enum MergeTypeEnum { Add, Replace, Remove, MergeItems }
+    public enum MergeTypeEnum { Add }
 
     public delegate void ClickEventHandler(object sender, ClickEventArgs e);
     public delegate void CheckedChangedEventHandler(object sender, CheckedChangedEventArgs e);
@@ -25,7 +25,7 @@ namespace C1.Win.C1Command
 
     public class ClickEventArgs : EventArgs
     {
-        public ClickEventArgs(C1CommandLink callerLink, ClickSourceEnum clickSource)
+        internal ClickEventArgs(C1CommandLink callerLink, ClickSourceEnum clickSource)
         {
             CallerLink = callerLink;
             ClickSource = clickSource;
@@ -36,33 +36,16 @@ namespace C1.Win.C1Command
 
     public class CheckedChangedEventArgs : EventArgs
     {
-        public CheckedChangedEventArgs(bool isChecked) { Checked = isChecked; }
-        public bool Checked { get; private set; }
     }
 
+    /// <summary>Asked before a command is shown in a menu.</summary>
     public class CommandStateQueryEventArgs : EventArgs
     {
-        public CommandStateQueryEventArgs(C1Command command)
-        {
-            Command = command;
-            Enabled = command.Enabled;
-            Checked = command.Checked;
-            Visible = command.Visible;
-        }
-        public C1Command Command { get; private set; }
-        public bool Enabled { get; set; }
-        public bool Checked { get; set; }
-        public bool Visible { get; set; }
     }
 
     public class DropDownEventArgs : EventArgs
     {
-        public DropDownEventArgs(C1CommandLink link, Rectangle linkRect)
-        {
-            CallerLink = link;
-            LinkRect = linkRect;
-        }
-        public C1CommandLink CallerLink { get; private set; }
+        internal DropDownEventArgs(Rectangle linkRect) { LinkRect = linkRect; }
         /// <summary>The link's button in screen coordinates.</summary>
         public Rectangle LinkRect { get; private set; }
     }
@@ -74,7 +57,6 @@ namespace C1.Win.C1Command
         private string _text = "";
         private bool _enabled = true, _visible = true, _checked, _pressed;
         private int _imageIndex = -1;
-        private Image _image;
         internal C1CommandHolder Holder;
 
         /// <summary>Raised when anything shown changes, so that the views refresh.</summary>
@@ -86,14 +68,12 @@ namespace C1.Win.C1Command
         public object UserData { get; set; }
         public bool CheckAutoToggle { get; set; }
         public Shortcut Shortcut { get; set; }
-        public bool ShowShortcut { get; set; } = true;
         public bool DropDown { get; set; }
 
         public string Text { get { return _text; } set { _text = value ?? ""; OnChanged(); } }
         public bool Enabled { get { return _enabled; } set { if (_enabled != value) { _enabled = value; OnChanged(); } } }
         public bool Visible { get { return _visible; } set { if (_visible != value) { _visible = value; OnChanged(); } } }
         public int ImageIndex { get { return _imageIndex; } set { _imageIndex = value; OnChanged(); } }
-        public Image Image { get { return _image; } set { _image = value; OnChanged(); } }
         public bool Pressed { get { return _pressed; } set { if (_pressed != value) { _pressed = value; OnChanged(); } } }
 
         public bool Checked
@@ -104,7 +84,7 @@ namespace C1.Win.C1Command
                 if (_checked == value) return;
                 _checked = value;
                 OnChanged();
-                if (CheckedChanged != null) CheckedChanged(this, new CheckedChangedEventArgs(value));
+                if (CheckedChanged != null) CheckedChanged(this, new CheckedChangedEventArgs());
             }
         }
 
@@ -119,42 +99,31 @@ namespace C1.Win.C1Command
         {
             if (!_enabled) return;
             if (CheckAutoToggle) Checked = !Checked;
-            OnClick(new ClickEventArgs(link, source));
+            if (Click != null) Click(this, new ClickEventArgs(link, source));
         }
 
-        protected virtual void OnClick(ClickEventArgs e)
+        internal void OnDropDownClicked(Rectangle rect)
         {
-            if (Click != null) Click(this, e);
+            if (DropDownClicked != null) DropDownClicked(this, new DropDownEventArgs(rect));
         }
 
-        internal void OnDropDownClicked(C1CommandLink link, Rectangle rect)
-        {
-            if (DropDownClicked != null) DropDownClicked(this, new DropDownEventArgs(link, rect));
-        }
-
-        /// <summary>Asks the handlers for the current state before the command is shown.</summary>
+        /// <summary>Lets the handlers set the state before the command is shown.</summary>
         internal void QueryState()
         {
-            if (CommandStateQuery == null) return;
-            var e = new CommandStateQueryEventArgs(this);
-            CommandStateQuery(this, e);
-            Enabled = e.Enabled;
-            Checked = e.Checked;
-            Visible = e.Visible;
+            if (CommandStateQuery != null) CommandStateQuery(this, new CommandStateQueryEventArgs());
         }
 
         internal Image ShownImage
         {
             get
             {
-                if (_image != null) return _image;
                 ImageList list = Holder != null ? Holder.ImageList : null;
                 if (list != null && _imageIndex >= 0 && _imageIndex < list.Images.Count) return list.Images[_imageIndex];
                 return null;
             }
         }
 
-        protected void OnChanged() { if (Changed != null) Changed(this, EventArgs.Empty); }
+        internal void OnChanged() { if (Changed != null) Changed(this, EventArgs.Empty); }
 
         /// <summary>Makes the item that shows this command through the given link.</summary>
         internal virtual ToolStripItem CreateItem(C1CommandLink link, bool inMenu)
@@ -168,7 +137,7 @@ namespace C1.Win.C1Command
                 split.DropDownOpening += delegate
                 {
                     Rectangle r = split.Owner != null ? split.Owner.RectangleToScreen(split.Bounds) : split.Bounds;
-                    OnDropDownClicked(link, r);
+                    OnDropDownClicked(r);
                 };
                 split.ButtonClick += delegate { Invoke(link, ClickSourceEnum.Mouse); };
                 item = split;
@@ -200,7 +169,7 @@ namespace C1.Win.C1Command
             if (menuItem != null)
             {
                 menuItem.Checked = _checked || _pressed;
-                menuItem.ShortcutKeyDisplayString = Shortcut != Shortcut.None && ShowShortcut
+                menuItem.ShortcutKeyDisplayString = Shortcut != Shortcut.None
                     ? TypeDescriptor.GetConverter(typeof(Keys)).ConvertToString((Keys)Shortcut) : null;
             }
             var button = item as ToolStripButton;

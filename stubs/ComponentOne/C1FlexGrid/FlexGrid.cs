@@ -14,23 +14,23 @@ using System.Windows.Forms;
 
 namespace C1.Win.C1FlexGrid
 {
-    public enum SelectionModeEnum { Default, Cell, CellRange, Column, ColumnRange, Row, RowRange, ListBox, MultiRange }
-    public enum AllowDraggingEnum { None, Columns, Rows, Both }
-    public enum AllowMergingEnum { None, Free, RestrictRows, RestrictCols, RestrictAll, FixedOnly, Spill, Nodes, Custom }
-    public enum AllowSortingEnum { None, SingleColumn, MultiColumn, MultiColumnSimple }
-    public enum AllowResizingEnum { None, Columns, Rows, Both, ColumnsUniform, RowsUniform, BothUniform }
-    public enum AllowFreezingEnum { None, Columns, Rows, Both }
-    public enum ShowButtonsEnum { Never, WhenEditing, WithFocus, Always }
-    public enum KeyActionEnum { None, MoveDown, MoveAcross, MoveAcrossOut }
-    public enum FocusRectEnum { None, Light, Heavy, Solid, Raised, Inset }
-    public enum DropModeEnum { None, Manual, Automatic }
-    public enum HighLightEnum { Never, Always, WithFocus }
-    public enum ShowThemedHeadersEnum { None, Rows, Columns, Both, All }
+    public enum SelectionModeEnum { Default, CellRange, Row, ListBox }
+    public enum AllowDraggingEnum { None, Rows }
+    public enum AllowMergingEnum { None, Free }
+    public enum AllowSortingEnum { SingleColumn, None }
+    public enum AllowResizingEnum { Columns, None, Rows }
+    public enum AllowFreezingEnum { None, Both }
+    public enum ShowButtonsEnum { WhenEditing, WithFocus }
+    public enum KeyActionEnum { None, MoveDown, MoveAcross }
+    public enum FocusRectEnum { Inset }
+    public enum DropModeEnum { None, Manual }
+    public enum HighLightEnum { Always, Never, WithFocus }
+    public enum ShowThemedHeadersEnum { None, Columns, Both, All }
     public enum DrawModeEnum { Normal, OwnerDraw }
-    [Flags] public enum EditFlags { None = 0, AutoSearch = 1, CycleOnDoubleClick = 2, MultiCheck = 4, All = 0xFF }
-    [Flags] public enum ScrollFlags { None = 0, AlwaysVisible = 1, ScrollByRowColumn = 2 }
-    [Flags] public enum PrintGridFlags { None = 0, ActualSize = 1, FitToPageWidth = 2, FitToPage = 4, ShowPreviewDialog = 8, ShowPrintDialog = 16, ExtendLastCol = 32 }
-    [Flags] public enum AutoSizeFlags { None = 0, IgnoreHidden = 1, SameSize = 2 }
+    [Flags] public enum EditFlags { None = 0, AutoSearch = 1, CycleOnDoubleClick = 2, MultiCheck = 4 }
+    [Flags] public enum ScrollFlags { None = 0, AlwaysVisible = 1 }
+    [Flags] public enum PrintGridFlags { FitToPageWidth = 2 }
+    [Flags] public enum AutoSizeFlags { None = 0 }
 
     public delegate void RowColEventHandler(object sender, RowColEventArgs e);
     public delegate void RangeEventHandler(object sender, RangeEventArgs e);
@@ -40,58 +40,49 @@ namespace C1.Win.C1FlexGrid
 
     public class RowColEventArgs : EventArgs
     {
-        public RowColEventArgs(int row, int col) { Row = row; Col = col; }
+        internal RowColEventArgs(int row, int col) { Row = row; Col = col; }
         public int Row { get; private set; }
         public int Col { get; private set; }
-        public bool Cancel { get; set; }
     }
 
     public class RangeEventArgs : EventArgs
     {
-        public RangeEventArgs(CellRange oldRange, CellRange newRange) { OldRange = oldRange; NewRange = newRange; }
-        public CellRange OldRange { get; private set; }
-        public CellRange NewRange { get; private set; }
-        public bool Cancel { get; set; }
     }
 
     public class SortColEventArgs : EventArgs
     {
-        public SortColEventArgs(int col, SortFlags order) { Col = col; Order = order; }
+        internal SortColEventArgs(int col, SortFlags order) { Col = col; Order = order; }
         public int Col { get; private set; }
         public SortFlags Order { get; private set; }
-        public bool Cancel { get; set; }
-        public bool Handled { get; set; }
     }
 
     public class BeforeMouseDownEventArgs : EventArgs
     {
-        public BeforeMouseDownEventArgs(MouseButtons button, int clicks, int x, int y, int delta)
+        internal BeforeMouseDownEventArgs(MouseButtons button, int x, int y)
         {
-            Button = button; Clicks = clicks; X = x; Y = y; Delta = delta;
+            Button = button; X = x; Y = y;
         }
         public MouseButtons Button { get; private set; }
-        public int Clicks { get; private set; }
         public int X { get; private set; }
         public int Y { get; private set; }
-        public int Delta { get; private set; }
         public bool Cancel { get; set; }
     }
 
     public class OwnerDrawCellEventArgs : EventArgs
     {
         private readonly C1FlexGrid _grid;
+        internal readonly Graphics Graphics;
+        internal readonly int Col;
+        internal readonly Rectangle Bounds;
+        internal readonly string Text;
+        internal readonly Image Image;
 
         internal OwnerDrawCellEventArgs(C1FlexGrid grid, Graphics g, int row, int col, Rectangle bounds, CellStyle style, string text, Image image)
         {
             _grid = grid; Graphics = g; Row = row; Col = col; Bounds = bounds; Style = style; Text = text; Image = image;
         }
-        public Graphics Graphics { get; private set; }
         public int Row { get; private set; }
-        public int Col { get; private set; }
-        public Rectangle Bounds { get; private set; }
         public CellStyle Style { get; set; }
-        public string Text { get; set; }
-        public Image Image { get; set; }
         public bool Handled { get; set; }
 
         /// <summary>Draws the cell now, with the style, text and image as they stand.</summary>
@@ -124,7 +115,7 @@ namespace C1.Win.C1FlexGrid
         private TextBox _editor;
         private int _editRow, _editCol;
         private int _mouseRow = -1, _mouseCol = -1;
-        private int _dragRow = -1;
+        private int _dragRow = -1, _resizeCol = -1;
         private bool _redraw = true;
         private int _sortColumn = -1;
         private SortFlags _sortOrder;
@@ -183,13 +174,13 @@ namespace C1.Win.C1FlexGrid
             return _rows[row].GetCell(_cols[col], create);
         }
 
-        public object GetData(int row, int col)
+        internal object GetData(int row, int col)
         {
             Cell cell = CellAt(row, col, false);
             return cell == null ? null : cell.Data;
         }
 
-        public bool SetData(int row, int col, object value)
+        internal bool SetData(int row, int col, object value)
         {
             Cell cell = CellAt(row, col, true);
             Type type = _cols[col].DataType;
@@ -203,13 +194,10 @@ namespace C1.Win.C1FlexGrid
             return true;
         }
 
-        public string GetDataDisplay(int row, int col)
+        internal string GetDataDisplay(int row, int col)
         {
             object data = GetData(row, col);
-            if (data == null) return "";
-            string format = col >= 0 && col < _cols.Count ? _cols[col].Format : null;
-            if (format != null && data is IFormattable) return ((IFormattable)data).ToString(format, CultureInfo.CurrentCulture);
-            return Convert.ToString(data, CultureInfo.CurrentCulture);
+            return data == null ? "" : Convert.ToString(data, CultureInfo.CurrentCulture);
         }
 
         public CheckEnum GetCellCheck(int row, int col)
@@ -224,7 +212,7 @@ namespace C1.Win.C1FlexGrid
             Invalidate();
         }
 
-        public Image GetCellImage(int row, int col)
+        internal Image GetCellImage(int row, int col)
         {
             Cell cell = CellAt(row, col, false);
             return cell == null ? null : cell.Image;
@@ -236,21 +224,7 @@ namespace C1.Win.C1FlexGrid
             Invalidate();
         }
 
-        public CellStyle GetCellStyle(int row, int col)
-        {
-            Cell cell = CellAt(row, col, false);
-            return cell == null ? null : cell.Style;
-        }
-
-        public void SetCellStyle(int row, int col, CellStyle style)
-        {
-            CellAt(row, col, true).Style = style;
-            Invalidate();
-        }
-
-        public CellRange GetCellRange(int row, int col) { return GetCellRange(row, col, row, col); }
-
-        public CellRange GetCellRange(int r1, int c1, int r2, int c2)
+        internal CellRange GetCellRange(int r1, int c1, int r2, int c2)
         {
             return new CellRange { Grid = this, r1 = r1, c1 = c1, r2 = r2, c2 = c2 };
         }
@@ -310,7 +284,7 @@ namespace C1.Win.C1FlexGrid
                             case "DataType": c.DataType = Type.GetType(p.Value); break;
                             case "Style":
                             case "StyleFixed":
-                                var style = new CellStyle("");
+                                var style = new CellStyle();
                                 StyleText.Apply(style, p.Value);
                                 if (style.HasTextAlign)
                                 {
@@ -388,9 +362,6 @@ namespace C1.Win.C1FlexGrid
             set { _redraw = value; if (value) OnLayoutChanged(); }
         }
 
-        public void BeginUpdate() { Redraw = false; }
-        public void EndUpdate() { Redraw = true; }
-
         void ISupportInitialize.BeginInit() { _redrawLock++; }
         void ISupportInitialize.EndInit() { _redrawLock--; OnLayoutChanged(); }
         public void BeginInit() { _redrawLock++; }
@@ -399,21 +370,14 @@ namespace C1.Win.C1FlexGrid
 
         #region Events
         public event RowColEventHandler BeforeEdit;
-        public event RowColEventHandler StartEdit;
         public event RowColEventHandler AfterEdit;
-        public event RowColEventHandler CellChecked;
-        public event RangeEventHandler BeforeRowColChange;
         public event RangeEventHandler AfterRowColChange;
-        public event RangeEventHandler BeforeSelChange;
         public event RangeEventHandler AfterSelChange;
         public event EventHandler RowColChange;
         public event EventHandler SelChange;
-        public event SortColEventHandler BeforeSort;
         public event SortColEventHandler AfterSort;
         public event BeforeMouseDownEventHandler BeforeMouseDown;
         public event OwnerDrawCellEventHandler OwnerDrawCell;
-        public event RowColEventHandler AfterDragRow;
-        public event RowColEventHandler AfterResizeColumn;
         #endregion
 
         #region Selection
@@ -422,43 +386,23 @@ namespace C1.Win.C1FlexGrid
         public int RowSel { get { return _rowSel; } set { SetSelection(_row, _col, value, _colSel); } }
         public int ColSel { get { return _colSel; } set { SetSelection(_row, _col, _rowSel, value); } }
 
-        public CellRange Selection { get { return GetCellRange(_row, _col, _rowSel, _colSel); } }
-
-        public void Select(int row, int col) { SetSelection(row, col, row, col); }
-
-        public void Select(int row, int col, int rowSel, int colSel) { SetSelection(row, col, rowSel, colSel); }
-
-        public void Select(CellRange range) { SetSelection(range.r1, range.c1, range.r2, range.c2); }
+        internal void Select(int row, int col) { SetSelection(row, col, row, col); }
 
         private void SetSelection(int row, int col, int rowSel, int colSel)
         {
-            if (_selectionMode == SelectionModeEnum.Row || _selectionMode == SelectionModeEnum.ListBox || _selectionMode == SelectionModeEnum.Cell)
+            if (_selectionMode == SelectionModeEnum.Row || _selectionMode == SelectionModeEnum.ListBox)
                 rowSel = row;
             if (row == _row && col == _col && rowSel == _rowSel && colSel == _colSel) return;
-            CellRange old = Selection;
-            CellRange now = GetCellRange(row, col, rowSel, colSel);
             bool cellChanged = row != _row || col != _col;
-            if (cellChanged && BeforeRowColChange != null)
-            {
-                var e = new RangeEventArgs(old, now);
-                BeforeRowColChange(this, e);
-                if (e.Cancel) return;
-            }
-            if (BeforeSelChange != null)
-            {
-                var e = new RangeEventArgs(old, now);
-                BeforeSelChange(this, e);
-                if (e.Cancel) return;
-            }
             FinishEditing();
             _row = row; _col = col; _rowSel = rowSel; _colSel = colSel;
             Invalidate();
             if (cellChanged)
             {
-                if (AfterRowColChange != null) AfterRowColChange(this, new RangeEventArgs(old, now));
+                if (AfterRowColChange != null) AfterRowColChange(this, new RangeEventArgs());
                 if (RowColChange != null) RowColChange(this, EventArgs.Empty);
             }
-            if (AfterSelChange != null) AfterSelChange(this, new RangeEventArgs(old, now));
+            if (AfterSelChange != null) AfterSelChange(this, new RangeEventArgs());
             if (SelChange != null) SelChange(this, EventArgs.Empty);
         }
 
@@ -466,7 +410,7 @@ namespace C1.Win.C1FlexGrid
         {
             if (row < _rows.Fixed || col < _cols.Fixed) return false;
             if (_selectionMode == SelectionModeEnum.ListBox) return _rows[row].Selected;
-            if (_selectionMode == SelectionModeEnum.Row || _selectionMode == SelectionModeEnum.RowRange)
+            if (_selectionMode == SelectionModeEnum.Row)
                 return row >= Math.Min(_row, _rowSel) && row <= Math.Max(_row, _rowSel);
             return row >= Math.Min(_row, _rowSel) && row <= Math.Max(_row, _rowSel)
                 && col >= Math.Min(_col, _colSel) && col <= Math.Max(_col, _colSel);
@@ -601,7 +545,7 @@ namespace C1.Win.C1FlexGrid
             return new Rectangle(ColLeft(col), RowTop(row), ColWidth(col), _rows[row].Shown ? _rows[row].Height : 0);
         }
 
-        public int TopRow
+        private int TopRow
         {
             get
             {
@@ -609,7 +553,6 @@ namespace C1.Win.C1FlexGrid
                     if (_rows[i].Shown && RowTop(i) + _rows[i].Height > FixedHeight) return i;
                 return -1;
             }
-            set { ShowCell(value, Math.Max(_col, _cols.Fixed)); }
         }
 
         public int BottomRow
@@ -655,7 +598,7 @@ namespace C1.Win.C1FlexGrid
         }
 
         /// <summary>Scrolls so that the cell shows.</summary>
-        public void ShowCell(int row, int col)
+        internal void ShowCell(int row, int col)
         {
             if (row >= _rows.Fixed && row < _rows.Count)
             {
@@ -674,10 +617,9 @@ namespace C1.Win.C1FlexGrid
             Invalidate();
         }
 
-        public HitTestInfo HitTest() { return HitTest(PointToClient(MousePosition)); }
         public HitTestInfo HitTest(int x, int y) { return HitTest(new Point(x, y)); }
 
-        public HitTestInfo HitTest(Point pt)
+        internal HitTestInfo HitTest(Point pt)
         {
             int row = -1, col = -1;
             for (int i = 0; i < _rows.Count && row < 0; i++)
@@ -697,12 +639,13 @@ namespace C1.Win.C1FlexGrid
             if (!DataArea.Contains(pt)) type = HitTestTypeEnum.None;
             else if (row < 0 || col < 0) type = HitTestTypeEnum.EmptyArea;
             else if (row < _rows.Fixed)
-                type = AllowResizing != AllowResizingEnum.None && Math.Abs(pt.X - (ColLeft(col) + ColWidth(col))) <= 3 ? HitTestTypeEnum.ColumnResize : HitTestTypeEnum.ColumnHeader;
+                type = AllowResizing != AllowResizingEnum.None && AllowResizing != AllowResizingEnum.Rows
+                    && Math.Abs(pt.X - (ColLeft(col) + ColWidth(col))) <= 3 ? HitTestTypeEnum.ColumnResize : HitTestTypeEnum.ColumnHeader;
             else if (col < _cols.Fixed) type = HitTestTypeEnum.RowHeader;
             else if (col == _tree.Column && _rows[row].IsNode && TreeButtonRect(row).Contains(pt)) type = HitTestTypeEnum.TreeButton;
             else if (GetCellCheck(row, col) != CheckEnum.None && CheckRect(row, col).Contains(pt)) type = HitTestTypeEnum.Checkbox;
             else type = HitTestTypeEnum.Cell;
-            return new HitTestInfo(row, col, type, pt);
+            return new HitTestInfo(row, col, type);
         }
 
         public int MouseRow { get { return _mouseRow; } }
@@ -717,7 +660,7 @@ namespace C1.Win.C1FlexGrid
             for (int c = Math.Max(0, col1); c <= col2 && c < _cols.Count; c++) AutoSizeCol(c, row1, row2, extraSpace);
         }
 
-        public void AutoSizeCol(int col) { AutoSizeCol(col, 0, _rows.Count - 1, 0); }
+        private void AutoSizeCol(int col) { AutoSizeCol(col, 0, _rows.Count - 1, 0); }
 
         private void AutoSizeCol(int col, int row1, int row2, int extraSpace)
         {
@@ -734,8 +677,6 @@ namespace C1.Win.C1FlexGrid
                 _cols[col].Width = w + extraSpace;
             }
         }
-
-        public void AutoSizeRows() { }
         #endregion
 
         #region Sorting
@@ -756,12 +697,6 @@ namespace C1.Win.C1FlexGrid
         {
             if (col < 0 || col >= _cols.Count) return;
             if ((order & SortFlags.UseColSort) != 0) order = _cols[col].Sort;
-            if (BeforeSort != null)
-            {
-                var e = new SortColEventArgs(col, order);
-                BeforeSort(this, e);
-                if (e.Cancel) return;
-            }
             FinishEditing();
             if ((order & (SortFlags.Ascending | SortFlags.Descending)) != 0)
             {
@@ -823,8 +758,6 @@ namespace C1.Win.C1FlexGrid
         #endregion
 
         #region Editing
-        public TextBox Editor { get { return _editor; } }
-
         public bool StartEditing() { return StartEditing(_row, _col); }
 
         public bool StartEditing(int row, int col)
@@ -836,11 +769,7 @@ namespace C1.Win.C1FlexGrid
                 ToggleCheck(row, col);
                 return false;
             }
-            var e = new RowColEventArgs(row, col);
-            if (BeforeEdit != null) BeforeEdit(this, e);
-            if (e.Cancel) return false;
-            if (StartEdit != null) StartEdit(this, e);
-            if (e.Cancel) return false;
+            if (BeforeEdit != null) BeforeEdit(this, new RowColEventArgs(row, col));
             ShowCell(row, col);
             if (_editor == null)
             {
@@ -853,7 +782,7 @@ namespace C1.Win.C1FlexGrid
             _editCol = col;
             Rectangle rect = GetCellRect(row, col);
             _editor.Bounds = new Rectangle(rect.X + 2, rect.Y + 2, Math.Max(10, rect.Width - 4), Math.Max(10, rect.Height - 4));
-            CellStyle style = _styles.Editor;
+            CellStyle style = _styles["Editor"];
             _editor.BackColor = style.BackColor.IsEmpty ? SystemColors.Window : style.BackColor;
             _editor.ForeColor = style.ForeColor.IsEmpty ? SystemColors.WindowText : style.ForeColor;
             _editor.Text = GetDataDisplay(row, col);
@@ -864,9 +793,9 @@ namespace C1.Win.C1FlexGrid
         }
 
         /// <summary>Ends editing, writing the editor's text into the cell.</summary>
-        public void FinishEditing() { FinishEditing(false); }
+        internal void FinishEditing() { FinishEditing(false); }
 
-        public void FinishEditing(bool cancel)
+        internal void FinishEditing(bool cancel)
         {
             if (_editor == null || !_editor.Visible) return;
             _editor.Visible = false;
@@ -888,8 +817,8 @@ namespace C1.Win.C1FlexGrid
         private void MoveAfterKey(KeyActionEnum action)
         {
             if (action == KeyActionEnum.MoveDown && _row + 1 < _rows.Count) Select(_row + 1, _col);
-            else if ((action == KeyActionEnum.MoveAcross || action == KeyActionEnum.MoveAcrossOut) && _col + 1 < _cols.Count) Select(_row, _col + 1);
-            else if ((action == KeyActionEnum.MoveAcross || action == KeyActionEnum.MoveAcrossOut) && _row + 1 < _rows.Count) Select(_row + 1, _cols.Fixed);
+            else if (action == KeyActionEnum.MoveAcross && _col + 1 < _cols.Count) Select(_row, _col + 1);
+            else if (action == KeyActionEnum.MoveAcross && _row + 1 < _rows.Count) Select(_row + 1, _cols.Fixed);
         }
 
         private void ToggleCheck(int row, int col)
@@ -904,7 +833,6 @@ namespace C1.Win.C1FlexGrid
                 default: next = CheckEnum.TSChecked; break;
             }
             SetCellCheck(row, col, next);
-            if (CellChecked != null) CellChecked(this, new RowColEventArgs(row, col));
             if (AfterEdit != null) AfterEdit(this, new RowColEventArgs(row, col));
         }
         #endregion
@@ -914,7 +842,7 @@ namespace C1.Win.C1FlexGrid
         {
             if (BeforeMouseDown != null)
             {
-                var b = new BeforeMouseDownEventArgs(e.Button, e.Clicks, e.X, e.Y, e.Delta);
+                var b = new BeforeMouseDownEventArgs(e.Button, e.X, e.Y);
                 BeforeMouseDown(this, b);
                 if (b.Cancel) return;
             }
@@ -929,6 +857,9 @@ namespace C1.Win.C1FlexGrid
                     case HitTestTypeEnum.TreeButton:
                         Node node = _rows[hit.Row].Node;
                         node.Collapsed = !node.Collapsed;
+                        return;
+                    case HitTestTypeEnum.ColumnResize:
+                        _resizeCol = hit.Column;
                         return;
                     case HitTestTypeEnum.ColumnHeader:
                         if (AllowSorting != AllowSortingEnum.None && _cols[hit.Column].AllowSorting)
@@ -955,11 +886,11 @@ namespace C1.Win.C1FlexGrid
                 Select(hit.Row, col);
                 if (SelChange != null) SelChange(this, EventArgs.Empty);
             }
-            else if ((ModifierKeys & Keys.Shift) != 0 && _selectionMode != SelectionModeEnum.Row && _selectionMode != SelectionModeEnum.Cell)
+            else if ((ModifierKeys & Keys.Shift) != 0 && _selectionMode != SelectionModeEnum.Row)
                 SetSelection(_row, _col, hit.Row, col);
             else
                 Select(hit.Row, col);
-            if (e.Button == MouseButtons.Left && (AllowDragging == AllowDraggingEnum.Rows || AllowDragging == AllowDraggingEnum.Both)
+            if (e.Button == MouseButtons.Left && AllowDragging == AllowDraggingEnum.Rows
                 && _rows[hit.Row].AllowDragging)
                 _dragRow = hit.Row;
         }
@@ -970,17 +901,15 @@ namespace C1.Win.C1FlexGrid
             HitTestInfo hit = HitTest(e.X, e.Y);
             _mouseRow = hit.Row;
             _mouseCol = hit.Column;
-            if (_dragRow >= 0 && e.Button == MouseButtons.Left && DropMode == DropModeEnum.Manual)
-            {
-                int row = _dragRow;
-                _dragRow = -1;
-                DoDragDrop(_rows[row], DragDropEffects.Move | DragDropEffects.Copy);
-            }
+            if (_resizeCol >= 0 && e.Button == MouseButtons.Left)
+                _cols[_resizeCol].Width = Math.Max(4, e.X - ColLeft(_resizeCol));
+            Cursor = _resizeCol >= 0 || hit.Type == HitTestTypeEnum.ColumnResize ? Cursors.VSplit : Cursors.Default;
         }
 
         protected override void OnMouseUp(MouseEventArgs e)
         {
             base.OnMouseUp(e);
+            _resizeCol = -1;
             if (_dragRow >= 0)
             {
                 HitTestInfo hit = HitTest(e.X, e.Y);
@@ -988,7 +917,6 @@ namespace C1.Win.C1FlexGrid
                 {
                     _rows.MoveRange(_dragRow, 1, hit.Row);
                     Select(hit.Row, _col);
-                    if (AfterDragRow != null) AfterDragRow(this, new RowColEventArgs(hit.Row, _col));
                 }
             }
             _dragRow = -1;
@@ -1119,7 +1047,7 @@ namespace C1.Win.C1FlexGrid
         #region Painting
         private CellStyle StyleFor(int row, int col)
         {
-            var s = new CellStyle("");
+            var s = new CellStyle();
             s.Apply(_styles.Normal);
             if (row >= _rows.Fixed && col >= _cols.Fixed && _styles.Alternate != null && (row - _rows.Fixed) % 2 == 1) s.Apply(_styles.Alternate);
             if (row < _rows.Fixed || col < _cols.Fixed) s.Apply(_styles.Fixed);
@@ -1135,7 +1063,7 @@ namespace C1.Win.C1FlexGrid
             return s;
         }
 
-        private bool IsCellMode { get { return _selectionMode == SelectionModeEnum.Default || _selectionMode == SelectionModeEnum.Cell || _selectionMode == SelectionModeEnum.CellRange; } }
+        private bool IsCellMode { get { return _selectionMode == SelectionModeEnum.Default || _selectionMode == SelectionModeEnum.CellRange; } }
 
         protected override void OnPaint(PaintEventArgs e)
         {
@@ -1150,7 +1078,7 @@ namespace C1.Win.C1FlexGrid
             PaintRange(g, 0, _rows.Fixed, _cols.Fixed, _cols.Count, new Rectangle(fixedW, 0, area.Width - fixedW, fixedH));
             PaintRange(g, _rows.Fixed, _rows.Count, 0, _cols.Fixed, new Rectangle(0, fixedH, fixedW, area.Height - fixedH));
             PaintRange(g, 0, _rows.Fixed, 0, _cols.Fixed, new Rectangle(0, 0, fixedW, fixedH));
-            if (Focused && _row >= _rows.Fixed && _col >= _cols.Fixed && _row < _rows.Count && _col < _cols.Count && FocusRect != FocusRectEnum.None && IsCellMode)
+            if (Focused && _row >= _rows.Fixed && _col >= _cols.Fixed && _row < _rows.Count && _col < _cols.Count && IsCellMode)
             {
                 Rectangle r = GetCellRect(_row, _col);
                 r.Width--; r.Height--;
@@ -1260,11 +1188,8 @@ namespace C1.Win.C1FlexGrid
                 align = double.TryParse(text, out d) ? TextAlignEnum.RightCenter : TextAlignEnum.LeftCenter;
             }
             TextFormatFlags f = TextFormatFlags.VerticalCenter;
-            string name = align.ToString();
-            if (name.EndsWith("Top")) f = TextFormatFlags.Top;
-            else if (name.EndsWith("Bottom")) f = TextFormatFlags.Bottom;
-            if (name.StartsWith("Center")) f |= TextFormatFlags.HorizontalCenter;
-            else if (name.StartsWith("Right")) f |= TextFormatFlags.Right;
+            if (align == TextAlignEnum.CenterCenter) f |= TextFormatFlags.HorizontalCenter;
+            else if (align == TextAlignEnum.RightCenter) f |= TextFormatFlags.Right;
             return f;
         }
 
@@ -1287,57 +1212,78 @@ namespace C1.Win.C1FlexGrid
         #region Printing
         public GridPrinter PrintParameters { get { return _printer ?? (_printer = new GridPrinter()); } }
 
-        /// <summary>Prints the grid's shown rows, with header and footer text, page by page.</summary>
+        /// <summary>Prints the grid's shown rows page by page. Header and footer are split at tabs into a
+        /// left, a centred and a right part; {0} is the page number and {1} the number of pages.</summary>
         public bool PrintGrid(string docName, PrintGridFlags flags, string header, string footer)
         {
             PrintDocument doc = PrintParameters.PrintDocument;
             doc.DocumentName = docName;
-            int next = 0;
-            PrintPageEventHandler handler = (s, e) => next = PrintPage(e, next, flags, header, footer);
-            doc.PrintPage += handler;
-            try
+            int page = 0;
+            List<int> pageStarts = null;
+            PrintPageEventHandler handler = (s, e) =>
             {
-                if ((flags & PrintGridFlags.ShowPreviewDialog) != 0)
-                    using (var dlg = new PrintPreviewDialog { Document = doc }) dlg.ShowDialog(this);
-                else if ((flags & PrintGridFlags.ShowPrintDialog) != 0)
-                {
-                    using (var dlg = new PrintDialog { Document = doc })
-                        if (dlg.ShowDialog(this) != DialogResult.OK) return false;
-                    doc.Print();
-                }
-                else doc.Print();
-            }
+                if (pageStarts == null) pageStarts = Paginate(e, flags, header, footer);
+                PrintPage(e, flags, header, footer, pageStarts, page++);
+            };
+            doc.PrintPage += handler;
+            try { doc.Print(); }
             finally { doc.PrintPage -= handler; }
             return true;
         }
 
-        public bool PrintGrid(string docName, PrintGridFlags flags) { return PrintGrid(docName, flags, null, null); }
-        public bool PrintGrid(string docName) { return PrintGrid(docName, PrintGridFlags.FitToPageWidth, null, null); }
+        private float PrintScale(Rectangle margins, PrintGridFlags flags)
+        {
+            int total = 0;
+            foreach (Column c in _cols) if (c.Visible) total += c.Width;
+            return (flags & PrintGridFlags.FitToPageWidth) != 0 && total > margins.Width ? (float)margins.Width / total : 1f;
+        }
 
-        private int PrintPage(PrintPageEventArgs e, int next, PrintGridFlags flags, string header, string footer)
+        private RectangleF PrintBody(PrintPageEventArgs e, string header, string footer)
+        {
+            Font hf = PrintParameters.HeaderFont ?? Font, ff = PrintParameters.FooterFont ?? Font;
+            RectangleF m = e.MarginBounds;
+            float top = string.IsNullOrEmpty(header) ? 0 : hf.GetHeight(e.Graphics) + 8;
+            float bottom = string.IsNullOrEmpty(footer) ? 0 : ff.GetHeight(e.Graphics) + 8;
+            return new RectangleF(m.Left, m.Top + top, m.Width, m.Height - top - bottom);
+        }
+
+        /// <summary>The first scrolling row of each page.</summary>
+        private List<int> Paginate(PrintPageEventArgs e, PrintGridFlags flags, string header, string footer)
+        {
+            float scale = PrintScale(e.MarginBounds, flags);
+            RectangleF body = PrintBody(e, header, footer);
+            float fixedHeight = 0;
+            for (int r = 0; r < _rows.Fixed && r < _rows.Count; r++) if (_rows[r].Shown) fixedHeight += _rows[r].Height * scale;
+            var starts = new List<int> { _rows.Fixed };
+            float y = fixedHeight;
+            for (int r = _rows.Fixed; r < _rows.Count; r++)
+            {
+                if (!_rows[r].Shown) continue;
+                float h = _rows[r].Height * scale;
+                if (y + h > body.Height && y > fixedHeight) { starts.Add(r); y = fixedHeight; }
+                y += h;
+            }
+            return starts;
+        }
+
+        private void PrintPage(PrintPageEventArgs e, PrintGridFlags flags, string header, string footer, List<int> starts, int page)
         {
             Graphics g = e.Graphics;
-            Rectangle m = e.MarginBounds;
+            float scale = PrintScale(e.MarginBounds, flags);
+            RectangleF body = PrintBody(e, header, footer);
             Font hf = PrintParameters.HeaderFont ?? Font, ff = PrintParameters.FooterFont ?? Font;
-            float y = m.Top;
-            if (!string.IsNullOrEmpty(header)) { g.DrawString(header.Replace("\t", "    "), hf, Brushes.Black, m.Left, y); y += hf.GetHeight(g) + 8; }
-            int total = 0;
-            for (int c = 0; c < _cols.Count; c++) if (_cols[c].Visible) total += _cols[c].Width;
-            float scale = (flags & (PrintGridFlags.FitToPageWidth | PrintGridFlags.FitToPage)) != 0 && total > m.Width ? (float)m.Width / total : 1f;
-            float bottom = m.Bottom - (string.IsNullOrEmpty(footer) ? 0 : ff.GetHeight(g) + 8);
-            int row = next;
-            bool first = true;
-            for (int r = 0; r < _rows.Count; r++)
+            PrintParts(g, header, hf, page, starts.Count, new RectangleF(e.MarginBounds.Left, e.MarginBounds.Top, e.MarginBounds.Width, hf.GetHeight(g)));
+            PrintParts(g, footer, ff, page, starts.Count, new RectangleF(e.MarginBounds.Left, e.MarginBounds.Bottom - ff.GetHeight(g), e.MarginBounds.Width, ff.GetHeight(g)));
+            int end = page + 1 < starts.Count ? starts[page + 1] : _rows.Count;
+            float y = body.Top;
+            for (int r = 0; r < end; r++)
             {
-                if (!_rows[r].Shown || r >= _rows.Fixed && r < row) continue;
-                float h = _rows[r].Height * scale;
-                if (!first && y + h > bottom && r >= _rows.Fixed) { row = r; break; }
-                float x = m.Left;
+                if (!_rows[r].Shown || r >= _rows.Fixed && r < starts[page]) continue;
+                float h = _rows[r].Height * scale, x = body.Left;
                 for (int c = 0; c < _cols.Count; c++)
                 {
                     if (!_cols[c].Visible) continue;
-                    float w = _cols[c].Width * scale;
-                    var cell = new RectangleF(x, y, w, h);
+                    var cell = new RectangleF(x, y, _cols[c].Width * scale, h);
                     if (r < _rows.Fixed) g.FillRectangle(Brushes.LightGray, cell);
                     g.DrawRectangle(Pens.Gray, cell.X, cell.Y, cell.Width, cell.Height);
                     string text = GetDataDisplay(r, c);
@@ -1345,16 +1291,23 @@ namespace C1.Win.C1FlexGrid
                     CheckEnum check = GetCellCheck(r, c);
                     if (check == CheckEnum.Checked || check == CheckEnum.TSChecked) text = "[x] " + text;
                     else if (check != CheckEnum.None) text = "[ ] " + text;
-                    g.DrawString(text, Font, Brushes.Black, RectangleF.Inflate(cell, -2, -1));
-                    x += w;
+                    using (var font = new Font(Font.FontFamily, Math.Max(4f, Font.Size * scale), Font.Style))
+                        g.DrawString(text, font, Brushes.Black, RectangleF.Inflate(cell, -2, -1));
+                    x += cell.Width;
                 }
                 y += h;
-                if (r >= _rows.Fixed) first = false;
-                row = r + 1;
             }
-            if (!string.IsNullOrEmpty(footer)) g.DrawString(footer.Replace("\t", "    "), ff, Brushes.Black, m.Left, m.Bottom - ff.GetHeight(g));
-            e.HasMorePages = row < _rows.Count;
-            return e.HasMorePages ? row : 0;
+            e.HasMorePages = page + 1 < starts.Count;
+        }
+
+        private static void PrintParts(Graphics g, string text, Font font, int page, int pages, RectangleF line)
+        {
+            if (string.IsNullOrEmpty(text)) return;
+            string[] parts = string.Format(text, page + 1, pages).Split('\t');
+            StringAlignment[] align = { StringAlignment.Near, StringAlignment.Center, StringAlignment.Far };
+            for (int i = 0; i < parts.Length && i < 3; i++)
+                using (var format = new StringFormat { Alignment = align[i] })
+                    g.DrawString(parts[i], font, Brushes.Black, line, format);
         }
         #endregion
     }
@@ -1407,7 +1360,6 @@ namespace C1.Win.C1FlexGrid
                         case "TextAlign": style.TextAlign = (TextAlignEnum)Enum.Parse(typeof(TextAlignEnum), p.Value); style.HasTextAlign = true; break;
                         case "WordWrap": style.WordWrap = p.Value == "True"; break;
                         case "DataType": style.DataType = Type.GetType(p.Value); break;
-                        case "Format": style.Format = p.Value; break;
                     }
                 }
                 catch (Exception) { }   // a value this stand-in cannot read keeps the default
@@ -1418,5 +1370,5 @@ namespace C1.Win.C1FlexGrid
 
 namespace C1.Win.C1FlexGrid.Util.BaseControls
 {
-    public enum BorderStyleEnum { None, Fixed3D, FixedSingle, Light3D, XpThemes }
+    public enum BorderStyleEnum { None }
 }

@@ -10,26 +10,24 @@ using System.Windows.Forms;
 namespace C1.Win.C1FlexGrid
 {
     public enum CheckEnum { None, Checked, Unchecked, TSChecked, TSUnchecked, TSGrayed }
-    [Flags] public enum SortFlags { None = 0, Ascending = 1, Descending = 2, UseColSort = 4, IgnoreCase = 8 }
-    public enum TextAlignEnum { LeftTop, LeftCenter, LeftBottom, CenterTop, CenterCenter, CenterBottom, RightTop, RightCenter, RightBottom, GeneralCenter }
-    public enum NodeTypeEnum { Root, Parent, FirstChild, LastChild, FirstSibling, LastSibling, NextSibling, PreviousSibling }
-    [Flags] public enum TreeStyleFlags { None = 0, Lines = 1, Symbols = 2, ButtonBar = 4, Leaf = 8, Complete = Lines | Symbols, Simple = Lines | Symbols | Leaf }
-    public enum HitTestTypeEnum { None, Cell, ColumnHeader, RowHeader, Checkbox, EditButton, ColumnResize, RowResize, TreeButton, EmptyArea }
-    public enum VisualStyle { Custom, System, Office2007Blue, Office2007Black, Office2007Silver }
+    [Flags] public enum SortFlags { None = 0, Ascending = 1, Descending = 2, UseColSort = 4 }
+    /// <summary>GeneralCenter (the default) puts numbers right and text left.</summary>
+    public enum TextAlignEnum { GeneralCenter, LeftCenter, CenterCenter, RightCenter }
+    public enum NodeTypeEnum { Root, FirstChild, LastChild, NextSibling, PreviousSibling }
+    [Flags] public enum TreeStyleFlags { Lines = 1, Symbols = 2, ButtonBar = 4, Leaf = 8, Complete = Lines | Symbols }
+    public enum HitTestTypeEnum { None, Cell, ColumnHeader, RowHeader, Checkbox, ColumnResize, TreeButton, EmptyArea }
+    public enum VisualStyle { System, Office2007Blue, Office2007Silver }
 
     /// <summary>The look of cells: colours, font and alignment.</summary>
     public class CellStyle
     {
-        public CellStyle(string name) { Name = name; }
-        public string Name { get; private set; }
+        internal CellStyle() { }
         public Color BackColor { get; set; }
         public Color ForeColor { get; set; }
         public Font Font { get; set; }
-        public TextAlignEnum TextAlign { get; set; }
-        internal bool HasTextAlign;
-        public bool WordWrap { get; set; }
-        public Type DataType { get; set; }
-        public string Format { get; set; }
+        internal TextAlignEnum TextAlign;
+        internal bool HasTextAlign, WordWrap;
+        internal Type DataType;
 
         internal void Apply(CellStyle other)
         {
@@ -42,7 +40,7 @@ namespace C1.Win.C1FlexGrid
         }
     }
 
-    public class CellStyleCollection : IEnumerable
+    public class CellStyleCollection
     {
         private readonly Dictionary<string, CellStyle> _styles = new Dictionary<string, CellStyle>(StringComparer.OrdinalIgnoreCase);
 
@@ -56,12 +54,10 @@ namespace C1.Win.C1FlexGrid
         public CellStyle Focus { get { return this["Focus"]; } }
         public CellStyle Editor { get { return this["Editor"]; } }
         public CellStyle EmptyArea { get { return this["EmptyArea"]; } }
-        public int Count { get { return _styles.Count; } }
-
-        public CellStyle Add(string name)
+        internal CellStyle Add(string name)
         {
             CellStyle s = this[name];
-            if (s == null) _styles[name] = s = new CellStyle(name);
+            if (s == null) _styles[name] = s = new CellStyle();
             return s;
         }
 
@@ -80,7 +76,6 @@ namespace C1.Win.C1FlexGrid
             Add("EmptyArea").BackColor = SystemColors.AppWorkspace;
         }
 
-        public IEnumerator GetEnumerator() { return _styles.Values.GetEnumerator(); }
     }
 
     /// <summary>What rows and columns share.</summary>
@@ -94,7 +89,6 @@ namespace C1.Win.C1FlexGrid
         public CellStyle Style { get; set; }
         public bool AllowEditing { get; set; } = true;
         public bool AllowDragging { get; set; } = true;
-        public bool AllowResizing { get; set; } = true;
         public abstract int Index { get; }
 
         public bool Visible
@@ -104,8 +98,6 @@ namespace C1.Win.C1FlexGrid
         }
 
         internal int SizeValue { get { return _size; } set { _size = value; Invalidate(); } }
-
-        public CellStyle StyleNew { get { return Style ?? (Style = new CellStyle("")); } }
 
         internal void Invalidate() { if (Grid != null) Grid.OnLayoutChanged(); }
     }
@@ -124,15 +116,14 @@ namespace C1.Win.C1FlexGrid
             get { return Level >= 0; }
             set { if (value != IsNode) { Level = value ? 0 : -1; if (Grid != null) Grid.OnStructureChanged(); } }
         }
-        public Node Node { get { return IsNode ? new Node(this) : null; } }
+        private Node _node;
+        public Node Node { get { return IsNode ? _node ?? (_node = new Node(this)) : null; } }
 
         public int Height
         {
             get { return SizeValue < 0 && Grid != null ? Grid.Rows.DefaultSize : SizeValue; }
             set { SizeValue = value; }
         }
-
-        public int HeightDisplay { get { return Height; } }
 
         public bool Selected
         {
@@ -142,7 +133,6 @@ namespace C1.Win.C1FlexGrid
 
         public CellStyle StyleFixed { get { return Style; } set { Style = value; } }
         public CellStyle StyleDisplay { get { return Style ?? (Grid != null ? Grid.Styles.Normal : null); } }
-        public CellStyle StyleFixedNew { get { return StyleNew; } }
 
         /// <summary>The text of the row's first fixed cell.</summary>
         public string Caption
@@ -191,20 +181,16 @@ namespace C1.Win.C1FlexGrid
         public override int Index { get { return Grid == null ? -1 : Grid.Cols.IndexOf(this); } }
         public string Name { get { return _name; } set { _name = value; } }
         public Type DataType { get; set; }
-        public string Format { get; set; }
-        public TextAlignEnum TextAlign { get; set; } = TextAlignEnum.GeneralCenter;
-        public TextAlignEnum TextAlignFixed { get; set; } = TextAlignEnum.GeneralCenter;
+        public TextAlignEnum TextAlign { get; set; }
+        public TextAlignEnum TextAlignFixed { get; set; }
         public SortFlags Sort { get; set; }
         public bool AllowSorting { get; set; } = true;
-        public string ComboList { get; set; }
 
         public int Width
         {
             get { return SizeValue < 0 && Grid != null ? Grid.Cols.DefaultSize : SizeValue; }
             set { SizeValue = value; }
         }
-
-        public int WidthDisplay { get { return Width; } set { Width = value; } }
 
         /// <summary>The text of the column's first fixed cell.</summary>
         public string Caption
@@ -215,12 +201,6 @@ namespace C1.Win.C1FlexGrid
 
         public int Left { get { return Grid == null ? 0 : Grid.ColLeft(Index); } }
         public int Right { get { return Left + (Visible ? Width : 0); } }
-
-        public object this[int row]
-        {
-            get { return Grid.GetData(row, Index); }
-            set { Grid.SetData(row, Index, value); }
-        }
     }
 
     /// <summary>Rows or columns of a grid; changing Count adds or removes them at the end.</summary>
@@ -254,8 +234,6 @@ namespace C1.Win.C1FlexGrid
             get { return _fixed; }
             set { _fixed = value; if (Count < value) Count = value; Grid.OnLayoutChanged(); }
         }
-
-        public int Frozen { get; set; }
 
         public int DefaultSize
         {
@@ -317,7 +295,7 @@ namespace C1.Win.C1FlexGrid
         public Row this[int index] { get { return (Row)List[index]; } }
         public Row Add() { return (Row)InsertItem(List.Count); }
         public Row Insert(int index) { return (Row)InsertItem(index); }
-        public int IndexOf(Row row) { return List.IndexOf(row); }
+        internal int IndexOf(Row row) { return List.IndexOf(row); }
 
         public Row Remove(Row row)
         {
@@ -356,23 +334,19 @@ namespace C1.Win.C1FlexGrid
         internal override RowCol Make() { return new Column(); }
 
         public Column this[int index] { get { return (Column)List[index]; } }
-        public Column Add() { return (Column)InsertItem(List.Count); }
-        public Column Insert(int index) { return (Column)InsertItem(index); }
-        public int IndexOf(Column col) { return List.IndexOf(col); }
+        internal int IndexOf(Column col) { return List.IndexOf(col); }
 
         public Column this[string name]
         {
             get { int i = IndexOf(name); return i < 0 ? null : (Column)List[i]; }
         }
 
-        public int IndexOf(string name)
+        internal int IndexOf(string name)
         {
             for (int i = 0; i < List.Count; i++)
                 if (string.Equals(((Column)List[i]).Name, name, StringComparison.OrdinalIgnoreCase)) return i;
             return -1;
         }
-
-        public bool Contains(string name) { return IndexOf(name) >= 0; }
     }
 
     /// <summary>A row seen as a tree node; its children are the rows below it of a deeper level.</summary>
@@ -389,21 +363,22 @@ namespace C1.Win.C1FlexGrid
             set { _row.Level = value; Grid.OnStructureChanged(); }
         }
         private C1FlexGrid Grid { get { return _row.Grid; } }
+        /// <summary>The column that shows the tree (the first when none is set).</summary>
+        private int TreeCol { get { return Math.Max(0, Grid.Tree.Column); } }
         private int Index { get { return _row.Index; } }
 
         /// <summary>The node's text: the cell in the tree column.</summary>
         public object Data
         {
-            get { return Grid.GetData(Index, Grid.Tree.Column); }
-            set { Grid.SetData(Index, Grid.Tree.Column, value); }
+            get { return Grid.GetData(Index, TreeCol); }
+            set { Grid.SetData(Index, TreeCol, value); }
         }
 
-        public object Key { get { return _row.UserData; } set { _row.UserData = value; } }
 
         public Image Image
         {
-            get { return Grid.GetCellImage(Index, Grid.Tree.Column); }
-            set { Grid.SetCellImage(Index, Grid.Tree.Column, value); }
+            get { return Grid.GetCellImage(Index, TreeCol); }
+            set { Grid.SetCellImage(Index, TreeCol, value); }
         }
 
         public bool Collapsed
@@ -436,7 +411,15 @@ namespace C1.Win.C1FlexGrid
             }
         }
 
-        public Node Parent { get { return GetNode(NodeTypeEnum.Parent); } }
+        private Node Parent
+        {
+            get
+            {
+                for (int i = Index - 1; i >= 0; i--)
+                    if (Grid.Rows[i].IsNode && Grid.Rows[i].Level < Level) return Grid.Rows[i].Node;
+                return null;
+            }
+        }
 
         public Node GetNode(NodeTypeEnum type)
         {
@@ -447,10 +430,6 @@ namespace C1.Win.C1FlexGrid
                     for (int i = Index; i >= 0; i--)
                         if (rows[i].IsNode && rows[i].Level == 0) return rows[i].Node;
                     return this;
-                case NodeTypeEnum.Parent:
-                    for (int i = Index - 1; i >= 0; i--)
-                        if (rows[i].IsNode && rows[i].Level < Level) return rows[i].Node;
-                    return null;
                 case NodeTypeEnum.FirstChild:
                     return FirstChildNode();
                 case NodeTypeEnum.LastChild:
@@ -473,18 +452,6 @@ namespace C1.Win.C1FlexGrid
                             if (rows[i].Level < Level) return null;
                         }
                     return null;
-                case NodeTypeEnum.FirstSibling:
-                    {
-                        Node n = this, p;
-                        while ((p = n.GetNode(NodeTypeEnum.PreviousSibling)) != null) n = p;
-                        return n;
-                    }
-                case NodeTypeEnum.LastSibling:
-                    {
-                        Node n = this, p;
-                        while ((p = n.GetNode(NodeTypeEnum.NextSibling)) != null) n = p;
-                        return n;
-                    }
             }
             return null;
         }
@@ -504,19 +471,15 @@ namespace C1.Win.C1FlexGrid
             {
                 case NodeTypeEnum.FirstChild: index = Index + 1; level = Level + 1; break;
                 case NodeTypeEnum.LastChild: index = EndIndex; level = Level + 1; break;
-                case NodeTypeEnum.PreviousSibling: case NodeTypeEnum.FirstSibling:
-                    index = type == NodeTypeEnum.FirstSibling ? GetNode(NodeTypeEnum.FirstSibling).Index : Index; level = Level; break;
-                default:
-                    index = type == NodeTypeEnum.LastSibling ? GetNode(NodeTypeEnum.LastSibling).EndIndex : EndIndex; level = Level; break;
+                case NodeTypeEnum.PreviousSibling: index = Index; level = Level; break;
+                default: index = EndIndex; level = Level; break;
             }
             Node node = Grid.Rows.InsertNode(index, level);
             node.Data = data;
-            node.Key = key;
+            node.Row.UserData = key;
             if (image != null) node.Image = image;
             return node;
         }
-
-        public Node AddNode(NodeTypeEnum type, object data) { return AddNode(type, data, null, null); }
 
         /// <summary>Removes the node's row and the rows below it.</summary>
         public void RemoveNode()
@@ -527,10 +490,8 @@ namespace C1.Win.C1FlexGrid
         public void EnsureVisible()
         {
             for (Node p = Parent; p != null; p = p.Parent) if (p.Collapsed) p.Collapsed = false;
-            Grid.ShowCell(Index, Grid.Tree.Column);
+            Grid.ShowCell(Index, TreeCol);
         }
-
-        public void Select() { Grid.Select(Index, Grid.Col < Grid.Cols.Fixed ? Grid.Cols.Fixed : Grid.Col); }
 
         /// <summary>The rows of this node and of everything below it.</summary>
         public CellRange GetCellRange()
@@ -548,7 +509,7 @@ namespace C1.Win.C1FlexGrid
         internal GridTree(C1FlexGrid grid) { _grid = grid; Indent = 16; LineColor = Color.Gray; }
 
         public int Column { get { return _column; } set { _column = value; _grid.Invalidate(); } }
-        public int Indent { get; set; }
+        internal int Indent;
         public TreeStyleFlags Style { get; set; } = TreeStyleFlags.Complete;
         public Color LineColor { get; set; }
 
@@ -564,46 +525,23 @@ namespace C1.Win.C1FlexGrid
     public struct CellRange
     {
         internal C1FlexGrid Grid;
-        public int r1, c1, r2, c2;
+        internal int r1, c1, r2, c2;
 
         public int TopRow { get { return Math.Min(r1, r2); } }
         public int BottomRow { get { return Math.Max(r1, r2); } }
-        public int LeftCol { get { return Math.Min(c1, c2); } }
-        public int RightCol { get { return Math.Max(c1, c2); } }
-
-        public object Data
-        {
-            get { return Grid.GetData(r1, c1); }
-            set { for (int r = TopRow; r <= BottomRow; r++) for (int c = LeftCol; c <= RightCol; c++) Grid.SetData(r, c, value); }
-        }
-
-        public CellStyle Style
-        {
-            get { return Grid.GetCellStyle(r1, c1); }
-            set { for (int r = TopRow; r <= BottomRow; r++) for (int c = LeftCol; c <= RightCol; c++) Grid.SetCellStyle(r, c, value); }
-        }
-
-        public Image Image
-        {
-            get { return Grid.GetCellImage(r1, c1); }
-            set { for (int r = TopRow; r <= BottomRow; r++) for (int c = LeftCol; c <= RightCol; c++) Grid.SetCellImage(r, c, value); }
-        }
     }
 
     public class HitTestInfo
     {
-        internal HitTestInfo(int row, int col, HitTestTypeEnum type, Point pt)
+        internal readonly int Column;
+
+        internal HitTestInfo(int row, int col, HitTestTypeEnum type)
         {
             Row = row;
             Column = col;
             Type = type;
-            Point = pt;
         }
         public int Row { get; private set; }
-        public int Column { get; private set; }
         public HitTestTypeEnum Type { get; private set; }
-        public Point Point { get; private set; }
-        public int X { get { return Point.X; } }
-        public int Y { get { return Point.Y; } }
     }
 }

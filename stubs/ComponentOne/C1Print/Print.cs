@@ -13,22 +13,15 @@ using System.Windows.Forms;
 
 namespace C1.C1PrintDocument
 {
-    /// <summary>A printable document: its pages, each an image.</summary>
+    /// <summary>A printable document; the callers only hand the preview none.</summary>
     public class C1PrintDocument
     {
-        public C1PrintDocument() { Pages = new ArrayList(); }
-        public ArrayList Pages { get; private set; }
     }
 
+    /// <summary>Arguments of a long export's progress, as a caller's handler takes them.</summary>
     public class LongOpInProgressArgs : EventArgs
     {
-        public LongOpInProgressArgs(double complete) { Complete = complete; }
-        /// <summary>Part done, from 0 to 1.</summary>
-        public double Complete { get; private set; }
-        public bool Cancel { get; set; }
     }
-
-    public delegate void LongOpInProgressHandler(object sender, LongOpInProgressArgs e);
 }
 
 namespace C1.C1PrintDocument.Export
@@ -48,8 +41,6 @@ namespace C1.C1PrintDocument.Export
         public bool ShowOptions { get; set; }
         public string OutputFileName { get; set; }
 
-        public event LongOpInProgressHandler LongOpInProgress;
-
         public void Export()
         {
             if (Document == null) throw new InvalidOperationException("No document to export.");
@@ -61,16 +52,11 @@ namespace C1.C1PrintDocument.Export
             Preview();
         }
 
-        protected abstract void Write(ArrayList pages);
+        internal abstract void Write(ArrayList pages);
 
-        protected virtual void Preview() { }
+        internal virtual void Preview() { }
 
-        protected void Progress(int done, int total)
-        {
-            if (LongOpInProgress != null) LongOpInProgress(this, new LongOpInProgressArgs(total == 0 ? 1 : (double)done / total));
-        }
-
-        protected void Open()
+        internal void Open()
         {
             try { Process.Start(OutputFileName); }
             catch (Exception) { }
@@ -108,7 +94,7 @@ namespace C1.C1PrintDocument.Export
         public bool PreviewInAcrobat { get; set; }
         public bool UseCompression { get; set; } = true;
 
-        protected override void Write(ArrayList pages)
+        internal override void Write(ArrayList pages)
         {
             using (var pdf = new PdfSharp.Pdf.PdfDocument())
             {
@@ -129,19 +115,18 @@ namespace C1.C1PrintDocument.Export
                         using (PdfSharp.Drawing.XImage img = PdfSharp.Drawing.XImage.FromStream(png))
                             g.DrawImage(img, 0, 0, size.Width, size.Height);
                     }
-                    Progress(i + 1, pages.Count);
                 }
                 pdf.Save(OutputFileName);
             }
         }
 
-        protected override void Preview() { if (PreviewInAcrobat) Open(); }
+        internal override void Preview() { if (PreviewInAcrobat) Open(); }
     }
 
     /// <summary>An RTF file with one picture a page.</summary>
     public class RtfExporter : ExporterBase
     {
-        protected override void Write(ArrayList pages)
+        internal override void Write(ArrayList pages)
         {
             var rtf = new StringBuilder("{\\rtf1\\ansi\\deff0\n");
             for (int i = 0; i < pages.Count; i++)
@@ -163,7 +148,6 @@ namespace C1.C1PrintDocument.Export
                     }
                     rtf.Append("}\\par\n");
                 }
-                Progress(i + 1, pages.Count);
             }
             rtf.Append('}');
             File.WriteAllText(OutputFileName, rtf.ToString(), Encoding.ASCII);
@@ -175,7 +159,7 @@ namespace C1.C1PrintDocument.Export
     {
         public bool PreviewInBrowser { get; set; }
 
-        protected override void Write(ArrayList pages)
+        internal override void Write(ArrayList pages)
         {
             string dir = Path.ChangeExtension(OutputFileName, null) + "_files";
             Directory.CreateDirectory(dir);
@@ -188,13 +172,12 @@ namespace C1.C1PrintDocument.Export
                 using (Bitmap bmp = Render((Image)pages[i], 96)) bmp.Save(Path.Combine(dir, name), ImageFormat.Png);
                 html.AppendFormat("<p><img src=\"{0}/{1}\" alt=\"{2}\"></p>\n",
                     Uri.EscapeDataString(Path.GetFileName(dir)), name, i + 1);
-                Progress(i + 1, pages.Count);
             }
             html.Append("</body></html>\n");
             File.WriteAllText(OutputFileName, html.ToString(), Encoding.UTF8);
         }
 
-        protected override void Preview() { if (PreviewInBrowser) Open(); }
+        internal override void Preview() { if (PreviewInBrowser) Open(); }
     }
 }
 
@@ -217,7 +200,7 @@ namespace C1.Win.C1PrintPreview
         public PageList Pages { get { return _pages; } }
         public PageSettings PageSettings { get; set; }
 
-        /// <summary>The document whose pages are shown; null shows the pages added directly.</summary>
+        /// <summary>The document shown; setting it drops the pages shown so far.</summary>
         public C1.C1PrintDocument.C1PrintDocument C1PrintDocument
         {
             get { return _document; }
@@ -225,11 +208,8 @@ namespace C1.Win.C1PrintPreview
             {
                 _document = value;
                 _pages.Clear();
-                if (value != null) _pages.AddRange(value.Pages);
             }
         }
-
-        public void AddPage(Image page) { _pages.Add(page); }
 
         /// <summary>The page shown at the top (1-based); setting it scrolls there.</summary>
         public int StartPage
@@ -294,8 +274,7 @@ namespace C1.Win.C1PrintPreview
             private readonly C1PrintPreview _owner;
             internal PageList(C1PrintPreview owner) { _owner = owner; }
 
-            public Image this[int index] { get { return (Image)List[index]; } }
-            public int Add(Image page) { return List.Add(page); }
+            internal Image this[int index] { get { return (Image)List[index]; } }
 
             public void AddRange(ICollection pages)
             {

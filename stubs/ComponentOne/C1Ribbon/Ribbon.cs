@@ -10,7 +10,7 @@ using System.Windows.Forms;
 
 namespace C1.Win.C1Ribbon
 {
-    public enum VisualStyle { Custom, System, Office2007Blue, Office2007Black, Office2007Silver }
+    public enum VisualStyle { Office2007Blue, Office2007Black, Office2007Silver }
 
     /// <summary>A form with a ribbon; its visual style picks the background colour.</summary>
     public class C1RibbonForm : Form
@@ -36,10 +36,9 @@ namespace C1.Win.C1Ribbon
         {
             switch (style)
             {
-                case VisualStyle.Office2007Black: return Color.FromArgb(83, 83, 83);
+                case VisualStyle.Office2007Black: return Color.FromArgb(222, 222, 222);
                 case VisualStyle.Office2007Silver: return Color.FromArgb(208, 212, 221);
-                case VisualStyle.Office2007Blue: return Color.FromArgb(191, 219, 255);
-                default: return SystemColors.Control;
+                default: return Color.FromArgb(191, 219, 255);
             }
         }
     }
@@ -108,7 +107,7 @@ namespace C1.Win.C1Ribbon
                 : _text.Length == 0 ? ToolStripItemDisplayStyle.Image : ToolStripItemDisplayStyle.ImageAndText;
         }
 
-        protected void Refresh()
+        internal void Refresh()
         {
             foreach (ToolStripItem view in Views) UpdateView(view);
         }
@@ -225,9 +224,15 @@ namespace C1.Win.C1Ribbon
 
         public ComboItems Items { get { return _items; } }
 
+        /// <summary>The item picked, or the one whose text is the box's Text.</summary>
         public int SelectedIndex
         {
-            get { return _selectedIndex; }
+            get
+            {
+                if (_selectedIndex >= 0 && _selectedIndex < _items.Count && _items[_selectedIndex].Text == Text) return _selectedIndex;
+                for (int i = 0; i < _items.Count; i++) if (_items[i].Text == Text) return i;
+                return -1;
+            }
             set
             {
                 if (_selectedIndex == value) return;
@@ -428,8 +433,6 @@ namespace C1.Win.C1Ribbon
             get { return _qat; }
             set { _qat = value; Hook(value == null ? null : new[] { value.ItemLinks }); }
         }
-
-        public VisualStyle VisualStyle { get; set; }
 
         private void Hook(RibbonItemCollection[] lists)
         {
