@@ -53,7 +53,7 @@ namespace Zennelia.Printing
 			_prefix = 0;
 			_pages = new ArrayList(5);
 
-			_measure = _renderCtrl.CreateGraphics();
+			_measure = Graphics.FromImage(NewImage(1, 1));
 			_measure.PageUnit = GraphicsUnit.Millimeter;
 			_prepare = true;
 
@@ -226,20 +226,17 @@ namespace Zennelia.Printing
 
 		#region graphic creation
 
-		public System.Drawing.Imaging.Metafile CreateMarkedImage(System.Drawing.Imaging.Metafile template, float startPos)
+		public Image CreateMarkedImage(Image template, float startPos)
 		{
-			System.Drawing.Imaging.Metafile image = null;
-
-			Graphics measureGraphics = PrinterSettings.CreateMeasurementGraphics();
-			IntPtr hdc = measureGraphics.GetHdc();
+			Image image = null;
 
 			try
 			{
-				image = new System.Drawing.Imaging.Metafile(hdc, _page, System.Drawing.Imaging.MetafileFrameUnit.Millimeter, 
-					System.Drawing.Imaging.EmfType.EmfOnly);
+				image = NewPageImage();
 
 				Graphics graphics = Graphics.FromImage(image);
 				graphics.PageUnit = GraphicsUnit.Millimeter;
+				graphics.ScaleTransform(PageResolution / 25.4F, PageResolution / 25.4F);
 
 				graphics.DrawImage(template, 0, 0);
 				
@@ -250,15 +247,11 @@ namespace Zennelia.Printing
 				graphics.FillPolygon(gelb, _arrow); // Filling up the inside of the arrow head
 				graphics.DrawPolygon(p, _arrow); // Draw a line with the range of the arrow head
 				graphics.Dispose();
+				((Bitmap)image).SetResolution(PageResolution, PageResolution);
 			}
 			catch (Exception e)
 			{
 				MessageBox.Show(e.Message);
-			}
-			finally
-			{
-				measureGraphics.ReleaseHdc(hdc);
-				measureGraphics.Dispose();
 			}
 
 			return image;
@@ -272,16 +265,16 @@ namespace Zennelia.Printing
 		{
 			_image = null;
 			
-			if ( _refDC != IntPtr.Zero)
+			if ( _refPrinter != null)
 				EndPrinting();
 
 			_pages = new ArrayList(5);
 			if ( _prepare ) 
 				Prepare();
 
-			_refPrinter = DefaultPageSettings.PrinterSettings.CreateMeasurementGraphics();
+			// the page images need no printer DC (Mono has no PrinterSettings.CreateMeasurementGraphics)
+			_refPrinter = _renderCtrl.CreateGraphics();
 			_refPrinter.PageUnit = GraphicsUnit.Millimeter;
-			_refDC = _refPrinter.GetHdc();
 
 			CreatePage();
 		}
@@ -289,9 +282,7 @@ namespace Zennelia.Printing
 		public void EndPrinting()
 		{
 			ReleasePage();
-			_refPrinter.ReleaseHdc(_refDC);
 			_refPrinter.Dispose();
-			_refDC = System.IntPtr.Zero;
 			_refPrinter = null;
 		}
 
@@ -307,6 +298,7 @@ namespace Zennelia.Printing
 					RenderDirectRectangle(0, 0, _printArea.Width, _printArea.Height, _pageBorder);
 
 				// Add image to page list 
+				((Bitmap)_image).SetResolution(PageResolution, PageResolution);
 				_pages.Add(_image);
 
 				_printer.Dispose();
@@ -341,9 +333,7 @@ namespace Zennelia.Printing
 			try 
 			{
 				// Create new image
-				_image = new System.Drawing.Imaging.Metafile(_refDC, _page, 
-					System.Drawing.Imaging.MetafileFrameUnit.Millimeter, 
-					System.Drawing.Imaging.EmfType.EmfOnly);
+				_image = NewPageImage();
 			}
 			catch (Exception ex)
 			{
@@ -354,6 +344,7 @@ namespace Zennelia.Printing
 			_printer = Graphics.FromImage(_image);
 
 			_printer.PageUnit = GraphicsUnit.Millimeter;
+			_printer.ScaleTransform(PageResolution / 25.4F, PageResolution / 25.4F);
 
 			// Clear all clippings - Reset the Clip property to an infinite region.
 			_printer.ResetClip();
@@ -367,6 +358,51 @@ namespace Zennelia.Printing
 			_renderFlag = false;
 			_prefix = 0;
 		}
+		/// <summary>
+		/// A white page image of the page's size. Pages are bitmaps, because the metafiles of
+		/// libgdiplus keep nothing that is drawn on them. While it is drawn on, an image has 25.4 dpi,
+		/// so that a millimetre of the page unit is one pixel, and the graphics scale it to
+		/// PageResolution; it gets PageResolution when it is finished.
+		/// </summary>
+		private Image NewPageImage()
+		{
+			return NewImage((int)Math.Ceiling(_page.Width / 25.4F * PageResolution),
+				(int)Math.Ceiling(_page.Height / 25.4F * PageResolution));
+		}
+
+		private static Image NewImage(int width, int height)
+		{
+			Bitmap image = new Bitmap(width, height);
+			image.SetResolution(25.4F, 25.4F);
+			using (Graphics graphics = Graphics.FromImage(image))
+				graphics.Clear(Color.White);
+			return image;
+		}
+
+		/// <summary>
+		/// The font to draw and measure text with on the pages. libgdiplus (Mono) sizes text in
+		/// pixels of a 96 dpi display whatever the page unit, so there the font is made smaller by
+		/// the ratio of that pixel to the page's millimetre.
+		/// </summary>
+		public static Font PageFont(Font font)
+		{
+			if (Type.GetType("Mono.Runtime") == null)
+				return font;
+			lock (_pageFonts)
+			{
+				Font pageFont;
+				if (!_pageFonts.TryGetValue(font, out pageFont))
+				{
+					pageFont = new Font(font.FontFamily, font.Size * 25.4F / 96F, font.Style, font.Unit);
+					_pageFonts[font] = pageFont;
+				}
+				return pageFont;
+			}
+		}
+		private static readonly System.Collections.Generic.Dictionary<Font, Font> _pageFonts = new System.Collections.Generic.Dictionary<Font, Font>();
+
+		/// <summary>Resolution (dpi) of the page images.</summary>
+		public const float PageResolution = 150F;
 		#endregion
 
 		#region methods mainly for rendering
@@ -412,7 +448,7 @@ namespace Zennelia.Printing
 				CreatePage();
 			
 			RenderFlag = true;
-			_printer.DrawString(text, style._font, style._textBrush, 
+			_printer.DrawString(text, PageFont(style._font), style._textBrush, 
 				_blockArea.X + style._padding.Left, 
 				_blockArea.Y + _usedHeight + style._padding.Top);
 
@@ -428,7 +464,7 @@ namespace Zennelia.Printing
 			if ( style.Border.Frame )
 				_printer.DrawRectangle(style._border._pen, rect.X, rect.Y, rect.Width, rect.Height);
 			
-			_printer.DrawString(text, style._font, style._textBrush, rect, style._stringFormat);
+			_printer.DrawString(text, PageFont(style._font), style._textBrush, rect, style._stringFormat);
 		}
 
 		public void RenderDirectImage(Image image, float x, float y, float width, float height)
@@ -499,7 +535,7 @@ namespace Zennelia.Printing
 
 			format.SetMeasurableCharacterRanges(ranges);
 
-			regions = _measure.MeasureCharacterRanges(text, font, layoutRect, format);
+			regions = _measure.MeasureCharacterRanges(text, PageFont(font), layoutRect, format);
 			RectangleF rect = regions[0].GetBounds(_printer);
 
 			return rect.Width;
@@ -508,8 +544,8 @@ namespace Zennelia.Printing
 		/// <returns>Uses mm as unit</returns>
 		public float FixedPitchWidth(Font font)
 		{
-			SizeF size3 = _measure.MeasureString("000", font);
-			SizeF size2 = _measure.MeasureString("00", font);
+			SizeF size3 = _measure.MeasureString("000", PageFont(font));
+			SizeF size2 = _measure.MeasureString("00", PageFont(font));
 
 			float width1 = size3.Width - size2.Width;
 			float width = width1 * 1.007F;
@@ -530,13 +566,9 @@ namespace Zennelia.Printing
 		{
 			if ( _pageIndex == 0 )
 			{
-				IntPtr hdc = e.Graphics.GetHdc();
-				_offsX = GetDeviceCaps(hdc, PHYSICALOFFSETX);
-				_offsY = GetDeviceCaps(hdc, PHYSICALOFFSETY);
-				e.Graphics.ReleaseHdc(hdc);
-								
-				_offsX = (_offsX / e.Graphics.DpiX) * (float)25.4;
-				_offsY = (_offsY / e.Graphics.DpiY) * (float)25.4;
+				// the printer's physical offsets (hundredths of an inch)
+				_offsX = e.PageSettings.HardMarginX * HInchToMM;
+				_offsY = e.PageSettings.HardMarginY * HInchToMM;
 			}
 
 			Image image = (Image)_pages[_pageIndex];
@@ -561,10 +593,13 @@ namespace Zennelia.Printing
 		#region private functions
 		private void Prepare()
 		{
-			_page.X = (float)(DefaultPageSettings.Bounds.X * HInchToMM);
-			_page.Y = (float)(DefaultPageSettings.Bounds.Y * HInchToMM);
-			_page.Width = (float)(DefaultPageSettings.Bounds.Width * HInchToMM);
-			_page.Height = (float)(DefaultPageSettings.Bounds.Height * HInchToMM);
+			// the whole page, as .NET's PageSettings.Bounds gives it (Mono's is less the margins)
+			PaperSize paper = DefaultPageSettings.PaperSize;
+			Rectangle bounds = DefaultPageSettings.Landscape ? new Rectangle(0, 0, paper.Height, paper.Width) : new Rectangle(0, 0, paper.Width, paper.Height);
+			_page.X = (float)(bounds.X * HInchToMM);
+			_page.Y = (float)(bounds.Y * HInchToMM);
+			_page.Width = (float)(bounds.Width * HInchToMM);
+			_page.Height = (float)(bounds.Height * HInchToMM);
 
 			_printArea.X = (float)(_page.X + (DefaultPageSettings.Margins.Left * HInchToMM));
 
@@ -615,8 +650,6 @@ namespace Zennelia.Printing
 		internal Graphics		_printer;			// used for drawString
 		protected Graphics		_refPrinter;		// reference object
 		protected Graphics		_measure;
-
-		private IntPtr _refDC;
 
 		internal RectangleF		_page;
 		internal Border _pageBorder;

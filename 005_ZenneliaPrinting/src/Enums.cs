@@ -12,5 +12,6 @@ namespace Zennelia.Printing
         Top = 0,
         Center = 1,
         Bottom = 2,
+        Central = Center,
     }
 }

@@ -47,7 +47,9 @@ namespace Zennelia.Printing
 			Image image = (Image)_pages[_pageIndex];
 
 			e.Graphics.PageUnit = GraphicsUnit.Millimeter;
-			e.Graphics.DrawImage(image, 0f, 0f);
+			// at the image's own size (libgdiplus does not take it from the resolution)
+			e.Graphics.DrawImage(image, 0f, 0f, image.Width / image.HorizontalResolution * 25.4F,
+				image.Height / image.VerticalResolution * 25.4F);
 
 			_pageIndex ++;
 			e.HasMorePages = _pageIndex < _pages.Count;
