@@ -524,7 +524,7 @@ namespace GalnoRio
 
             if (_layoutState != null)
             {
-                _layoutState(this, new LayoutEventArgs(section, action));
+                _layoutState(this, new Zennelia.Components.LayoutEventArgs(section, action));
             }
         }
         #endregion

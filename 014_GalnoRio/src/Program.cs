@@ -1,4 +1,5 @@
 using System;
+using System.IO;
 using System.Windows.Forms;
 using System.Threading;
 
@@ -12,6 +13,7 @@ namespace GalnoRio
     static class Program
     {
         private static Mutex _mutex;
+        private static FileStream _instanceLock;
 
         public static bool Restart = false;
 
@@ -22,7 +24,7 @@ namespace GalnoRio
         static void Main()
         {
             _mutex = new Mutex(true, "GalnoRio");
-            if (_mutex.WaitOne(0, false))
+            if (_mutex.WaitOne(0, false) && LockInstance())
             {
                 Application.EnableVisualStyles();
                 Application.SetCompatibleTextRenderingDefault(false);
@@ -63,9 +65,25 @@ namespace GalnoRio
             }
             else
             {
-                MessageBox.Show(Properties.Resources.MSG_ProgramIsRunning);
+                System.Windows.Forms.MessageBox.Show(Properties.Resources.MSG_ProgramIsRunning);
             }
         }
 
+        /// <summary>
+        /// Unter Mono gilt ein benannter Mutex nur im eigenen Prozess: die gesperrte Datei hält die Einzelinstanz rechnerweit.
+        /// </summary>
+        private static bool LockInstance()
+        {
+            try
+            {
+                _instanceLock = new FileStream(Path.Combine(Path.GetTempPath(), "GalnoRio.lock"), FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite);
+                _instanceLock.Lock(0, 1);
+                return true;
+            }
+            catch (IOException)
+            {
+                return false;
+            }
+        }
     }
 }

@@ -56,7 +56,7 @@ namespace Zennelia.UI.Components
             {
                 // Im deutschen Verzeichnis suchen
                 string etoDirDeu = Path.Combine(Environment.ExePath, "Deu");
-                pdfDirectory = etoDirDeu + @"\PDF";
+                pdfDirectory = Path.Combine(etoDirDeu, "PDF");
                 pdfFilePath = Path.Combine(pdfDirectory, sPdfFileName);
                 if (File.Exists(pdfFilePath))
                 {

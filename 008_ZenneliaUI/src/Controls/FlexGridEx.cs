@@ -638,7 +638,7 @@ namespace Zennelia.UI.Controls
 
             if (SortColumn >= 0)
             {
-              string eSortFlags = section.ChildString("Flags", SortFlags.Descending.ToString());
+              string eSortFlags = section.ChildString("Flags", C1.Win.C1FlexGrid.SortFlags.Descending.ToString());
               SortFlags SortFlags = (SortFlags)Enum.Parse(typeof(SortFlags), eSortFlags);
 
               _sortCol = SortColumn;
