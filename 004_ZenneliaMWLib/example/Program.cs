@@ -9,7 +9,8 @@ namespace Zennelia.MWLib.Example
 	/// <summary>
 	/// Does the host program's part: makes the material database, builds a wall system, checks it,
 	/// writes and reads the position file, works out the earth pressure, designs the wall and, with
-	/// "dialog DIN_1053_1|DIN_1053_100|ÖNORM_B_1996|NA_BS_EN_1996", shows the material dialog.
+	/// "dialog DIN_1053_1|DIN_1053_100|ÖNORM_B_1996|NA_BS_EN_1996 [Norm|Approval|Userdefined]", shows
+	/// the material dialog.
 	/// </summary>
 	internal static class Program
 	{
@@ -23,13 +24,18 @@ namespace Zennelia.MWLib.Example
 			CMWSystem sys = CreateSystem();
 			sys.DatabaseName = db;
 
-			if (args.Length == 2 && args[0] == "dialog")
+			if (args.Length >= 2 && args[0] == "dialog")
 			{
 				eMWNA na;
 				bool en = Enum.TryParse(args[1], out na);
 				sys.Norm = en ? eMWNorm.EN_1996 : (eMWNorm)Enum.Parse(typeof(eMWNorm), args[1]);
 				sys.NA = en ? na : eMWNA.Undefined;
-				sys.Walls[0].Material.MWTyp = eMWMTyp.Norm;
+				CMWMaterial m = sys.Walls[0].Material;
+				m.MWTyp = args.Length > 2 ? (eMWMTyp)Enum.Parse(typeof(eMWMTyp), args[2]) : eMWMTyp.Norm;
+				m.STyp = eMWSTyp.Mauerziegel; m.Typ = eMWTyp.Hochloch; m.StFk = eMWStFk.StFk12;
+				m.MG = eMWMG.MGIIa; m.Rk = eMWRk.Rk120; m.Producer = 1; m.Product = 2;
+				m.Group = 2; m.Category = eMWCategory.Category_I; m.MortarType = eMWMortarType.Prescibed;
+				m.fb = 1.2; m.fm = 0.5;
 				bool changed = sys.SelectWallMaterial(0);
 				Console.WriteLine("Material: {0} (geändert: {1})", sys.Walls[0].Material.Name, changed);
 				return 0;

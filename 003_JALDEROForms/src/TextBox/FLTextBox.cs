@@ -21,6 +21,7 @@ namespace JALDERO.Forms.TextBox
         private string m_Message = "";
         private bool m_Changed;
         private bool m_Setting;
+        private bool m_Invalid;
 
         public FLTextBox()
         {
@@ -36,8 +37,8 @@ namespace JALDERO.Forms.TextBox
                 l.AutoEllipsis = true;
             }
             m_Text.TextChanged += delegate { if (!m_Setting) m_Changed = true; };
-            m_Text.Enter += delegate { OnTextBoxMessage(m_Message); };
-            m_Text.Validating += delegate(object sender, CancelEventArgs e) { e.Cancel = !ValidateText(); };
+            m_Text.Enter += delegate { if (!m_Invalid) OnTextBoxMessage(m_Message); };
+            m_Text.Validating += delegate(object sender, CancelEventArgs e) { e.Cancel = m_Invalid = !ValidateText(); };
         }
 
         /// <summary>Takes over the typed text; false (after a message) where it is not valid.</summary>
@@ -51,6 +52,13 @@ namespace JALDERO.Forms.TextBox
             if (TextBoxMessage != null) TextBoxMessage(this, new TextBoxMessageEventArgs(Message));
         }
 
+        /// <summary>Sends an input error once the focus has settled (Mono enters the row again after a cancel).</summary>
+        protected void OnInputError(string Message)
+        {
+            if (IsHandleCreated) BeginInvoke((MethodInvoker)delegate { OnTextBoxMessage(Message); });
+            else OnTextBoxMessage(Message);
+        }
+
         /// <summary>Shows a text set by the program; it does not count as a change.</summary>
         protected void SetText(string Text)
         {
@@ -58,6 +66,7 @@ namespace JALDERO.Forms.TextBox
             m_Text.Text = Text;
             m_Setting = false;
             m_Changed = false;
+            m_Invalid = false;
         }
 
         [Browsable(true), DesignerSerializationVisibility(DesignerSerializationVisibility.Visible)]

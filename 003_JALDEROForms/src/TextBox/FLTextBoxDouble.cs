@@ -60,7 +60,7 @@ namespace JALDERO.Forms.TextBox
                 FLMathExpressionCalculator calc = new FLMathExpressionCalculator();
                 if (!MathExpressionCalculation || !calc.Evaluate(Text))
                 {
-                    OnTextBoxMessage("Ungültige Zahl: " + Text);
+                    OnInputError("Ungültige Zahl: " + Text);
                     return false;
                 }
                 input = calc.Value;
@@ -68,7 +68,7 @@ namespace JALDERO.Forms.TextBox
             double value = m_DimFac != 0 ? input / m_DimFac : input;
             if (MinValue < MaxValue && (value < MinValue || value > MaxValue))
             {
-                OnTextBoxMessage(string.Format(CultureInfo.CurrentCulture, "Der Wert muss zwischen {0} und {1} liegen.",
+                OnInputError(string.Format(CultureInfo.CurrentCulture, "Der Wert muss zwischen {0} und {1} liegen.",
                     MinValue * m_DimFac, MaxValue * m_DimFac));
                 return false;
             }

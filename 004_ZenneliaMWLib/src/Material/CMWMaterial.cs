@@ -391,6 +391,8 @@ namespace Zennelia.MWLib.Material
 	[ComDefaultInterface(typeof(IMWMaterial))]
 	public class CMWMaterial : IMWMaterial
 	{
+		private double m_Gamma, m_Sigma0, m_BetaR, m_BetaNst, m_fk, m_fvk0, m_Ek, m_Gk;
+
 		public CMWMaterial()
 		{
 			Clear();
@@ -408,7 +410,7 @@ namespace Zennelia.MWLib.Material
 		public int Group { get; set; }
 		public string Name { get; set; }
 		public string TypName { get; set; }
-		public double Gamma { get; set; }
+		public double Gamma { get { return MWTyp == eMWMTyp.Norm ? NormGamma() : m_Gamma; } set { m_Gamma = value; } }
 		public string Text { get; set; }
 		public int Producer { get; set; }
 		public string ProducerName { get; set; }
@@ -422,22 +424,22 @@ namespace Zennelia.MWLib.Material
 		public eMWRk Rk { get; set; }
 		public bool Plan { get; set; }
 		public eMWMortarType MortarType { get; set; }
-		public double Sigma0 { get; set; }
-		public double BetaR { get; set; }
+		public double Sigma0 { get { return MWTyp == eMWMTyp.Norm ? NormSigma0() : m_Sigma0; } set { m_Sigma0 = value; } }
+		public double BetaR { get { return MWTyp == eMWMTyp.Norm ? NormBetaR() : m_BetaR; } set { m_BetaR = value; } }
 		public double Sigma0HS { get; set; }
 		public double BetaRHS { get; set; }
 		public double BetaRZ { get; set; }
-		public double BetaNst { get; set; }
+		public double BetaNst { get { return MWTyp == eMWMTyp.Norm ? NormBetaNst() : m_BetaNst; } set { m_BetaNst = value; } }
 		public double MaxSigmaZ { get; set; }
 		public double MaxTauS { get; set; }
 		public double FacZulSigmaZ { get; set; }
 		public double FacZulTau { get; set; }
-		public double fk { get; set; }
+		public double fk { get { return MWTyp == eMWMTyp.Norm ? NormFk() : m_fk; } set { m_fk = value; } }
 		public double fb { get; set; }
 		public double fm { get; set; }
 		public double fbk { get; set; }
 		public double fbz { get; set; }
-		public double fvk0 { get; set; }
+		public double fvk0 { get { return MWTyp == eMWMTyp.Norm ? NormFvk0() : m_fvk0; } set { m_fvk0 = value; } }
 		public double fxk1 { get; set; }
 		public double fxk2 { get; set; }
 		public double maxfvk { get; set; }
@@ -449,8 +451,8 @@ namespace Zennelia.MWLib.Material
 		public double Alpha { get; set; }
 		public double Es { get; set; }
 		public double El { get; set; }
-		public double Ek { get; set; }
-		public double Gk { get; set; }
+		public double Ek { get { return MWTyp == eMWMTyp.Norm ? NormEk() : m_Ek; } set { m_Ek = value; } }
+		public double Gk { get { return MWTyp == eMWMTyp.Norm ? NormGk() : m_Gk; } set { m_Gk = value; } }
 		public double ef { get; set; }
 		public double phi { get; set; }
 		public double aT { get; set; }
@@ -592,6 +594,76 @@ namespace Zennelia.MWLib.Material
 		{
 			return Copy(new CMWMaterial());
 		}
+
+		#region Rezeptmauerwerk
+		// Grundwerte der zulässigen Druckspannung Sigma0 [MN/m²] nach DIN 1053-1, Tabelle 4a, je
+		// Steinfestigkeitsklasse für die Mörtelgruppen I, II, IIa, III, IIIa (0 = nicht zulässig).
+		private static readonly int[] s_StFk = { 2, 4, 6, 8, 10, 12, 16, 20, 28, 36, 48, 60 };
+		private static readonly double[,] s_Sigma0 = {
+			{ 0.3, 0.5, 0.5, 0.0, 0.0 }, { 0.4, 0.7, 0.8, 0.9, 0.0 }, { 0.5, 0.9, 1.0, 1.2, 0.0 },
+			{ 0.6, 1.0, 1.2, 1.4, 0.0 }, { 0.7, 1.1, 1.4, 1.6, 0.0 }, { 0.8, 1.2, 1.6, 1.8, 1.9 },
+			{ 0.9, 1.4, 1.8, 2.1, 2.4 }, { 1.0, 1.6, 1.9, 2.4, 3.0 }, { 0.0, 1.8, 2.3, 3.0, 3.5 },
+			{ 0.0, 0.0, 0.0, 3.5, 4.0 }, { 0.0, 0.0, 0.0, 4.0, 4.5 }, { 0.0, 0.0, 0.0, 4.5, 5.0 } };
+
+		/// <summary>
+		/// Sigma0 [kN/cm²] aus Steinfestigkeitsklasse und Mörtelgruppe; Dünnbettmörtel wie MG III,
+		/// Leichtmörtel LM 21 wie MG I, LM 36 wie MG II.
+		/// </summary>
+		private double NormSigma0()
+		{
+			int row = Array.IndexOf(s_StFk, (int)StFk);
+			int col;
+			switch (MG)
+			{
+				case eMWMG.MGI: case eMWMG.MGLM21: col = 0; break;
+				case eMWMG.MGII: case eMWMG.MGLM36: col = 1; break;
+				case eMWMG.MGIIa: col = 2; break;
+				case eMWMG.MGIII: case eMWMG.MGDM: col = 3; break;
+				case eMWMG.MGIIIa: col = 4; break;
+				default: return 0.0;
+			}
+			return row < 0 ? 0.0 : 0.1 * s_Sigma0[row, col];
+		}
+
+		// Rechenwert der Druckfestigkeit BetaR = 2,67 Sigma0 (DIN 1053-1, 9.9.1)
+		private double NormBetaR() { return 2.67 * NormSigma0(); }
+
+		private double NormBetaNst() { return 0.1 * (int)StFk; }
+
+		/// <summary>
+		/// fk [kN/cm²]: nach EN 1996-1-1, 3.6.1.2 aus fb und fm (K = 0,55 / 0,45 / 0,35 je Gruppe,
+		/// Dünnbettmörtel fk = K fb^0,85), sonst aus BetaR.
+		/// </summary>
+		private double NormFk()
+		{
+			if (Norm != eMWNorm.EN_1996) return NormBetaR();
+			double K = Group <= 1 ? 0.55 : Group == 2 ? 0.45 : 0.35;
+			double fbN = 10.0 * fb, fmN = 10.0 * fm;
+			return 0.1 * (MG == eMWMG.MGDM ? K * Math.Pow(fbN, 0.85) : K * Math.Pow(fbN, 0.7) * Math.Pow(fmN, 0.3));
+		}
+
+		// Anfangsscherfestigkeit fvk0 [kN/cm²] nach EN 1996-1-1, Tabelle 3.4 (vereinfacht)
+		private double NormFvk0()
+		{
+			if (MG == eMWMG.MGDM) return 0.03;
+			if (MG == eMWMG.MGLM21 || MG == eMWMG.MGLM36) return 0.015;
+			return fm >= 1.0 ? 0.03 : 0.02;
+		}
+
+		// Elastizitätsmodul: DIN 1053-1 E = 3000 Sigma0, sonst Ek = 1000 fk; Schubmodul Gk = 0,4 Ek
+		private double NormEk() { return Norm == eMWNorm.DIN_1053_1 ? 3000.0 * NormSigma0() : 1000.0 * NormFk(); }
+
+		private double NormGk() { return 0.4 * NormEk(); }
+
+		/// <summary>
+		/// Wichte [kN/cm³] aus der Rohdichteklasse nach DIN 1055-1: 10 rho + 2 bis 1,4, darüber 10 rho.
+		/// </summary>
+		private double NormGamma()
+		{
+			double rho = 0.01 * (int)Rk;
+			return 1e-6 * (rho <= 1.4 ? 10.0 * rho + 2.0 : 10.0 * rho);
+		}
+		#endregion
 
 		/// <summary>
 		/// Schreibt die Zeile MW_MAT in der Spaltenfolge des Kopfes von CMWMaterialCollection.AsciiWrite.
