@@ -146,6 +146,19 @@ namespace C1.Win.C1FlexGrid
             if (_rows.Count > _rows.Fixed && _cols.Count > _cols.Fixed) Select(_rows.Fixed, _cols.Fixed);
         }
 
+        /// <summary>The control's colours are those of the Normal style.</summary>
+        public override Color BackColor
+        {
+            get { return base.BackColor; }
+            set { base.BackColor = value; _styles.Normal.BackColor = value; Invalidate(); }
+        }
+
+        public override Color ForeColor
+        {
+            get { return base.ForeColor; }
+            set { base.ForeColor = value; _styles.Normal.ForeColor = value; Invalidate(); }
+        }
+
         #region Contents
         public RowCollection Rows { get { return _rows; } }
         public ColumnCollection Cols { get { return _cols; } }
