@@ -656,7 +656,7 @@ namespace C1.Win.C1FlexGrid
                     && Math.Abs(pt.X - (ColLeft(col) + ColWidth(col))) <= 3 ? HitTestTypeEnum.ColumnResize : HitTestTypeEnum.ColumnHeader;
             else if (col < _cols.Fixed) type = HitTestTypeEnum.RowHeader;
             else if (col == _tree.Column && _rows[row].IsNode && TreeButtonRect(row).Contains(pt)) type = HitTestTypeEnum.TreeButton;
-            else if (GetCellCheck(row, col) != CheckEnum.None && CheckRect(row, col).Contains(pt)) type = HitTestTypeEnum.Checkbox;
+            else if (ShownCheck(row, col) != CheckEnum.None && CheckRect(row, col).Contains(pt)) type = HitTestTypeEnum.Checkbox;
             else type = HitTestTypeEnum.Cell;
             return new HitTestInfo(row, col, type);
         }
@@ -777,7 +777,7 @@ namespace C1.Win.C1FlexGrid
         {
             if (!AllowEditing || row < _rows.Fixed || col < _cols.Fixed || row >= _rows.Count || col >= _cols.Count) return false;
             if (!_rows[row].AllowEditing || !_cols[col].AllowEditing) return false;
-            if (GetCellCheck(row, col) != CheckEnum.None)
+            if (ShownCheck(row, col) != CheckEnum.None)
             {
                 ToggleCheck(row, col);
                 return false;
@@ -834,9 +834,25 @@ namespace C1.Win.C1FlexGrid
             else if (action == KeyActionEnum.MoveAcross && _row + 1 < _rows.Count) Select(_row + 1, _cols.Fixed);
         }
 
+        /// <summary>The check box a cell shows: its own, or one for a true/false value.</summary>
+        private CheckEnum ShownCheck(int row, int col)
+        {
+            Cell cell = CellAt(row, col, false);
+            if (cell == null) return CheckEnum.None;
+            if (cell.Check != CheckEnum.None || !(cell.Data is bool)) return cell.Check;
+            return (bool)cell.Data ? CheckEnum.Checked : CheckEnum.Unchecked;
+        }
+
         private void ToggleCheck(int row, int col)
         {
-            CheckEnum c = GetCellCheck(row, col);
+            Cell cell = CellAt(row, col, true);
+            if (cell.Check == CheckEnum.None && cell.Data is bool)
+            {
+                SetData(row, col, !(bool)cell.Data);
+                if (AfterEdit != null) AfterEdit(this, new RowColEventArgs(row, col));
+                return;
+            }
+            CheckEnum c = cell.Check;
             CheckEnum next;
             switch (c)
             {
@@ -993,7 +1009,7 @@ namespace C1.Win.C1FlexGrid
                 case Keys.End: row = NextShownRow(_rows.Count, -1); break;
                 case Keys.F2: StartEditing(); return;
                 case Keys.Space:
-                    if (row >= _rows.Fixed && col >= 0 && GetCellCheck(row, col) != CheckEnum.None && AllowEditing) ToggleCheck(row, col);
+                    if (row >= _rows.Fixed && col >= 0 && ShownCheck(row, col) != CheckEnum.None && AllowEditing) ToggleCheck(row, col);
                     return;
                 case Keys.Enter: MoveAfterKey(KeyActionEnter); return;
                 case Keys.C:
@@ -1160,12 +1176,13 @@ namespace C1.Win.C1FlexGrid
                 inner.X += indent;
                 inner.Width -= indent;
             }
-            Cell cell = CellAt(row, col, false);
-            if (cell != null && cell.Check != CheckEnum.None)
+            CheckEnum check = row < _rows.Count && col < _cols.Count ? ShownCheck(row, col) : CheckEnum.None;
+            if (check != CheckEnum.None)
             {
+                if (GetData(row, col) is bool) text = null;
                 Rectangle box = CheckRect(row, col);
-                ButtonState state = cell.Check == CheckEnum.Checked || cell.Check == CheckEnum.TSChecked ? ButtonState.Checked : ButtonState.Normal;
-                if (cell.Check == CheckEnum.TSGrayed) state = ButtonState.Checked | ButtonState.Inactive;
+                ButtonState state = check == CheckEnum.Checked || check == CheckEnum.TSChecked ? ButtonState.Checked : ButtonState.Normal;
+                if (check == CheckEnum.TSGrayed) state = ButtonState.Checked | ButtonState.Inactive;
                 ControlPaint.DrawCheckBox(g, box, state | ButtonState.Flat);
                 inner.X = box.Right + 3;
                 inner.Width = Math.Max(0, bounds.Right - inner.X);
@@ -1301,7 +1318,8 @@ namespace C1.Win.C1FlexGrid
                     g.DrawRectangle(Pens.Gray, cell.X, cell.Y, cell.Width, cell.Height);
                     string text = GetDataDisplay(r, c);
                     if (c == _tree.Column && _rows[r].IsNode) text = new string(' ', _rows[r].Level * 2) + text;
-                    CheckEnum check = GetCellCheck(r, c);
+                    CheckEnum check = ShownCheck(r, c);
+                    if (GetData(r, c) is bool) text = "";
                     if (check == CheckEnum.Checked || check == CheckEnum.TSChecked) text = "[x] " + text;
                     else if (check != CheckEnum.None) text = "[ ] " + text;
                     using (var font = new Font(Font.FontFamily, Math.Max(4f, Font.Size * scale), Font.Style))

@@ -132,7 +132,8 @@ namespace C1.Win.C1FlexGrid
         }
 
         public CellStyle StyleFixed { get { return Style; } set { Style = value; } }
-        public CellStyle StyleDisplay { get { return Style ?? (Grid != null ? Grid.Styles.Normal : null); } }
+        /// <summary>The row's own style, made when first asked for, so that a change shows in this row only.</summary>
+        public CellStyle StyleDisplay { get { return Style ?? (Style = new CellStyle()); } }
 
         /// <summary>The text of the row's first fixed cell.</summary>
         public string Caption

@@ -342,9 +342,26 @@ namespace C1.Win.C1Ribbon
     /// <summary>A list of ribbon items; the place that shows them is told of each change.</summary>
     public class RibbonItemCollection : Collection<RibbonItem>
     {
+        private Control _owner;
+
         internal event EventHandler Changed;
 
-        protected override void InsertItem(int index, RibbonItem item) { base.InsertItem(index, item); OnChanged(); }
+        /// <summary>The control that shows the items; each item knows it from when it is added.</summary>
+        internal Control Owner
+        {
+            set
+            {
+                _owner = value;
+                foreach (RibbonItem item in this) if (item.OwnerControl == null) item.OwnerControl = value;
+            }
+        }
+
+        protected override void InsertItem(int index, RibbonItem item)
+        {
+            if (item.OwnerControl == null) item.OwnerControl = _owner;
+            base.InsertItem(index, item);
+            OnChanged();
+        }
         protected override void RemoveItem(int index) { base.RemoveItem(index); OnChanged(); }
         protected override void SetItem(int index, RibbonItem item) { base.SetItem(index, item); OnChanged(); }
         protected override void ClearItems() { base.ClearItems(); OnChanged(); }
@@ -437,7 +454,11 @@ namespace C1.Win.C1Ribbon
         private void Hook(RibbonItemCollection[] lists)
         {
             if (lists != null)
-                foreach (RibbonItemCollection list in lists) list.Changed += delegate { Rebuild(); };
+                foreach (RibbonItemCollection list in lists)
+                {
+                    list.Owner = this;
+                    list.Changed += delegate { Rebuild(); };
+                }
             Rebuild();
         }
 
@@ -490,6 +511,8 @@ namespace C1.Win.C1Ribbon
             LayoutStyle = ToolStripLayoutStyle.HorizontalStackWithOverflow;
             LeftPaneItems = new RibbonItemCollection();
             RightPaneItems = new RibbonItemCollection();
+            LeftPaneItems.Owner = this;
+            RightPaneItems.Owner = this;
             LeftPaneItems.Changed += delegate { Rebuild(); };
             RightPaneItems.Changed += delegate { Rebuild(); };
         }
