@@ -395,6 +395,22 @@ namespace C1.Win.C1Ribbon
 
         public RibbonItemCollection LeftPaneItems { get; private set; }
         public RibbonItemCollection BottomPaneItems { get; private set; }
+
+        /// <summary>A button that drops down the left pane, then the bottom pane.</summary>
+        internal override ToolStripItem MakeView(bool inMenu)
+        {
+            var menu = new ToolStripDropDownButton { ShowDropDownArrow = false };
+            menu.DropDownItems.Add(new ToolStripSeparator());
+            menu.DropDownOpening += delegate
+            {
+                LeftPaneItems.Fill(menu.DropDownItems, true, OwnerControl);
+                if (BottomPaneItems.Count == 0) return;
+                menu.DropDownItems.Add(new ToolStripSeparator());
+                foreach (RibbonItem item in BottomPaneItems)
+                    menu.DropDownItems.Add(RibbonItemCollection.Tagged(item, item.CreateView(true, OwnerControl)));
+            };
+            return menu;
+        }
     }
 
     [ToolboxItem(false)]
@@ -468,23 +484,7 @@ namespace C1.Win.C1Ribbon
             foreach (ToolStripItem view in Items)
                 if (view.Tag is RibbonItem) ((RibbonItem)view.Tag).Views.Remove(view);
             Items.Clear();
-            if (_appMenu != null)
-            {
-                var menu = new ToolStripDropDownButton(_appMenu.Text, _appMenu.LargeImage ?? _appMenu.SmallImage);
-                menu.ShowDropDownArrow = false;
-                menu.DropDownItems.Add(new ToolStripSeparator());
-                menu.DropDownOpening += delegate
-                {
-                    _appMenu.LeftPaneItems.Fill(menu.DropDownItems, true, this);
-                    if (_appMenu.BottomPaneItems.Count > 0)
-                    {
-                        menu.DropDownItems.Add(new ToolStripSeparator());
-                        foreach (RibbonItem item in _appMenu.BottomPaneItems)
-                            menu.DropDownItems.Add(RibbonItemCollection.Tagged(item, item.CreateView(true, this)));
-                    }
-                };
-                Items.Add(menu);
-            }
+            if (_appMenu != null) Items.Add(RibbonItemCollection.Tagged(_appMenu, _appMenu.CreateView(false, this)));
             if (_qat != null && _qat.Visible)
                 foreach (RibbonItem item in _qat.ItemLinks)
                     Items.Add(RibbonItemCollection.Tagged(item, item.CreateView(false, this)));
