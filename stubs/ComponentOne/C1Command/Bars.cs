@@ -201,6 +201,13 @@ namespace C1.Win.C1Command
             set { base.Padding = value; }
         }
 
+        /// <summary>An index past the last page is ignored.</summary>
+        public new int SelectedIndex
+        {
+            get { return base.SelectedIndex; }
+            set { if (value < TabCount) base.SelectedIndex = value; }
+        }
+
         public new C1DockingTabPage SelectedTab
         {
             get { return (C1DockingTabPage)base.SelectedTab; }
