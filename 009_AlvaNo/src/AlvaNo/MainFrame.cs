@@ -12,7 +12,9 @@ using System.Threading;
 using Zennelia.API;
 using Zennelia.Common;
 using Zennelia.DB;
+using EventArgs = System.EventArgs;
 using Zennelia.Controls;
+using Zennelia.Components;
 
 using C1.Win.C1Command;
 using Crownwood.DotNetMagic.Common;
@@ -372,7 +374,7 @@ namespace AlvaNo
             this._statusProgram = new System.Windows.Forms.StatusBarPanel();
             this._statusPage = new System.Windows.Forms.StatusBarPanel();
             this._statusPageCount = new System.Windows.Forms.StatusBarPanel();
-            this._layoutManager = new Zennelia.Controls.LayoutManager(this.components);
+            this._layoutManager = new Zennelia.Components.LayoutManager(this.components);
             this._tabWorkSheet = new Crownwood.DotNetMagic.Controls.TabControl();
             this._tabPageProjects = new Crownwood.DotNetMagic.Controls.TabPage();
             this._viewPageProjects = new AlvaNo.Projects.ViewPage();

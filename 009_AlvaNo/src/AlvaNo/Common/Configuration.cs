@@ -9,7 +9,6 @@ using AlvaNo.Common;
 using AlvaNo.Common.Dialog;
 using AlvaNo.Common.Processor;
 
-using Zennelia.Diagnostics;
 using Zennelia.API;
 using Zennelia.Common;
 

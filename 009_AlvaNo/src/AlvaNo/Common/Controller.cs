@@ -6,7 +6,7 @@ using Grid = C1.Win.C1FlexGrid;
 
 namespace AlvaNo.Common {
    /// <summary>Implements a Controller layer between the GridView / Panel and the DataView</summary>
-   public class Controller : GarvoMex.Common.IConnect {
+   public class Controller : IConnect {
       internal bool _active, _modified;         // Control state
       internal Type typeDragProgram = typeof(ListView.SelectedListViewItemCollection);
       internal ViewPage _viewPage;              // Reference to ViewPage containing view

@@ -7,7 +7,6 @@ using System.IO;
 using Crownwood.DotNetMagic.Controls;
 
 using Zennelia.Common;
-using Zennelia.Tools;
 using Zennelia.DB;
 
 using TabControl = Crownwood.DotNetMagic.Controls.TabControl;
@@ -106,7 +105,7 @@ namespace AlvaNo.Common
 									controller.CmdProject.AddSelected();
 							}
 						}
-						else if (iDialog.StartType == AlvaNo.Common.Dialog.FirstStart.EnumStartType.Select)
+						else if (iDialog.StartType == AlvaNo.Common.Dialog.FirstStart.EnumStartType.Convert)
 						{
 							ProjectConvert();
 						} 

@@ -5,10 +5,9 @@ using System.ComponentModel;
 using System.Windows.Forms;
 using C1.Win.C1FlexGrid;
 using C1.Win.C1Command;
-using FL.Controls;
-using FL.Tools;
 using Zennelia.Common;
 using Zennelia.Controls;
+using Zennelia.Components;
 
 namespace AlvaNo.Common
 {
@@ -465,7 +464,7 @@ namespace AlvaNo.Common
 		public void OnLayoutState(XmlSection section, EnumStateAction action)
 		{
 			if (LayoutState != null) 
-				LayoutState(this, new Zennelia.Controls.LayoutEventArgs(section, action));
+				LayoutState(this, new Zennelia.Components.LayoutEventArgs(section, action));
 		}
 		#endregion
 

@@ -5,6 +5,7 @@ using System.Windows.Forms;
 
 using Zennelia.Common;
 using Zennelia.Controls;
+using Zennelia.Components;
 
 using C1.Win.C1Command;
 using C1.Win.C1FlexGrid;
@@ -25,7 +26,7 @@ namespace AlvaNo.Controls
 
 	public class FlexGridEx : 
 		C1.Win.C1FlexGrid.C1FlexGrid,
-		Zennelia.Controls.IPersistent
+		Zennelia.Components.IPersistent
 	{
 		public delegate void ContextHead(object sender, System.EventArgs e);
 		public delegate void ContextRows(object sender, System.EventArgs e);
@@ -372,7 +373,7 @@ namespace AlvaNo.Controls
 			}
 		}
 
-		public event Zennelia.Controls.LayoutStateDelegate LayoutState;
+		public event Zennelia.Components.LayoutStateDelegate LayoutState;
 
 		public void OnLayoutState(Zennelia.Common.XmlSection section, EnumStateAction action)
 		{
@@ -384,7 +385,7 @@ namespace AlvaNo.Controls
 					_savedSize = false;
 				}
 			}
-			else if ( action == Zennelia.Controls.EnumStateAction.SaveState )
+			else if ( action == Zennelia.Components.EnumStateAction.SaveState )
 			{
 				section.RemoveAll();
 				if ( this.Cols.Count > 0 )
@@ -396,7 +397,7 @@ namespace AlvaNo.Controls
 
 			if (LayoutState != null)
 			{
-				LayoutState(this, new LayoutEventArgs(section, action));
+				LayoutState(this, new Zennelia.Components.LayoutEventArgs(section, action));
 			}
 		}
 

@@ -6,13 +6,12 @@ using System.Windows.Forms;
 
 using C1.C1PrintDocument;
 using C1.C1PrintDocument.Export;
-using C1.Util;
 using C1.Win.C1FlexGrid;
 using C1.Win.C1FlexGrid.Util;
 using C1.Win.C1PrintPreview;
 
 using Zennelia.Common;
-using Zennelia.Tools;
+using PageDocument = Zennelia.Printing.PageDocument;
 
 using AlvaNo.Common;
 using AlvaNo.Common.Dialog;

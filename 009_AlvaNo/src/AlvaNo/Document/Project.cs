@@ -6,8 +6,6 @@ using AlvaNo.Document;
 using AlvaNo.Document.Task;
 using AlvaNo.Document.Page;
 using AlvaNo.Document.Sections;
-using AlvaNo.Document.Sections.Content.Zennelia;
-using AlvaNo.Document.Sections.Custom;
 using AlvaNo.Document.Sections.Render;
 using Zennelia.Common;
 using Zennelia.DB;

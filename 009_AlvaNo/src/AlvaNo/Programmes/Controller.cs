@@ -4,10 +4,8 @@ using System.ComponentModel;
 using System.IO;
 using System.Windows.Forms;
 using Zennelia.Common;
-using AlvaNo.Document.Layout;
 using Zennelia.Printing;
 using AlvaNo.Common;
-using FL.Controls;
 
 namespace AlvaNo.Programmes
 {
@@ -36,8 +34,8 @@ namespace AlvaNo.Programmes
 		{
             _treeGroup.Nodes.Clear();
 
-            _listProgram.SmallImageList = MainFrame.ProgramList.ImageListSmall;
-            _listProgram.LargeImageList = MainFrame.ProgramList.ImageListLarge;
+            _listProgram.SmallImageList = Zennelia.Common.ProgramList.ImageListSmall;
+            _listProgram.LargeImageList = Zennelia.Common.ProgramList.ImageListLarge;
 
             _zenneliaGroups = new GroupList( _treeGroup.Nodes  );
             _zenneliaGroups.CreateZennelia();

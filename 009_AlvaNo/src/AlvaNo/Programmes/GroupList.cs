@@ -112,13 +112,13 @@ namespace AlvaNo.Programmes
 		{
 			CreateRoot("Muster+Partner");
 			SortedList progList = new SortedList(100);
-			ArrayList groups = MainFrame.ProgramList.Groups;
+			ICollection groups = MainFrame.ProgramList.Groups.Values;
 			foreach (Zennelia.Common.PrgGroup prgGroup in groups)
 			{
 				if (!prgGroup.IsService)
 				{
-					SortedList pList = prgGroup.ProgramList;
-					CreateGroup(prgGroup.Name,prgGroup.Ident,pList);
+					SortedList pList = new SortedList(prgGroup.ProgramList);
+					CreateGroup(prgGroup.Name,prgGroup.IconID,pList);
 					foreach (Zennelia.Common.FLProgram fProg in pList.Values)
 					{
 						if (!progList.ContainsKey(fProg.Key))
@@ -155,7 +155,7 @@ namespace AlvaNo.Programmes
 		/// </summary>
 		private void CreateZenneliaProgramList()
 		{
-			foreach (Zennelia.Common.FLProgram fltProg in MainFrame.ProgramList.Programms)
+			foreach (Zennelia.Common.FLProgram fltProg in MainFrame.ProgramList.Programms.Values)
 			{
 				// hier müssen wir aufpassen, dass die gruppierten Programme
 				// auch da sind!!!

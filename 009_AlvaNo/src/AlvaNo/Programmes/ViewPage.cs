@@ -9,6 +9,7 @@ using System.Windows.Forms;
 using System.Collections.Generic;
 using Zennelia.Common;
 using Zennelia.Controls;
+using Zennelia.Components;
 using Zennelia.Dialog;
 using AlvaNo.Common;
 using AlvaNo.Controls;
@@ -206,7 +207,7 @@ namespace AlvaNo.Programmes
 			this._lnkBarShowAll = new C1.Win.C1Command.C1CommandLink();
 			this._lnkBarShowInfo = new C1.Win.C1Command.C1CommandLink();
 			this._splitterV = new System.Windows.Forms.Splitter();
-			this._layoutManager = new Zennelia.Controls.LayoutManager(this.components);
+			this._layoutManager = new Zennelia.Components.LayoutManager(this.components);
 			this._panelLeft.SuspendLayout();
 			((System.ComponentModel.ISupportInitialize)(this._commandHolder)).BeginInit();
 			this._panelRight.SuspendLayout();

@@ -3,6 +3,7 @@ using System.Drawing;
 using System.Collections;
 using Crownwood.DotNetMagic.Common;
 using Crownwood.DotNetMagic.Docking;
+using VisualStyle = Crownwood.DotNetMagic.Common.VisualStyle;
 
 using C1.Win.C1Command;
 using Zennelia.Controls;
@@ -18,7 +19,7 @@ namespace AlvaNo.Projects
 
 		private Content _contentPreview;
 
-		private MetafileBox _metafileBox;
+		private AlvaNo.Controls.MetafileBox _metafileBox;
 		private AlvaNo.Projects.Controls.PanelProjects _panelProjects;
 
 		private C1ContextMenu _submenFile;
@@ -136,7 +137,7 @@ namespace AlvaNo.Projects
 		private C1CommandLink _lnkConInsertDoc;
 		private C1CommandLink _lnkBarInsertDoc;
 
-		private Zennelia.Controls.LayoutManager _layoutManager;
+		private Zennelia.Components.LayoutManager _layoutManager;
 		private System.Windows.Forms.ToolTip _toolTip;
 		private C1ContextMenu _contextDrop;
 		private C1CommandLink _lnkConContextCopy;
@@ -297,7 +298,7 @@ namespace AlvaNo.Projects
 			this._cmdProjectAsMail = new C1.Win.C1Command.C1Command();
 			this._lnkConProProperty = new C1.Win.C1Command.C1CommandLink();
 			this._cmdProjectProperty = new C1.Win.C1Command.C1Command();
-			this._metafileBox = new Zennelia.Controls.MetafileBox();
+			this._metafileBox = new AlvaNo.Controls.MetafileBox();
 			this._submenFile = new C1.Win.C1Command.C1ContextMenu();
 			this._lnkMenNew = new C1.Win.C1Command.C1CommandLink();
 			this._lnkMenOpen = new C1.Win.C1Command.C1CommandLink();
@@ -394,7 +395,7 @@ namespace AlvaNo.Projects
 			this._lnkBarSubMenFilter = new C1.Win.C1Command.C1CommandLink();
 			this._saveFileDialog = new System.Windows.Forms.SaveFileDialog();
 			this._panelPositions = new AlvaNo.Projects.Controls.PanelPositions();
-			this._layoutManager = new Zennelia.Controls.LayoutManager(this.components);
+			this._layoutManager = new Zennelia.Components.LayoutManager(this.components);
 			this._toolTip = new System.Windows.Forms.ToolTip(this.components);
 			((System.ComponentModel.ISupportInitialize)(this._commandHolder)).BeginInit();
 			((System.ComponentModel.ISupportInitialize)(this._commandDock)).BeginInit();
@@ -1622,7 +1623,7 @@ namespace AlvaNo.Projects
 			this.Load += new System.EventHandler(this.ViewPage_Load);
 			this.PageShow += new System.EventHandler(this.ViewPage_PageShow);
 			this.PageHide += new System.EventHandler(this.ViewPage_PageHide);
-			this.LayoutState += new Zennelia.Controls.LayoutStateDelegate(this.ViewPage_LayoutState);
+			this.LayoutState += new Zennelia.Components.LayoutStateDelegate(this.ViewPage_LayoutState);
 			this.PageInit += new System.EventHandler(this.ViewPage_PageInit);
 			((System.ComponentModel.ISupportInitialize)(this._commandHolder)).EndInit();
 			((System.ComponentModel.ISupportInitialize)(this._commandDock)).EndInit();
@@ -2219,9 +2220,9 @@ namespace AlvaNo.Projects
 		/// Speichern bzw. wiederherstellen der Formular-Attribute.
 		/// </summary>
 		/// ==============================================================
-		private void ViewPage_LayoutState(object sender, Zennelia.Controls.LayoutEventArgs e)
+		private void ViewPage_LayoutState(object sender, Zennelia.Components.LayoutEventArgs e)
 		{
-			if (e.Action == Zennelia.Controls.EnumStateAction.Restore)
+			if (e.Action == Zennelia.Components.EnumStateAction.Restore)
 			{
 				string state = e.XmlSection.ChildString("DockState", "");
 				if (state.Length > 5)

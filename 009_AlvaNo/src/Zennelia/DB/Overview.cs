@@ -2,16 +2,10 @@ using System;
 using System.Windows.Forms;
 using System.Runtime.InteropServices;
 
-using Zennelia.PathMove;
-using Zennelia.ProjectMove;
 using Zennelia.Common;
-using Zennelia.Resulttable;
 using Zennelia.DB;
-using Zennelia.WinApi;
 using Zennelia.Controls;
-using Zennelia.TexteditZennelia;
 using Zennelia.Printing;
-using Zennelia.Protokoll;
 
 namespace Zennelia.DB
 {

@@ -587,7 +587,7 @@ namespace Zennelia.DB
             Zennelia.API.DB.Structs.EXCHANGE exchange = this.Exchange();
 			exchange.ProgramName = program.Name;
 			exchange.PositionName = positionName;
-			exchange.TmpPath = AlvaNo.Environment.TmpPath;
+			exchange.TmpPath = Zennelia.Environment.TmpPath;
 			exchange.TmpFile = filePath;
 
 			int recordState = Zennelia.API.DB.Interface.Position.Import(ref exchange);
@@ -597,7 +597,7 @@ namespace Zennelia.DB
 				Position dbPosition = this.AddPosition(exchange.PositionName, (ushort) program.Key);
 				if (dbPosition!=null)
 				{
-					Notify.EventProject(this, AlvaNo.Common.Action.ProjectChanged);
+					Notify.EventProject(this, Action.ProjectChanged);
 					result = true;
 				}
 			}
@@ -744,8 +744,8 @@ namespace Zennelia.DB
 			bool result = this.Delete(position);
 			if (result)
 			{
-				if (notify) AlvaNo.Common.Notify.EventPosition(position,
-					AlvaNo.Common.Action.PositionDelete);
+				if (notify) Notify.EventPosition(position,
+					Action.PositionDelete);
 			}			
 			return result;
 		}
@@ -774,7 +774,7 @@ namespace Zennelia.DB
 		public void Refresh(bool notify)
 		{
 			Read(true);
-			if (notify) Notify.EventProject(this, AlvaNo.Common.Action.ProjectChanged);
+			if (notify) Notify.EventProject(this, Action.ProjectChanged);
 		}
 
         /// <summary>
@@ -786,7 +786,7 @@ namespace Zennelia.DB
         {
             if (OnDBProjectChanged!=null)
             {
-                OnDBProjectChanged(this, new EventArgs(AlvaNo.Common.Action.ProjectChanged, (Project) null));
+                OnDBProjectChanged(this, new EventArgs(Action.ProjectChanged, (Project) null));
             }
         }
 
@@ -797,8 +797,8 @@ namespace Zennelia.DB
 		{
 			Zennelia.API.DB.Structs.EXCHANGE exchange = Exchange();
 			_errorCode = Zennelia.API.DB.Interface.Project.GetProperty(ref exchange, ref _proInfo);
-			if (notify) AlvaNo.Common.Notify.EventProject(this, 
-				AlvaNo.Common.Action.ProjectChanged);
+			if (notify) Notify.EventProject(this, 
+				Action.ProjectChanged);
 		}
 
 		/// <summary>
@@ -806,8 +806,8 @@ namespace Zennelia.DB
 		/// </summary>
 		public void Changed()
 		{
-			AlvaNo.Common.Notify.EventProject(this, 
-				AlvaNo.Common.Action.ProjectChanged);
+			Notify.EventProject(this, 
+				Action.ProjectChanged);
 		}
 		
 		/// <summary>

@@ -5,7 +5,6 @@ using AlvaNo;
 using Zennelia.API.DB;
 using Zennelia.API.DB.Structs;
 using Zennelia.Common;
-using Zennelia.Tools;
 
 namespace Zennelia.DB
 {
@@ -22,7 +21,7 @@ namespace Zennelia.DB
         {
             _programList = programList;
 
-            _projecteCFG = Zennelia.API.Environment.BasePath + PROJECTLISTNAME;
+            _projecteCFG = Zennelia.Environment.BasePath + PROJECTLISTNAME;
         }
 
         public void ReadList(bool cleanUp)

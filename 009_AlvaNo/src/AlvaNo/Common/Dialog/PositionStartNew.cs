@@ -37,8 +37,8 @@ public class PositionStartNew : System.Windows.Forms.Form
         _treeGroups.ExpandAll();
         _treeGroups.SelectedNode = _treeGroups.Nodes[0].Nodes[0];
 
-        _listProgramms.SmallImageList = MainFrame.ProgramList.ImageListSmall;
-        _listProgramms.LargeImageList = MainFrame.ProgramList.ImageListLarge;
+        _listProgramms.SmallImageList = ProgramList.ImageListSmall;
+        _listProgramms.LargeImageList = ProgramList.ImageListLarge;
         _listProgramms.ListViewItemSorter = new AlvaNo.Controls.ListViewComparer();
     }
     #endregion Constructor
@@ -51,9 +51,9 @@ public class PositionStartNew : System.Windows.Forms.Form
     {
         ProgramList pl = MainFrame.ProgramList;
         SortedList allProg = new SortedList(100);
-        _treeGroups.ImageList = pl.ImageListGroups;
+        _treeGroups.ImageList = ProgramList.ImageListGroups;
 
-        ArrayList groups = pl.Groups;
+        ICollection groups = pl.Groups.Values;
         foreach(PrgGroup grp in groups)
         {
             if(!grp.IsService && grp.ProgramList.Count > 0)
@@ -181,7 +181,7 @@ public class PositionStartNew : System.Windows.Forms.Form
     private System.Windows.Forms.Button _buttonStart;
     private System.Windows.Forms.Splitter splitter1;
     private System.Windows.Forms.TreeView _treeGroups;
-    private Zennelia.Controls.LayoutManager _layoutManager;
+    private Zennelia.Components.LayoutManager _layoutManager;
     private Zennelia.Controls.SortListView _listProgramms;
 
     private void InitializeComponent()
@@ -203,7 +203,7 @@ public class PositionStartNew : System.Windows.Forms.Form
         this._buttonStart = new System.Windows.Forms.Button();
         this._docBar = new C1.Win.C1Command.C1CommandDock();
         this._labelDirectory = new System.Windows.Forms.Label();
-        this._layoutManager = new Zennelia.Controls.LayoutManager(this.components);
+        this._layoutManager = new Zennelia.Components.LayoutManager(this.components);
         this._panelLayer.SuspendLayout();
         ((System.ComponentModel.ISupportInitialize)(this._docBar)).BeginInit();
         this._docBar.SuspendLayout();

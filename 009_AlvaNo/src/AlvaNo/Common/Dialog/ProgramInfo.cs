@@ -356,7 +356,7 @@ namespace AlvaNo.Common.Dialog
 			_listProperty.Items[4].SubItems.Add(check);
 			_listProperty.Items[5].SubItems.Add("FLM");
 
-            AlvaNo.VersionInfo file_version = new AlvaNo.VersionInfo();
+            AlvaNo.Common.VersionInfo file_version = new AlvaNo.Common.VersionInfo();
             file_version.File = Zennelia.Environment.ExePath + "fldb900.dll";
 			_listProperty.Items[6].SubItems.Add(file_version.FileVersion);
 		}

@@ -3,8 +3,6 @@ using System.Windows.Forms;
 
 using Zennelia.Common;
 using C1.Win.C1Command;
-using AlvaNo.Common.Component;
-using AlvaNo.Common.eFileManager;
 
 namespace AlvaNo.Common.Processor
 {

@@ -4,10 +4,8 @@ using System.ComponentModel;
 using System.Windows.Forms;
 
 using Grid = C1.Win.C1FlexGrid;
-using Print = FL.PrintDocument;
 using Zennelia.API;
 using Zennelia.Controls;
-using GarvoMex.Common;
 using Cmd = C1.Win.C1Command;
 
 namespace AlvaNo.Document.Dialog {

@@ -12,7 +12,7 @@ namespace AlvaNo.Document.Dialog
 
     public class FolderProperty : Form
     {
-        private Position _dbPosition;
+        private Zennelia.DB.Position _dbPosition;
         private CheckBox _checkVisible;
         private RoundGroupBox _grpBoxText;
         private Label _labelName;

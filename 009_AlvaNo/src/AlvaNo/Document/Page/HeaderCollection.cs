@@ -8,9 +8,7 @@ namespace AlvaNo.Document.Page
     using System.Xml;
 
     using Zennelia.Common;
-    using Zennelia.Data;
     using Zennelia.Printing;
-    using Zennelia.Tools;
 
     using AlvaNo.Document.Page.HeaderEntity;
 

@@ -9,7 +9,6 @@ using System.Text;
 using System.Collections;
 
 using Zennelia.Common;
-using Zennelia.Tools;
 using Zennelia.Printing;
 
 namespace AlvaNo.Document.Page

@@ -6,7 +6,6 @@ using C1.Win.C1FlexGrid;
 using C1.Win.C1Command;
 using Zennelia.DB;
 using Zennelia.Common;
-using Zennelia.Data;
 using Zennelia.Controls;
 using Zennelia.Printing;
 using AlvaNo.Common.Dialog;
@@ -148,7 +147,7 @@ namespace AlvaNo.Document.Processor
 		}
 		public virtual void		Create( EnumCreate type, bool append )
 		{
-			Section section = null;
+			Sections.Section section = null;
 			switch ( type )
 			{
 				case EnumCreate.RtfFile:
@@ -234,12 +233,12 @@ namespace AlvaNo.Document.Processor
 		{
 		}
 	// --- local ---------------------------------------------------------------------------
-		protected Section	CreateRTFFile( string sourcePath, string caption, bool append )
+		protected Sections.Section	CreateRTFFile( string sourcePath, string caption, bool append )
 		{
-			Section result = null;                 
+			Sections.Section result = null;                 
 			AlvaNo.Document.Sections.Manager manager = _controller.Project.SectionManager;
 			int row = manager.TreeControl.Row;
-			Folder section = new Folder( _controller.Project, caption );
+			Sections.Folder section = new Sections.Folder( _controller.Project, caption );
 			bool insert = true;
 			if ( append )
 			{

@@ -5,7 +5,6 @@ using AlvaNo.Common.Dialog;
 using AlvaNo.Document.Dialog;
 using AlvaNo.Document.Page;
 using AlvaNo.Document.Sections;
-using Zennelia.Control;
 using Zennelia.Controls;
 using Zennelia.Printing;
 

@@ -9,6 +9,7 @@ namespace AlvaNo.Document.Sections
         /// nicht definiert
         /// </summary>
         Empty = 0,
+        None = Empty,
         /// <summary>
         /// Name des Knotens
         /// </summary>
@@ -57,6 +58,8 @@ namespace AlvaNo.Document.Sections
         /// <summary>
         /// eingebettete Daten
         /// </summary>
-        Composite = 0x0200
+        Composite = 0x0200,
+        Default = Document,
+        Extended = All
 	}
 }

@@ -4,7 +4,6 @@ using System.Drawing;
 using System.Windows.Forms;
 using System.Xml;
 
-using C1.Common;
 using C1.C1Zip;
 using C1.C1PrintDocument;
 using C1.Win.C1PrintPreview;
@@ -750,7 +749,7 @@ namespace AlvaNo.Document.Sections
 			}
 			else
 			{
-				if (section.Ident == Project.SheetIdents[(int)EnumSheet.Note]
+				if (section.Ident == Project.SheetIdents[(int)EnumSheet.NotesSheet]
 					&& (opt.Print & OptionsEnum.Notes) != 0)
 				{
 					RenderChapter(builder, opt, 1, section.Name);

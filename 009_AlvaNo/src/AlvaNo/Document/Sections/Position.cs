@@ -455,7 +455,7 @@ namespace AlvaNo.Document.Sections
 						}
 
 						string posName = infoSection.ChildString("name"); 
-						DB.Positions positions = _project.DBProject.Positions;
+						System.Collections.SortedList positions = _project.DBProject.Positions;
 						DB.Position position = _project.DBProject.Position(posName, (UInt16)MainFrame.ProgramList[progNane].Key);   
 						if (position == null)
 						{

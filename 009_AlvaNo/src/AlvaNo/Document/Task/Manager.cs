@@ -4,7 +4,6 @@ using System.Collections.Generic;
 using System.Threading;
 
 using Zennelia.Common;
-using Zennelia.APD.RenderDocument;
 
 using AlvaNo.Document.Sections;
 using AlvaNo.Document.Task;
@@ -12,7 +11,6 @@ using AlvaNo.Common;
 using Zennelia.DB;
 using System.Windows.Forms;
 using System.IO;
-using AlvaNo.Document.Sections.Notes;
 
 namespace AlvaNo.Document.Task
 {

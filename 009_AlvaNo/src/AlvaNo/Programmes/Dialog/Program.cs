@@ -3,7 +3,6 @@ using System.Drawing;
 using System.ComponentModel;
 using System.Windows.Forms;
 using System.IO;
-using AlvaNo.Data;
 using AlvaNo.Common;
 
 namespace AlvaNo.Programmes.Dialog

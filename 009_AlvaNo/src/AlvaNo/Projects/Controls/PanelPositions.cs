@@ -1,12 +1,13 @@
 using System;
 using System.Text;
 using System.Drawing;
+using Margins = System.Drawing.Printing.Margins;
 using System.Collections;
 using System.ComponentModel;
 using System.Windows.Forms;
 using Zennelia.DB;
+using EventArgs = System.EventArgs;
 using Zennelia.Common;
-using Zennelia.Configuration;
 using Zennelia.Printing;
 using AlvaNo.Common.Processor;
 using AlvaNo.Controls;
@@ -15,7 +16,6 @@ using C1.Win.C1FlexGrid.Util;
 using C1.Win.C1Command;
 using AlvaNo.Common;
 using Zennelia.DB;
-using FLM = AlvaNo.Messages;
 
 namespace AlvaNo.Projects.Controls
 {

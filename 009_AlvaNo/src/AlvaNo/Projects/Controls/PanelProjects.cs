@@ -16,10 +16,11 @@ namespace AlvaNo.Projects.Controls {
 
     using Zennelia;
     using Zennelia.DB;
+    using EventArgs = System.EventArgs;
+    using DragEventArgs = System.Windows.Forms.DragEventArgs;
 
 	
 	using AlvaNo.Common;
-	using AlvaNo.Forms;
 	using AlvaNo.Controls;
 
     /// <summary>
@@ -478,12 +479,12 @@ namespace AlvaNo.Projects.Controls {
 		public void DoDragDrop(bool move) {
 			Project project = _contextDrop.UserData as Project;
 			if((project != null) && (_proccessorDrop != null)) {
-				AlvaNo.Forms.Dialog.DBEvents.Enabled = false;
+				AlvaNo.DBEvents.Enabled = false;
 				if(move)
 					_proccessorDrop.DoMove(project);
 				else
 					_proccessorDrop.DoCopy(project);
-				AlvaNo.Forms.Dialog.DBEvents.Enabled = true;
+				AlvaNo.DBEvents.Enabled = true;
 			}
 		}
 		#endregion

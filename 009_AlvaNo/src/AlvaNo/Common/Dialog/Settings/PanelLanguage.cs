@@ -6,7 +6,6 @@ using System.ComponentModel;
 using System.Windows.Forms;
 using System.Globalization;
 
-using DotNetMagic.Controls;
 
 using Zennelia.API;
 

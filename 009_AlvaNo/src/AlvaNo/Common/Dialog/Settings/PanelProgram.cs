@@ -3,7 +3,6 @@ using System.Drawing;
 using System.Windows.Forms;
 using System.ComponentModel;
 
-using Zennelia.Tools;
 using Zennelia.API;
 
 namespace AlvaNo.Common.Dialog.Settings

@@ -89,7 +89,7 @@ namespace AlvaNo.Document.Dialog.Layout
 		/// </summary>
 		private void InitializeComponent()
 		{
-			System.Resources.ResourceManager resources = new System.Resources.ResourceManager(typeof(PanelTable));
+			System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(PanelTable));
 			this._labelSize = new System.Windows.Forms.Label();
 			this._checkItalicHead = new System.Windows.Forms.CheckBox();
 			this._checkBoldHead = new System.Windows.Forms.CheckBox();

@@ -7,6 +7,7 @@ using System.Windows.Forms;
 
 namespace AlvaNo.Document.Dialog.Layout
 {
+	using Header = AlvaNo.Document.Page.Header;
 	public class Settings : System.Windows.Forms.Form
 	{
 		private AlvaNo.Document.Page.HeaderCollection _headers;

@@ -1,6 +1,5 @@
 using AlvaNo.Document.Dialog.Header.Controls;
 using Zennelia.Common;
-using Zennelia.Data;
 
 namespace AlvaNo.Document.Page.HeaderEntity
 {

@@ -58,9 +58,9 @@ namespace AlvaNo.Document.Sections.Content
 			return true;
 		}
 
-        public override Zennelia.Common.XmlSection Save(Zennelia.Common.XmlSection root)
+        public override global::Zennelia.Common.XmlSection Save(global::Zennelia.Common.XmlSection root)
 		{
-            Zennelia.Common.XmlSection contentSection = base.Save(root);
+            global::Zennelia.Common.XmlSection contentSection = base.Save(root);
 			if (Sibling != null)
 			{
 				contentSection.AppendChild("Sibling", Sibling);
@@ -69,7 +69,7 @@ namespace AlvaNo.Document.Sections.Content
 			return contentSection;
 		}
 
-        public override void Load(Zennelia.Common.XmlSection contentSection)
+        public override void Load(global::Zennelia.Common.XmlSection contentSection)
 		{
 			base.Load(contentSection);
 			string sibling = contentSection.ChildString("Sibling");

@@ -4,19 +4,12 @@ using System.Drawing.Printing;
 using System.Windows.Forms;
 
 using Zennelia.Printing; 
-using FL.Controls.FilePresentation;
 using AlvaNo.Document.Page;
 using AlvaNo.Document.Sections;
-using AlvaNo.Document.Sections.Notes;
 using AlvaNo.Document.Sections.Render;
-using AlvaNo.Document.Sections.Sheet;
 using AlvaNo.Document.Task;
-using AlvaNo.Document.Positions;
 using Zennelia.Common;
 using System.IO;
-using Zennelia.Converter;
-using Zennelia.APD.RenderDocument;
-using AlvaNo.Document.EffortProject;
 
 namespace AlvaNo.Document.Sections.Render
 {

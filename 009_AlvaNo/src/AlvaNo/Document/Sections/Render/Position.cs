@@ -1,7 +1,5 @@
 using System.Drawing.Printing;
 using System.Xml;
-using Zennelia.FractionInt;
-using Zennelia.Info;
 using Zennelia.Printing;
 using AlvaNo.Common;
 using AlvaNo.Document.Page;
