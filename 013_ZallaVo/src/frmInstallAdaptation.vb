@@ -1401,8 +1401,9 @@ Public Class frmInstallAdaptation
     Private Sub cmdWriteProtocol_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdWriteProtocol.Click
         WriteProtocol()
         Dim myProcess As New Process
-        ' The shell opens the log with the program associated with .txt.
-        myProcess.StartInfo.FileName = _ZenneliaLogFile
+        ' xdg-open opens the log with the program associated with .txt.
+        myProcess.StartInfo.FileName = "xdg-open"
+        myProcess.StartInfo.Arguments = """" & _ZenneliaLogFile & """"
         myProcess.Start()
     End Sub
 
