@@ -66,11 +66,14 @@ namespace Zennelia.UI.Tests
                 Key(form, "FLRibbonForm_KeyDown", Keys.Return);
             });
             WhileModal(() => warning = Messages.ShowWarning("Programm beenden?", MessageBoxButtons.OKCancel), form => Key(form, "FLRibbonForm_KeyDown", Keys.Escape));
+            string demo = null;
+            WhileModal(() => Messages.ShowDemoMessage("Balken"), form => { demo = form.Text; form.Close(); });
 
             Assert.Equal("Frage", title);
             Assert.Equal(DialogResult.Yes, question);
             Assert.True(all);
             Assert.Equal(DialogResult.Cancel, warning);
+            Assert.Equal("Demoversion", demo);
         }
 
         [Fact]
