@@ -268,7 +268,8 @@ Partial Friend Class frmDialogFull
         If m_InstallStatus = eInstallStatus.NotPresent Then Exit Sub
 
         ' Anzahl der Dateien im Fremd-Programmverzeichnis ermitteln
-        myFiles = System.IO.Directory.GetFiles(m_PathProgram, m_ComponentSelection)
+        ' The pattern (*.EXE, *.DLL) is matched without regard to case, as on Windows.
+        myFiles = System.IO.Directory.GetFiles(m_PathProgram).Where(Function(f) LCase(f) Like LCase(m_ComponentSelection)).ToArray()
         ' With no matching files the method ends early and the grid keeps its previous listing.
         If myFiles.Length = 0 Then Exit Sub
 

@@ -18,7 +18,7 @@ Friend Class frmSQLScript
             Dim itemFile As String
             ' Every *.SQL file in the chosen file's folder is appended to what the list already
             ' holds; Up and Down then set the order.
-            For Each itemFile In IO.Directory.GetFiles(txSQLScriptPath.Text, "*.SQL")
+            For Each itemFile In IO.Directory.GetFiles(txSQLScriptPath.Text).Where(Function(f) LCase(f) Like "*.sql")
                 listSQLScriptFiles.Items.Add(itemFile)
             Next
             cmdDown.Enabled = True

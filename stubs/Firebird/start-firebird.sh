@@ -7,11 +7,13 @@ pid=/run/firebird3.0/default.pid
 mkdir -p /run/firebird3.0 && chown firebird:firebird /run/firebird3.0
 if [ -f "$pid" ] && kill -0 "$(cat "$pid")" 2>/dev/null; then kill "$(cat "$pid")"; sleep 2; fi
 # The users and passwords that the configuration uses (clsFirebird's administrator for gsec,
-# ServerInfo's zenneliaSTD for the connections); set up while the server is down.
+# ServerInfo's zenneliaSTD for the connections, the SQL script runner's scriptuser); set up while
+# the server is down.
 sql=$(mktemp); chmod 644 "$sql"
 cat > "$sql" <<SQL
 ALTER USER SYSDBA PASSWORD '<ADMIN_PASSWORD>';
 CREATE OR ALTER USER ZENNELIASTD PASSWORD '<FIREBIRD_PASSWORD>';
+CREATE OR ALTER USER SCRIPTUSER PASSWORD 'DB_PASSWORD';
 GRANT CREATE DATABASE TO USER ZENNELIASTD;
 COMMIT;
 SQL

@@ -3,8 +3,6 @@ Imports TorleLix
 
 ' The jobs of ZenneliaConfig's main window and of Zugriff, run in-process on the tests' installation.
 Public Class ConfigurationTests
-    Private Shared ReadOnly Lock As New Object
-
     Public Sub New()
         Assert.True(Directory.Exists(Installation.UserFolder))
     End Sub
@@ -22,58 +20,74 @@ Public Class ConfigurationTests
 
     <Fact>
     Public Sub MainWindowReadsTheInstallationAndKeepsTheServerList()
-        SyncLock Lock
-            Dim form = OpenMainWindow()
-            Assert.StartsWith("ZENNELIA Konfiguration", form.Text)
-            Assert.Equal(Installation.Programs & Path.DirectorySeparatorChar, GlobalDefinition.m_PathProgram)
-            Assert.Equal(1, GlobalDefinition.m_dbStatus)
-            Assert.Contains(form.tbc.TabPages.Cast(Of TabPage), Function(p) p.Name = "tabDataBaseSelection")
+        Dim form = OpenMainWindow()
+        Assert.StartsWith("ZENNELIA Konfiguration", form.Text)
+        Assert.Equal(Installation.Programs & Path.DirectorySeparatorChar, GlobalDefinition.m_PathProgram)
+        Assert.Equal(1, GlobalDefinition.m_dbStatus)
+        Assert.Contains(form.tbc.TabPages.Cast(Of TabPage), Function(p) p.Name = "tabDataBaseSelection")
 
-            ' As "New server" hands it on after the dialog: defaults, then the user's entries.
-            Dim server As New ServerInfo(False)
-            server.SetDataDefaults()
-            server.name = "fbhost"
-            Invoke(form, "AddServerObject", server)
-            form.Close()
-            ' The list is kept encoded beside the user's files, and only there.
-            Assert.True(File.Exists(Path.Combine(Installation.UserFolder, "serverList.CCR")))
-            Assert.False(File.Exists(Path.Combine(Installation.UserFolder, "serverList.xml")))
+        ' As "New server" hands it on after the dialog: defaults, then the user's entries.
+        Dim server As New ServerInfo(False)
+        server.SetDataDefaults()
+        server.name = "fbhost"
+        Invoke(form, "AddServerObject", server)
+        form.Close()
+        ' The list is kept encoded beside the user's files, and only there.
+        Assert.True(File.Exists(Path.Combine(Installation.UserFolder, "serverList.CCR")))
+        Assert.False(File.Exists(Path.Combine(Installation.UserFolder, "serverList.xml")))
 
-            Dim again = OpenMainWindow()
-            Assert.Contains(again.cbServer.Items.Cast(Of Object), Function(item) item.ToString().Contains("fbhost"))
-            again.Close()
-        End SyncLock
+        Dim again = OpenMainWindow()
+        Assert.Contains(again.cbServer.Items.Cast(Of Object), Function(item) item.ToString().Contains("fbhost"))
+        again.Close()
     End Sub
 
     <Fact>
     Public Sub DatabaseModeRadioButtonsCopyTheProjectDll()
-        SyncLock Lock
-            Dim form = OpenMainWindow()
-            Dim shown = Installation.CloseWindows(Sub() Invoke(form, "rb900_Click", form.rb900, EventArgs.Empty))
-            Assert.Equal(New FileInfo(Path.Combine(Installation.Programs, "FLDB900.900")).Length,
-                         New FileInfo(Path.Combine(Installation.Programs, "FLDB900.DLL")).Length)
-            Assert.Equal(2, GlobalDefinition.m_dbStatus)
-            form.Close()
-            File.Copy(Path.Combine(Installation.Programs, "FLDB9X.DLL"), Path.Combine(Installation.Programs, "FLDB900.DLL"), True)
-        End SyncLock
+        Dim form = OpenMainWindow()
+        Dim shown = Installation.CloseWindows(Sub() Invoke(form, "rb900_Click", form.rb900, EventArgs.Empty))
+        Assert.Equal(New FileInfo(Path.Combine(Installation.Programs, "FLDB900.900")).Length,
+                     New FileInfo(Path.Combine(Installation.Programs, "FLDB900.DLL")).Length)
+        Assert.Equal(2, GlobalDefinition.m_dbStatus)
+        form.Close()
+        File.Copy(Path.Combine(Installation.Programs, "FLDB9X.DLL"), Path.Combine(Installation.Programs, "FLDB900.DLL"), True)
     End Sub
 
     <Fact>
     Public Sub StartWithTheNetworkClientFileWritesTheClientsPaths()
-        SyncLock Lock
-            Dim clientFile = Path.Combine(Installation.Root, "__$$Zennelia_Network_Client.txt")
-            Dim serverPrograms = Path.Combine(Installation.Root, "server", "Zennelia.Aktuell")
-            File.WriteAllLines(clientFile, {"programs;" & serverPrograms, "root;" & Path.Combine(Installation.Root, "server", "ZenneliaStatik")})
+        Dim clientFile = Path.Combine(Installation.Root, "__$$Zennelia_Network_Client.txt")
+        Dim serverPrograms = Path.Combine(Installation.Root, "server", "Zennelia.Aktuell")
+        File.WriteAllLines(clientFile, {"programs;" & serverPrograms, "root;" & Path.Combine(Installation.Root, "server", "ZenneliaStatik")})
 
-            Dim shown = Installation.CloseWindows(Sub() Assembly.Load("ZenneliaConfig").GetType("ZenneliaConfig.Start").GetMethod("Main").Invoke(Nothing, {New String() {clientFile}}))
+        Dim shown = Installation.CloseWindows(Sub() Assembly.Load("ZenneliaConfig").GetType("ZenneliaConfig.Start").GetMethod("Main").Invoke(Nothing, {New String() {clientFile}}))
 
-            Assert.Contains("frmClientInstall", shown)
-            Using key = Registry.CurrentUser.OpenSubKey(Installation.DirectoriesKey)
-                ' The server's program folder; the paths this machine already names stay.
-                Assert.Equal(serverPrograms, key.GetValue("ExePath"))
-                Assert.Equal(Installation.DataRoot, key.GetValue("RootPath"))
-            End Using
-            Registry.CurrentUser.DeleteSubKeyTree(Installation.DirectoriesKey)
-        End SyncLock
+        Assert.Contains("frmClientInstall", shown)
+        Using key = Registry.CurrentUser.OpenSubKey(Installation.DirectoriesKey)
+            ' The server's program folder; the paths this machine already names stay.
+            Assert.Equal(serverPrograms, key.GetValue("ExePath"))
+            Assert.Equal(Installation.DataRoot, key.GetValue("RootPath"))
+        End Using
+        Registry.CurrentUser.DeleteSubKeyTree(Installation.DirectoriesKey)
+    End Sub
+
+    <Fact>
+    Public Sub BasisInitRegistersTheUninstallAndTheLocalServer()
+        Dim messages As New ListBox
+        ' No server chosen yet, and the demo projects are in place already.
+        Registry.LocalMachine.DeleteSubKeyTree("Software\Valsatec + Beldevan GmbH\Globals\Server", False)
+        Directory.CreateDirectory(Path.Combine(Installation.DataRoot, "Basis", "Demo"))
+        Dim shown = Installation.CloseWindows(Sub() Zugriff.BasisInit(messages, 1))
+
+        Dim service = Path.Combine(Installation.Root, "Zennelia.Service")
+        Using key = Registry.LocalMachine.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Uninstall\Zennelia")
+            Assert.Equal(Path.Combine(service, "ZenneliaConfig") & " /u", key.GetValue("UninstallString"))
+        End Using
+        Assert.Equal("localhost", Zugriff.GetCurrentServerName())
+        Assert.Contains(Global.TorleLix.My.Resources.Resources.Basic_Installation_Finished, File.ReadAllText(GlobalFunctions.GetLogFileName()))
+    End Sub
+
+    <Fact>
+    Public Sub UpdateLicenceWithoutTheLicenceDatabaseChangesNothing()
+        Assert.Null(Zugriff.UpdateLicence())
+        Assert.Empty(Directory.GetFiles(Path.Combine(Installation.DataRoot, "Basis"), "*.FLZ"))
     End Sub
 End Class

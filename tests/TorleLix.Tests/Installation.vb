@@ -1,5 +1,8 @@
 Imports System.Reflection
 
+' The jobs share the configuration's global state (its modules), so they run one after the other.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ' A Zennelia installation of the tests' own in a temp folder: program, service, backup and root
 ' folders, and the Directories keys in a registry of its own (HKLM under MONO_REGISTRY_PATH,
 ' HKCU under HOME). Mono reads both when the registry is first asked for.

@@ -32,4 +32,39 @@ Public Class ServerTests
         Assert.True(ServiceFunctions.FirebirdCreateDatabaseCheck(server, 1, messages), String.Join(vbLf, messages.Items.Cast(Of String)))
         Assert.Empty(Directory.GetFiles(Path.GetTempPath(), "*.FBTest"))
     End Sub
+
+    <Fact>
+    Public Sub DatabaseServerIsInstalledAndRunsTheSqlScriptsOfTheSqlRunner()
+        Dim messages As New ListBox
+        Dim firebird As New clsFirebird(GlobalFunctions.GetFBInstallPath(), messages)
+        firebird.InstallRegistry()
+        firebird.InstallService()
+        Dim running As New clsFBRunning
+        Assert.True(running.installed)
+        Assert.Equal("running", running.status)
+        Assert.Equal(GlobalFunctions.GetFBInstallPath(), GlobalFunctions.GetFBRunningPath())
+
+        ' A database of the test's own, and a script in a folder as the runner's file dialog lists it.
+        Dim database = Path.Combine(Path.GetTempPath(), "TorleLix.Tests." & Guid.NewGuid().ToString("N") & ".fdb")
+        Dim connection = "DataSource=localhost;Database=" & database & ";User=zenneliaSTD;Password=<FIREBIRD_PASSWORD>;Pooling=false"
+        FirebirdSql.Data.FirebirdClient.FbConnection.CreateDatabase(connection)
+        Dim script = Path.Combine(Installation.Root, "check.sql")
+        File.WriteAllText(script, "SELECT 'torlelix-script' FROM RDB$DATABASE;" & vbLf)
+        GlobalDefinition.m_CurrentServer = New ServerInfo(False) With {.name = "localhost", .useAlias = 0, .dbDataFile = database}
+        Try
+            Dim runner As New frmSQLScript
+            runner.Show()
+            runner.listSQLScriptFiles.Items.Add(script)
+            runner.listSQLScriptFiles.SelectedIndex = 0
+            runner.cmdSQLExecute.PerformClick()
+            Dim results = runner.ListSQLResults.Items.Cast(Of String).ToList()
+            Assert.True(results.Any(Function(line) line.Contains("torlelix-script")), String.Join(vbLf, results))
+            runner.Close()
+        Finally
+            FirebirdSql.Data.FirebirdClient.FbConnection.DropDatabase(connection)
+        End Try
+
+        firebird.UnInstallService()
+        Assert.False(New clsFBRunning().installed)
+    End Sub
 End Class
