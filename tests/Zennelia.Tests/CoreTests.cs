@@ -85,6 +85,7 @@ namespace Zennelia.Tests
                 "<FLKeys><Groups><Group><Name><Default>Stahlbau</Default><de-DE>Stahlbau DE</de-DE></Name><Ident>4</Ident></Group></Groups>" +
                 "<Programs><Program External=\"True\"><Name><Default>Träger</Default></Name><Key>301</Key><DataName>FLTraeger</DataName>" +
                 "<FileName>FLTraeger.exe</FileName><GroupId>4</GroupId><Version>3/1</Version><RefProgram><Key>101</Key><Key>102</Key></RefProgram></Program></Programs></FLKeys>");
+            FLDisk.SetLanguageShell(0x407);
             try
             {
                 Shared.ProgramList = null;

@@ -5,7 +5,7 @@ namespace Zennelia.Common
 {
 	/// <summary>
 	/// Bildlisten der Programmliste: Gruppensymbole, kleine (16x16) und große (32x32) Programmsymbole.
-	/// Index 0 ist das Symbol eines Programms ohne eigene Icon-Datei.
+	/// Index 0 ist das Symbol eines Programms (einer Gruppe) ohne eigene Icon-Datei.
 	/// </summary>
 	public class Icons
 	{
@@ -24,6 +24,7 @@ namespace Zennelia.Common
 			_imageListLarge = new ImageList();
 			_imageListLarge.ImageSize = new Size(32, 32);
 			_imageListLarge.ColorDepth = ColorDepth.Depth32Bit;
+			_imageListGroups.Images.Add(SystemIcons.Application);
 			Add(SystemIcons.Application, SystemIcons.Application);
 		}
 

@@ -221,6 +221,7 @@ namespace Zennelia.Common
 
 				PrgGroup pGroup = 
 					new PrgGroup(i.ToString(),groupName,groupSymbol,true);
+				pGroup.IconID = (ident < _icons.ImageListGroups.Images.Count) ? ident : 0;
 				_groupList.Add(pGroup.Ident, pGroup);
 			}
 		}

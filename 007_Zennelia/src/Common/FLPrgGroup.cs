@@ -92,6 +92,9 @@ namespace Zennelia.Common
 
         // Gruppensymbol.
         internal Image _icon;
+
+        // Index des Gruppensymbols in ProgramList.ImageListGroups (-1: keines).
+        internal int _iconID = -1;
         
         // Name.
         internal string _ident;
@@ -179,6 +182,15 @@ namespace Zennelia.Common
         {
             get { return _icon; }
             set { _icon = value; }
+        }
+
+        /// <summary>
+        /// Index des Gruppensymbols in ProgramList.ImageListGroups.
+        /// </summary>
+        public int IconID
+        {
+            get { return _iconID; }
+            set { _iconID = value; }
         }
 
         /// <summary>

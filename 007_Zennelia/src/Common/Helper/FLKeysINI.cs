@@ -136,6 +136,7 @@ namespace Zennelia.Common.Helper
                 Image image = ProgramList.LoadIcon(iconfile, iconname, _grpImages);
 
                 group = new PrgGroup(key, name, image, true);
+                group._iconID = _grpImages.Images.IndexOfKey(iconname);
 
                 //--------------- Erweiterung
                 string data = _keysINI.ReadValue<string>(section, KEY_GRP_HasData, "True");

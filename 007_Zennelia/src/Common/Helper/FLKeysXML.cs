@@ -151,6 +151,7 @@ namespace Zennelia.Common.Helper
                 Image image = ProgramList.LoadIcon(icon, key, _grpImages);
 
                 group = new PrgGroup(key, name, image, false);
+                group._iconID = _grpImages.Images.IndexOfKey(key);
                 group._isService = bIsService;
                 group._locked = true;
                 group._zennelia = true;
