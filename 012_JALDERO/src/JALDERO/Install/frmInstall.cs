@@ -1002,7 +1002,7 @@ namespace JALDERO.Install
 			_PreInstaller = new PreInstaller();
 			_PreInstaller.FLDIR = new InstallPath(commonData);
 			FLDIRS.SetRegistry(_reg);
-			_log = new Logger(Path.Combine(FLDIRS.InstallTmp, "jalbeRa.log"));
+			_log = new Logger(Path.Combine(FLDIRS.InstallTmp, "JalbeRa.log"));
 
 			if (_PreInstaller.GetError() != 0)
 			{
@@ -1733,7 +1733,7 @@ namespace JALDERO.Install
 
 			if (String.IsNullOrEmpty(name))
 			{
-				string file = Path.Combine(dir, "Label.Id");
+				string file = Path.Combine(dir, "LABEL.ID");
 				if (File.Exists(file))
 				{
 					StreamReader sr = new StreamReader(file);
@@ -2294,7 +2294,7 @@ namespace JALDERO.Install
 			try
 			{
 
-				rget = Config.Zugriff.CheckServer(_lbMsgConfig, _serverName);
+				rget = TorleLix.Zugriff.CheckServer(_lbMsgConfig, _serverName);
 				if (rget < 0)
 				{
 					if (rget == -1) errMsg = string.Format(Properties.Resources.serverFailed_f1, _serverName);

@@ -18,8 +18,8 @@ namespace JALDERO.Regedit
 
         #region Register
         // Pfade bzw. Keys
-        private const string _cHKLM_FL      = @"HKEY_LOCAL_MACHINE\SOFTWARE\Valsatec + Beldevan GmbH";
-        private const string _cHKCU_FL      = @"HKEY_CURRENT_USER\SOFTWARE\Valsatec + Beldevan GmbH";
+        private const string _cHKLM_FL      = @"HKEY_LOCAL_MACHINE";
+        private const string _cHKCU_FL      = @"HKEY_CURRENT_USER";
                                                                                             
         private const string _cKeyGlobal    = @"\SOFTWARE\Valsatec + Beldevan GmbH\Globals";
         private const string _cKeyBack      = @"\SOFTWARE\Valsatec + Beldevan GmbH\Globals\Backup";
@@ -578,7 +578,7 @@ namespace JALDERO.Regedit
         {
             set
             {
-                Registry.SetValue(_cHKLM_FL + "\\F+L STATIK", "ZenneliaVersion", value);
+                Registry.SetValue(_cHKLM_FL + _cKeyAllPlan, "ZenneliaVersion", value);
             }
         }
 
@@ -732,7 +732,7 @@ namespace JALDERO.Regedit
         /// </summary>
         private void RemoveHKCUExePath()
         {
-            string sp = _cKeyDirs;
+            string sp = _cKeyDirs.TrimStart('\\');
             RegistryKey regK = Registry.CurrentUser.OpenSubKey(sp, true);
             try
             {

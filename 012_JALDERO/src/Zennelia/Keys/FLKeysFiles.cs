@@ -37,7 +37,7 @@ namespace Zennelia.Keys
       _lcidList = new SortedList<int, LCIDSection>();
 
       allgemein = "Allgemein";
-      _Id = Environment.TickCount;
+      _Id = System.Environment.TickCount;
       _lcid = (int)System.Globalization.CultureInfo.CurrentCulture.LCID;
       _date = DateTime.MinValue.ToShortDateString();
       _version = "NoName";
@@ -52,7 +52,7 @@ namespace Zennelia.Keys
       _lcidList = new SortedList<int, LCIDSection>();
 
       allgemein = "Allgemein";
-      _Id = Environment.TickCount;
+      _Id = System.Environment.TickCount;
       _lcid = (int)System.Globalization.CultureInfo.CurrentCulture.LCID;
       _date = DateTime.MinValue.ToShortDateString();
       _version = "NoName";

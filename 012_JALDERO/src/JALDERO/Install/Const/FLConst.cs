@@ -100,7 +100,8 @@ namespace JALDERO.Install.Const
         {
             ersetzen = 0,
             ergaenzen = 1,
-            alt_auf_neu = 2
+            alt_auf_neu = 2,
+            neu = 3
         }
         
 

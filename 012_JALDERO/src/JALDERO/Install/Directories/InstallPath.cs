@@ -1,7 +1,6 @@
 using System;
 using System.IO;
 using System.Windows.Forms;
-using FL.Openfiles;
 using JALDERO.Install.Const;
 using JALDERO.Regedit;
 

@@ -137,7 +137,7 @@ namespace JALDERO.Install.PreInstall
 
         private void _txtServer_KeyDown(object sender, KeyEventArgs e)
         {
-            if (e.KeyCode == Keys.Return)
+            if (e.KeyCode == System.Windows.Forms.Keys.Return)
             {
                 Cursor cr = this.Cursor;
                 this.Cursor = Cursors.WaitCursor;
@@ -161,7 +161,7 @@ namespace JALDERO.Install.PreInstall
 
         private void ExtrasDlg_KeyDown(object sender, KeyEventArgs e)
         {
-            if (e.KeyCode == Keys.Escape) { this.DialogResult = DialogResult.Cancel; this.Close(); }
+            if (e.KeyCode == System.Windows.Forms.Keys.Escape) { this.DialogResult = DialogResult.Cancel; this.Close(); }
         }
 
     }

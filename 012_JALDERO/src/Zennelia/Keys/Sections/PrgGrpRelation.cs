@@ -1,7 +1,4 @@
 using Zennelia.Keys;
-using Zennelia.ORM;
-using Zennelia.ORM.Access;
-using JALDERO.Install.Tools;
 
 namespace Zennelia.Keys.Sections
 {

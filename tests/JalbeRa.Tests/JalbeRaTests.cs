@@ -1,0 +1,303 @@
+using System;
+using System.Collections.Generic;
+using System.IO;
+using System.IO.Compression;
+using System.Linq;
+using System.Reflection;
+using System.Threading;
+using System.Windows.Forms;
+using C1.Win.C1FlexGrid;
+using JALDERO.Install;
+using JALDERO.Install.Const;
+using JALDERO.Install.Directories;
+using JALDERO.Install.Interface;
+using JALDERO.Install.PreInstall;
+using JALDERO.Regedit;
+using Microsoft.Win32;
+using Xunit;
+
+namespace JalbeRa.Tests
+{
+    // JalbeRa's jobs on media of the tests' own (the files of 012_JALDERO/medium, FLInstall.zip zipped here), each in a
+    // temp folder, installed into a folder beside it, with a registry of its own. The machine holds no licence: the
+    // licence search refuses, and the install tests begin behind it with the install engine.
+    public class JalbeRaTests
+    {
+        private const BindingFlags Any = BindingFlags.NonPublic | BindingFlags.Public | BindingFlags.Instance;
+        private static readonly string Root = Path.Combine(Path.GetTempPath(), "JalbeRa.Tests." + Guid.NewGuid().ToString("N"));
+
+        static JalbeRaTests()
+        {
+            // Mono reads these once the registry or a special folder is first asked for.
+            System.Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(Root, "registry"));
+            System.Environment.SetEnvironmentVariable("HOME", Path.Combine(Root, "home"));
+            System.Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(Root, "data"));
+        }
+
+        // <Root>/<name>/Zennelia is the medium, <Root>/<name>/inst the program folder, <Root>/<name>/root the data root
+        private static InstallPath Medium(string name)
+        {
+            string source = AppDomain.CurrentDomain.BaseDirectory;
+            while (!Directory.Exists(Path.Combine(source, "012_JALDERO")))
+                source = Path.GetDirectoryName(source);
+            source = Path.Combine(source, "012_JALDERO", "medium");
+            string dir = Path.Combine(Root, name);
+            foreach (string file in Directory.GetFiles(Path.Combine(source, "Zennelia"), "*", SearchOption.AllDirectories))
+            {
+                string to = Path.Combine(dir, file.Substring(source.Length + 1));
+                Directory.CreateDirectory(Path.GetDirectoryName(to));
+                File.Copy(file, to);
+            }
+            ZipFile.CreateFromDirectory(Path.Combine(source, "FLInstall"), Path.Combine(dir, "Zennelia", "FLInstall.zip"));
+            InstallPath dirs = new InstallPath(dir);
+            dirs.EXE = Path.Combine(dir, "inst");
+            dirs.ROOT = Path.Combine(dir, "root");
+            return dirs;
+        }
+
+        // the installer window as Load leaves it for the medium (Load itself reads the machine's medium)
+        private static frmInstall Form(InstallPath dirs)
+        {
+            frmInstall form = new frmInstall("");
+            Set(form, "_reg", new FL_Regedit());
+            Set(form, "_PreInstaller", new PreInstaller { FLDIR = dirs });
+            Set(form, "_log", new Logger(Path.Combine(dirs.InstallTmp, "JalbeRa.log")));
+            return form;
+        }
+
+        private static T Get<T>(object o, string field) { return (T)o.GetType().GetField(field, Any).GetValue(o); }
+        private static void Set(object o, string field, object value) { o.GetType().GetField(field, Any).SetValue(o, value); }
+        private static object Call(object o, string method, params object[] args) { return o.GetType().GetMethod(method, Any).Invoke(o, args); }
+
+        private class Progress : InstallCallback
+        {
+            public readonly ManualResetEvent Ended = new ManualResetEvent(false);
+            public bool Success;
+            public void Begin(int minimum, int maximum) { }
+            public void Begin() { }
+            public void SetPartRange(int minimum, int maximum) { }
+            public void SetRange(int minimum, int maximum) { }
+            public string Title { get; set; }
+            public string InfoText { get; set; }
+            public string PartInfoText { get; set; }
+            public void StepTo(int val) { }
+            public void PartStepTo(int val) { }
+            public void Increment(int val) { }
+            public void PartIncrement(int val) { }
+            public bool IsAborting { get { return false; } }
+            public void End(bool success) { Success = success; Ended.Set(); }
+            public object UserData { get; set; }
+            public string AddLog { get; set; }
+            public string AddMessage { get; set; }
+            public string AddLogMessage { get; set; }
+            public void ChangeLastMessage(string text) { }
+            public void ChangeLastMessage(ref string value, string comp) { value += comp; }
+        }
+
+        // what frmInstall._install hands to the install engine
+        private static void Install(InstallPath dirs, string oldVersion, bool backup, FLConst.update update, params string[] programs)
+        {
+            JALDERO.Install.JalbeRa installer = new JALDERO.Install.JalbeRa(dirs);
+            installer.ZIP = new ZIP_Install(dirs);
+            installer._instLog = new Logger(Path.Combine(dirs.InstallTmp, "JalbeRa.log"));
+            Progress progress = new Progress();
+            installer.InstallSelection(dirs, new List<string>(programs), backup, update, oldVersion, progress);
+            Assert.True(progress.Ended.WaitOne(60000));
+            installer._instLog.close();
+            Assert.True(progress.Success);
+        }
+
+        [Fact]
+        public void StartupAnalysis_ReadsTheCatalogueAndTheZipOfTheMedium()
+        {
+            InstallPath dirs = Medium("startup");
+            PreInstaller pre = new PreInstaller { FLDIR = dirs };
+            Assert.Equal(0, pre.GetError());
+            Assert.Equal(new[] { 101, 102 }, pre.flKeys.PrgList.Keys);
+            Assert.Equal(2026120, pre.flKeys.ID);
+            ZIP_Install zip = new ZIP_Install(dirs);
+            Assert.True(zip.ZIP_ShortPrgs("GalnoRio"));
+            Assert.True(zip.ZIP_ShortPrgs("ALVANO"));
+            Assert.False(zip.ZIP_ShortPrgs("FCC"));
+            Assert.False(zip.ZIP_Exist("FCC.exe"));
+        }
+
+        [Theory]
+        [InlineData(1, FLConst.ERR_NOT_SSV)]  // a licence file that cannot be read is no SSV licence
+        [InlineData(2, FLConst.ERR_2FLZ)]     // only one licence file on the medium
+        public void LicenceSearch_RefusesWhatItCannotRead(int files, int expected)
+        {
+            InstallPath dirs = Medium("licence" + files);
+            for (int i = 0; i < files; i++)
+                File.WriteAllBytes(Path.Combine(dirs.Zennelia, i == 0 ? "FLDisk.FLZ" : "Alt.FLZ"), new byte[] { 1, 2, 3 });
+            PreInstaller pre = new PreInstaller { FLDIR = dirs };
+            Assert.Equal(expected, pre.SearchFLZ());
+            Assert.Null(pre.FLZ.Programs);
+        }
+
+        [Fact]
+        public void ChosenFolders_RefuseRootAndSpecialFoldersAndNeedFreeSpace()
+        {
+            Assert.True(FL_Regedit.IsSpecial("/"));
+            Assert.True(FL_Regedit.IsSpecialRoot(System.Environment.GetFolderPath(System.Environment.SpecialFolder.Personal)));
+            Assert.False(FL_Regedit.IsSpecial(Path.Combine(Root, "inst")));
+            Assert.False(FL_Regedit.IsSpecialRoot(Path.Combine(Root, "root")));
+            using (frmInstall form = new frmInstall(""))
+                Assert.Equal(0, Call(form, "CheckAvailableFreeSpace", Path.GetTempPath()));
+        }
+
+        [Fact]
+        public void LanguageChoice_IsWrittenForTheUser()
+        {
+            System.Globalization.CultureInfo culture = Thread.CurrentThread.CurrentUICulture;
+            using (frmInstall form = new frmInstall(""))
+            {
+                Set(form, "_reg", new FL_Regedit());
+                Languages languages = new Languages();
+                Set(form, "lngs", languages);
+                ComboBox combo = Get<ComboBox>(form, "_cbLanguageScr");
+                combo.Items.Clear();
+                for (int i = 0; i < languages.Count(); i++)
+                    combo.Items.Add(languages.Get(i).LONG);
+                combo.SelectedIndex = 1;
+            }
+            Thread.CurrentThread.CurrentUICulture = culture;
+            Assert.Equal(1033, new FL_Regedit().SHELL);
+        }
+
+        [Fact]
+        public void ProgramsGrid_ContextMenuSelectsAllNoneGroupAndInverts()
+        {
+            using (frmInstall form = new frmInstall(""))
+            {
+                C1FlexGrid grid = Get<C1FlexGrid>(form, "_fgProgramme");
+                foreach (string program in new[] { "A:Holz", "B:Holz", "C:Stahl" })
+                {
+                    Row row = grid.Rows.Add();
+                    row[1] = true;
+                    row.AllowEditing = true;
+                    row[2] = program.Split(':')[0];
+                    row[6] = program.Split(':')[1];
+                }
+                Func<string> checks = () => string.Concat(Enumerable.Range(1, grid.Rows.Count - 1).Select(i => (bool)grid.Rows[i][1] ? "1" : "0"));
+                Action<string> click = item => Get<ToolStripMenuItem>(form, item).PerformClick();
+                click("_menuItem2");
+                Assert.Equal("000", checks());
+                click("_menuItem5");
+                Assert.Equal("111", checks());
+                grid.Row = 1;
+                click("_menuItem4");
+                Assert.Equal("001", checks());
+                click("_menuItem3");
+                Assert.Equal("111", checks());
+                click("_menuItem2");
+                click("_menuItem1");
+                Assert.Equal("111", checks());
+            }
+        }
+
+        [Fact]
+        public void Install_UnzipsTheChosenProgramsTheCommonFoldersAndCopiesTheService()
+        {
+            InstallPath dirs = Medium("install");
+            Install(dirs, "", false, FLConst.update.ersetzen, "GALNORIO");
+            Assert.True(File.Exists(Path.Combine(dirs.EXE, "GalnoRio.EXE")));
+            Assert.False(File.Exists(Path.Combine(dirs.EXE, "AlvaNo.EXE")));
+            foreach (string file in new[] { "FLCommon.dll", Path.Combine("DEU", "Texte.scr"), Path.Combine("PDF", "Handbuch.pdf"), "FLKeys.XML", "LABEL.ID" })
+                Assert.True(File.Exists(Path.Combine(dirs.EXE, file)), file);
+            Assert.True(File.Exists(Path.Combine(dirs.EXERoot, "Zennelia.Service", "FLKeys.XML")));
+        }
+
+        [Fact]
+        public void Update_BacksTheOldVersionUpAndAddsBackWhatTheNewOneLacks()
+        {
+            InstallPath dirs = Medium("update");
+            Directory.CreateDirectory(dirs.EXE);
+            File.WriteAllText(Path.Combine(dirs.EXE, "GalnoRio.EXE"), "alt");
+            File.WriteAllText(Path.Combine(dirs.EXE, "Eigene.txt"), "eigene Daten");
+            dirs.BACKUP_VERSION = "Release-2025";
+            Install(dirs, "Release-2025", true, FLConst.update.ergaenzen, "GALNORIO");
+            Assert.Equal("alt", File.ReadAllText(Path.Combine(dirs.BACKUP_DIR, "GalnoRio.EXE")));
+            Assert.NotEqual("alt", File.ReadAllText(Path.Combine(dirs.EXE, "GalnoRio.EXE")));
+            Assert.Equal("eigene Daten", File.ReadAllText(Path.Combine(dirs.EXE, "Eigene.txt")));
+        }
+
+        [Fact]
+        public void CancelDuringInstall_RollsTheBackupBack()
+        {
+            InstallPath dirs = Medium("rollback");
+            dirs.BACKUP_VERSION = "Release-2025";
+            Directory.CreateDirectory(dirs.BACKUP_DIR);
+            File.WriteAllText(Path.Combine(dirs.BACKUP_DIR, "Alt.txt"), "alt");
+            Directory.CreateDirectory(dirs.EXE);
+            File.WriteAllText(Path.Combine(dirs.EXE, "Neu.txt"), "neu");
+            using (frmInstall form = Form(dirs))
+            {
+                form.IsAborting = true;
+                Call(form, "DoEnd");
+            }
+            Assert.True(File.Exists(Path.Combine(dirs.EXE, "Alt.txt")));
+            Assert.False(File.Exists(Path.Combine(dirs.EXE, "Neu.txt")));
+        }
+
+        [Fact]
+        public void DetailsTab_ShowsTheLinesOfEachLogView()
+        {
+            using (frmInstall form = Form(Medium("details")))
+            {
+                Logger log = Get<Logger>(form, "_log");
+                foreach (string line in new[] { "Installation", ".intern", "> ergänzt", "# Fehler" })
+                    log.Add(line);
+                ListBox list = Get<ListBox>(form, "_lbMsgDiagnose");
+                Get<RadioButton>(form, "_rbUpdate").Checked = true;
+                Assert.Equal(new object[] { "> ergänzt" }, list.Items.Cast<object>().Skip(2));
+                Get<RadioButton>(form, "_rbError").Checked = true;
+                Assert.Equal(new object[] { "# Fehler" }, list.Items.Cast<object>().Skip(2));
+            }
+        }
+
+        [Fact]
+        public void ExtrasDialog_HandsBackLanguagesDatabaseUpdateModeAndCleanUp()
+        {
+            using (ExtrasDlg dialog = new ExtrasDlg())
+            {
+                dialog.FIREBIRD = false;
+                dialog.SetValues(1031, 1033, true, "server", true, false);
+                int lcidIn, lcidOut;
+                bool server, update, cleanUp;
+                string name;
+                dialog.GetValues(out lcidIn, out lcidOut, out server, out name, out update, out cleanUp);
+                Assert.Equal(new object[] { 1031, 1033, false, "", true, false }, new object[] { lcidIn, lcidOut, server, name, update, cleanUp });
+            }
+        }
+
+        [Fact]
+        public void Close_CleansTheMediumAndNothingOutsideIt()
+        {
+            InstallPath dirs = Medium("cleanup");
+            string outside = Path.Combine(Root, "cleanup", "outside.txt");
+            File.WriteAllText(outside, "bleibt");
+            File.WriteAllText(Path.Combine(dirs.Zennelia, "JalbeRa.log"), "log");
+            // CleanUp also deletes the installer's copy in <EXERoot>/Zennelia.Service, named from the running program
+            Assert.StartsWith(Application.StartupPath, Application.ExecutablePath);
+            using (frmInstall form = Form(dirs))
+                Call(form, "CleanUp");
+            Assert.Equal(new[] { "JalbeRa.log" }, Directory.GetFileSystemEntries(dirs.Zennelia).Select(Path.GetFileName));
+            Assert.True(File.Exists(outside));
+        }
+
+        [Fact]
+        public void RegistryFolders_AreWrittenWhereTheSuiteReadsThem()
+        {
+            FL_Regedit reg = new FL_Regedit();
+            reg.EXEPATH = Path.Combine(Root, "registered", "inst");
+            reg.ROOTPATH = Path.Combine(Root, "registered", "root");
+            reg.WriteDirs();
+            using (RegistryKey key = Registry.LocalMachine.OpenSubKey(@"Software\Valsatec + Beldevan GmbH\Globals\Directories"))
+            {
+                Assert.StartsWith(Path.Combine(Root, "registered", "inst", "Zennelia.Aktuell"), (string)key.GetValue("ExePath"));
+                Assert.StartsWith(Path.Combine(Root, "registered", "root", "Basis"), (string)key.GetValue("BasePath"));
+            }
+        }
+    }
+}
