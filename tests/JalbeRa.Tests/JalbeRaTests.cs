@@ -1,4 +1,5 @@
 using System;
+using System.CodeDom.Compiler;
 using System.Collections.Generic;
 using System.IO;
 using System.IO.Compression;
@@ -7,6 +8,7 @@ using System.Reflection;
 using System.Threading;
 using System.Windows.Forms;
 using C1.Win.C1FlexGrid;
+using C1.Win.C1Ribbon;
 using JALDERO.Install;
 using JALDERO.Install.Const;
 using JALDERO.Install.Directories;
@@ -62,6 +64,7 @@ namespace JalbeRa.Tests
             Set(form, "_reg", new FL_Regedit());
             Set(form, "_PreInstaller", new PreInstaller { FLDIR = dirs });
             Set(form, "_log", new Logger(Path.Combine(dirs.InstallTmp, "JalbeRa.log")));
+            Set(form, "_cleanUp", false);   // the Extras switch: closing leaves the medium alone
             return form;
         }
 
@@ -206,6 +209,39 @@ namespace JalbeRa.Tests
             foreach (string file in new[] { "FLCommon.dll", Path.Combine("DEU", "Texte.scr"), Path.Combine("PDF", "Handbuch.pdf"), "FLKeys.XML", "LABEL.ID" })
                 Assert.True(File.Exists(Path.Combine(dirs.EXE, file)), file);
             Assert.True(File.Exists(Path.Combine(dirs.EXERoot, "Zennelia.Service", "FLKeys.XML")));
+        }
+
+        [Fact]
+        public void InstallEnd_LinksTheInstalledProgramsInTheProgramsMenu()
+        {
+            InstallPath dirs = Medium("links");
+            Directory.CreateDirectory(dirs.EXE);
+            File.WriteAllText(Path.Combine(dirs.EXE, "GalnoRio.EXE"), "");
+            using (frmInstall form = Form(dirs))
+                form.FL_Shortcut(dirs, false);
+            string programs = Zennelia.Environment.GetSpezialFolderPath(Zennelia.Environment.SpecialFolder.CommonPrograms);
+            Assert.True(File.Exists(Path.Combine(programs, "Zennelia", "GalnoRio.lnk")));
+        }
+
+        [Fact]
+        public void ConfigButton_StartsZenneliaConfigOfTheInstallation()
+        {
+            InstallPath dirs = Medium("config");
+            string service = Path.Combine(dirs.EXERoot, "Zennelia.Service");
+            string started = Path.Combine(Root, "config", "started.txt");
+            Directory.CreateDirectory(service);
+            CompilerParameters options = new CompilerParameters { GenerateExecutable = true, OutputAssembly = Path.Combine(service, "ZenneliaConfig.Exe") };
+            Assert.False(new Microsoft.CSharp.CSharpCodeProvider().CompileAssemblyFromSource(options,
+                "class P { static void Main() { System.IO.File.WriteAllText(@\"" + started + "\", \"gestartet\"); } }").Errors.HasErrors);
+            using (frmInstall form = Form(dirs))
+            {
+                RibbonButton install = Get<RibbonButton>(form, "_sbInstall");
+                install.Text = "ZenneliaConfig";
+                install.PerformClick();
+            }
+            for (int i = 0; i < 100 && !File.Exists(started); i++)
+                Thread.Sleep(200);
+            Assert.True(File.Exists(started));
         }
 
         [Fact]
