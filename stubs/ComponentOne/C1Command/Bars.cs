@@ -32,7 +32,18 @@ namespace C1.Win.C1Command
         }
 
         public CommandCollection Commands { get { return _commands; } }
-        public ImageList ImageList { get; set; }
+        private ImageList _imageList;
+
+        /// <summary>The images of the commands (by ImageIndex); the views refresh when it is set.</summary>
+        public ImageList ImageList
+        {
+            get { return _imageList; }
+            set
+            {
+                _imageList = value;
+                foreach (C1Command cmd in _commands) cmd.OnChanged();
+            }
+        }
         public bool SmoothImages { get; set; }
         public UIStringsHolder UIStrings { get; private set; }
 
@@ -97,6 +108,7 @@ namespace C1.Win.C1Command
             {
                 item.Holder = _holder;
                 base.InsertItem(index, item);
+                item.OnChanged();
             }
         }
 

@@ -277,6 +277,8 @@ namespace C1.Win.C1Command
         private ButtonLookFlags _look;
 
         internal event EventHandler Changed;
+        /// <summary>Raised when the link gets another command, so that its menu or tool bar is built anew.</summary>
+        internal event EventHandler CommandChanged;
 
         public C1CommandLink() { }
         public C1CommandLink(C1Command command) { Command = command; }
@@ -290,6 +292,7 @@ namespace C1.Win.C1Command
                 _command = value;
                 if (_command != null) _command.Changed += OnCommandChanged;
                 OnChanged();
+                if (CommandChanged != null) CommandChanged(this, EventArgs.Empty);
             }
         }
 
@@ -312,20 +315,40 @@ namespace C1.Win.C1Command
 
         public void AddRange(C1CommandLink[] links)
         {
-            foreach (C1CommandLink link in links) Items.Add(link);
+            foreach (C1CommandLink link in links) Items.Add(Watch(link));
             OnChanged();
         }
 
         public void RemoveRange(int index, int count)
         {
-            for (int i = 0; i < count; i++) Items.RemoveAt(index);
+            for (int i = 0; i < count; i++)
+            {
+                Unwatch(Items[index]);
+                Items.RemoveAt(index);
+            }
             OnChanged();
         }
 
-        protected override void InsertItem(int index, C1CommandLink item) { base.InsertItem(index, item); OnChanged(); }
-        protected override void RemoveItem(int index) { base.RemoveItem(index); OnChanged(); }
-        protected override void SetItem(int index, C1CommandLink item) { base.SetItem(index, item); OnChanged(); }
-        protected override void ClearItems() { base.ClearItems(); OnChanged(); }
+        protected override void InsertItem(int index, C1CommandLink item) { base.InsertItem(index, Watch(item)); OnChanged(); }
+        protected override void RemoveItem(int index) { Unwatch(this[index]); base.RemoveItem(index); OnChanged(); }
+        protected override void SetItem(int index, C1CommandLink item) { Unwatch(this[index]); base.SetItem(index, Watch(item)); OnChanged(); }
+
+        protected override void ClearItems()
+        {
+            foreach (C1CommandLink link in this) Unwatch(link);
+            base.ClearItems();
+            OnChanged();
+        }
+
+        private C1CommandLink Watch(C1CommandLink link)
+        {
+            link.CommandChanged += OnLinkCommandChanged;
+            return link;
+        }
+
+        private void Unwatch(C1CommandLink link) { link.CommandChanged -= OnLinkCommandChanged; }
+
+        private void OnLinkCommandChanged(object sender, EventArgs e) { OnChanged(); }
 
         private void OnChanged() { if (Changed != null) Changed(this, EventArgs.Empty); }
     }
