@@ -280,7 +280,6 @@ namespace Crownwood.DotNetMagic.Controls
                     p.Visible = p == page;
                     p.Selected = p == page;
                 }
-                _header.Visible = !page.FullPage;
                 UpdateState();
                 if (WizardPageEnter != null) WizardPageEnter(page, this);
             }
@@ -288,9 +287,17 @@ namespace Crownwood.DotNetMagic.Controls
 
         private void Step(int delta) { SelectedIndex = _selected + delta; }
 
+        /// <summary>The page texts are set after the pages are added: show them when the wizard shows.</summary>
+        protected override void OnVisibleChanged(EventArgs e)
+        {
+            base.OnVisibleChanged(e);
+            UpdateState();
+        }
+
         private void UpdateState()
         {
             WizardPage page = _selected >= 0 && _selected < _pages.Count ? _pages[_selected] : null;
+            _header.Visible = page == null || !page.FullPage;
             _title.Text = page != null && !string.IsNullOrEmpty(page.Title) ? page.Title : _wizardTitle;
             _subTitle.Text = page != null ? page.SubTitle : "";
             bool last = _selected >= _pages.Count - 1;
