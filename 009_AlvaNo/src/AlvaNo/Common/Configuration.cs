@@ -358,7 +358,7 @@ namespace AlvaNo.Common
                 C1ZipFile	zipFile = new C1ZipFile();
                 zipFile.Open(backupName);
                 // Version 1 laden
-                Project.RestoreV1(zipFile, Zennelia.Environment.DataPath, "FL-Manager Beispiel", "Kopieren");
+                Project.RestoreV1(zipFile, Zennelia.Common.Facilities.AssureBackslash(Zennelia.Environment.DataPath), "FL-Manager Beispiel", "Kopieren");
                 return true;
             }
 			return false;

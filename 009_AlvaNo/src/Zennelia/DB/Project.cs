@@ -432,7 +432,7 @@ namespace Zennelia.DB
 			set
 			{
 				_proInfo = value;
-				_fullPath = System.IO.Path.GetDirectoryName(_proInfo.Path) + "\\";
+				_fullPath = System.IO.Path.GetDirectoryName(_proInfo.Path) + System.IO.Path.DirectorySeparatorChar;
 				_basePath = (this.Version>0) ? BasePath(_fullPath) : _fullPath;
 			}
 		}
@@ -482,7 +482,7 @@ namespace Zennelia.DB
 		{
 			char[] delimiter = { '\\', '/' };
 			int lastIndex = fullPath.Length-1;
-			if (fullPath.EndsWith("\\")) --lastIndex;
+			if (fullPath.EndsWith("\\") || fullPath.EndsWith("/")) --lastIndex;
 			int pos = fullPath.LastIndexOfAny(delimiter, lastIndex, fullPath.Length-1) + 1;
 			return fullPath.Substring(0, pos);
 		}

@@ -87,8 +87,8 @@ namespace Zennelia.Printing
 			float y = parent.Y + _style.Padding.Top;
 			foreach (Part part in _parts)
 			{
-				graphics.DrawString(part.Text, part.Font, part.Style._textBrush, x, y, format);
-				x += graphics.MeasureString(part.Text, part.Font, PointF.Empty, format).Width;
+				graphics.DrawString(part.Text, CymeRa.PageFont(part.Font), part.Style._textBrush, x, y, format);
+				x += graphics.MeasureString(part.Text, CymeRa.PageFont(part.Font), PointF.Empty, format).Width;
 			}
 			_document.RenderFlag = true;
 			return _height;

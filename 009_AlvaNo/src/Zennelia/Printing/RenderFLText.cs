@@ -66,7 +66,7 @@ namespace Zennelia.Printing
 			StringFormat format = new StringFormat(_style._stringFormat);
 			format.LineAlignment = StringAlignment.Near;
 			format.FormatFlags &= ~StringFormatFlags.NoWrap;
-			graphics.DrawString(_text, _style.Font, _style._textBrush, rect, format);
+			graphics.DrawString(_text, CymeRa.PageFont(_style.Font), _style._textBrush, rect, format);
 
 			_document.RenderFlag = true;
 			return _height;

@@ -69,20 +69,20 @@ namespace Zennelia.Printing
 			float pageRight = right - RevisionWidth;
 
 			if (_index != null)
-				graphics.DrawString(_index, style.Font, style._textBrush, left, y, format);
+				graphics.DrawString(_index, CymeRa.PageFont(style.Font), style._textBrush, left, y, format);
 			float titleX = left + IndexWidth;
 			string title = _title != null ? _title : "";
-			graphics.DrawString(title, style.Font, style._textBrush, titleX, y, format);
+			graphics.DrawString(title, CymeRa.PageFont(style.Font), style._textBrush, titleX, y, format);
 
 			if (_pageNo != null)
 			{
-				float pageWidth = graphics.MeasureString(_pageNo, style.Font, PointF.Empty, format).Width;
-				graphics.DrawString(_pageNo, style.Font, style._textBrush, pageRight - pageWidth, y, format);
+				float pageWidth = graphics.MeasureString(_pageNo, CymeRa.PageFont(style.Font), PointF.Empty, format).Width;
+				graphics.DrawString(_pageNo, CymeRa.PageFont(style.Font), style._textBrush, pageRight - pageWidth, y, format);
 
 				// Punktlinie zwischen Titel und Seite
-				float dotsFrom = titleX + graphics.MeasureString(title, style.Font, PointF.Empty, format).Width + 2f;
+				float dotsFrom = titleX + graphics.MeasureString(title, CymeRa.PageFont(style.Font), PointF.Empty, format).Width + 2f;
 				float dotsTo = pageRight - PageWidth;
-				float dotWidth = graphics.MeasureString(". ", style.Font, PointF.Empty, format).Width;
+				float dotWidth = graphics.MeasureString(". ", CymeRa.PageFont(style.Font), PointF.Empty, format).Width;
 				if (dotWidth > 0 && dotsTo > dotsFrom)
 				{
 					int count = (int)((dotsTo - dotsFrom) / dotWidth);
@@ -90,7 +90,7 @@ namespace Zennelia.Printing
 				}
 			}
 			if (_revision != null)
-				graphics.DrawString(_revision, style.Font, style._textBrush, right - RevisionWidth + 2f, y, format);
+				graphics.DrawString(_revision, CymeRa.PageFont(style.Font), style._textBrush, right - RevisionWidth + 2f, y, format);
 
 			_document.RenderFlag = true;
 			return style.Height;

@@ -105,7 +105,7 @@ namespace Zennelia.Printing
 				StringFormat format = new StringFormat();
 				format.Alignment = paragraph.Alignment == HorizontalAlignment.Center ? StringAlignment.Center
 					: paragraph.Alignment == HorizontalAlignment.Right ? StringAlignment.Far : StringAlignment.Near;
-				graphics.DrawString(paragraph.Text, paragraph.Font, _style._textBrush,
+				graphics.DrawString(paragraph.Text, CymeRa.PageFont(paragraph.Font), _style._textBrush,
 					new RectangleF(x, y, width, paragraph.Height), format);
 				y += paragraph.Height;
 			}

@@ -186,7 +186,7 @@ namespace AlvaNo.Common.Processor
             }
             //
             char[]      split   = new char [] { '\\', '/' }; 
-            string      backup  = comment.Substring(start);
+            string      backup  = zipFile.Comment.Substring(start);
             backup              = backup.TrimEnd(split);	
             if(!IsRelativeEntry(backup))
             {
@@ -248,7 +248,7 @@ namespace AlvaNo.Common.Processor
                 progress.Info       = string.Format("Wiederherstellung des Projektes\r\n{0}", projectName);
                 if (progress.Progress(zipFile, restorePath))
                 {
-                    string  projectFile = Path.Combine(restore, "ProjectData.FLdb");
+                    string  projectFile = Path.Combine(restore, Zennelia.DB.Project.NewFileName);
                     AddToProjectlist(projectFile);
                 }
                 else

@@ -10,7 +10,7 @@ namespace Zennelia.API.DB
 	/// <summary>
 	/// Projekte und Positionen in der FL-Datenbank.
 	/// Die Liste der aktiven Projekte steht in BasePath/FLPROJEKTE.CFG (Abschnitte PROJEKT1..n, wie
-	/// Zennelia.DB.ProjectFile sie liest). Ein Projekt ist ein Verzeichnis DataPath/Projektname mit der
+	/// Zennelia.DB.ProjectFile sie liest). Ein Projekt ist ein Verzeichnis DataPath/FLProjekt_Datum-Name mit der
 	/// Datenbankdatei PROJECTDATA.FLDB: der Projektkopf als PROINFO unter (K_PROINFO, 0, 0), jede
 	/// Position als PositionRecord unter (K_POSINFO, Programmschlüssel, Positionsnummer).
 	/// Die Datensätze schreibt und liest die Datenbank-Engine (FLDBBase).
@@ -115,14 +115,39 @@ namespace Zennelia.API.DB
 			}
 		}
 
+		private const string FOLDERPREFIX = "FLProjekt_";
+
+		/// <summary>
+		/// das Verzeichnis des Projekts exchange.ProjectName in exchange.DataPath: eines der
+		/// Verzeichnisse FLProjekt_* dort, dessen Projektdatei den Namen trägt; null, wenn es keins gibt
+		/// </summary>
 		private static string ProjectFolder(ref EXCHANGE exchange)
 		{
-			return Path.Combine(exchange.DataPath != null ? exchange.DataPath : "", exchange.ProjectName != null ? exchange.ProjectName : "");
+			if (exchange.DataPath == null || !Directory.Exists(exchange.DataPath))
+				return null;
+			foreach (string folder in Directory.GetDirectories(exchange.DataPath, FOLDERPREFIX + "*"))
+			{
+				PROINFO info = new PROINFO();
+				if (ReadHeader(Path.Combine(folder, ProjectFileName), ref info) && string.Compare(info.Name, exchange.ProjectName, true) == 0)
+					return folder;
+			}
+			return null;
+		}
+
+		/// <summary>Verzeichnis für ein neues Projekt: FLProjekt_Datum-Name (mit Zähler, wenn es das schon gibt)</summary>
+		private static string NewProjectFolder(string dataPath, string name)
+		{
+			string folder = Path.Combine(dataPath, FOLDERPREFIX + DateTime.Now.ToString("yyyy-MM-dd") + "-" + Zennelia.Common.Helper.RemoveInvalidChars(name));
+			string result = folder;
+			for (int i = 2; Directory.Exists(result); i++)
+				result = folder + "(" + i + ")";
+			return result;
 		}
 
 		private static string ProjectFile(ref EXCHANGE exchange)
 		{
-			return Path.Combine(ProjectFolder(ref exchange), ProjectFileName);
+			string folder = ProjectFolder(ref exchange);
+			return folder != null ? Path.Combine(folder, ProjectFileName) : "";
 		}
 
 		private static bool ReadHeader(string file, ref PROINFO info)
@@ -314,7 +339,7 @@ namespace Zennelia.API.DB
 				return 0;
 			}
 
-			/// <summary>nimmt eine Projektdatei in die Liste auf; liefert ihren Index oder -1</summary>
+			/// <summary>nimmt eine Projektdatei in die Liste auf; liefert ihre Kennung (ab 1) oder -1</summary>
 			public static int ToActiv(string file)
 			{
 				return ToActiv(file, null);
@@ -340,7 +365,7 @@ namespace Zennelia.API.DB
 					WriteHeader(file, info);
 				}
 				WriteEntry(list, index, file, info);
-				return index;
+				return (int)info.Ident;
 			}
 
 			/// <summary>legt das Projekt DataPath/ProjectName an und nimmt es in die Liste auf</summary>
@@ -348,10 +373,11 @@ namespace Zennelia.API.DB
 			{
 				if (exchange.ProjectName == null || exchange.ProjectName.Trim().Length == 0)
 					return -1;
-				string file = ProjectFile(ref exchange);
-				if (File.Exists(file))
+				if (File.Exists(ProjectFile(ref exchange)) || exchange.DataPath == null || !Directory.Exists(exchange.DataPath))
 					return -1;
-				Directory.CreateDirectory(ProjectFolder(ref exchange));
+				string folder = NewProjectFolder(exchange.DataPath, exchange.ProjectName);
+				Directory.CreateDirectory(folder);
+				string file = Path.Combine(folder, ProjectFileName);
 				PROINFO info = new PROINFO();
 				info.Name = exchange.ProjectName;
 				info.Author = exchange.Author;
@@ -374,7 +400,7 @@ namespace Zennelia.API.DB
 			public static int Delete(ref EXCHANGE exchange)
 			{
 				string folder = ProjectFolder(ref exchange);
-				if (!File.Exists(ProjectFile(ref exchange)))
+				if (folder == null)
 					return -1;
 				Remove(ref exchange);
 				Directory.Delete(folder, true);
@@ -384,24 +410,28 @@ namespace Zennelia.API.DB
 			/// <summary>kopiert das Projekt nach dst.DataPath/dst.ProjectName (mit neuem Namen und Autor)</summary>
 			public static int Copy(ref EXCHANGE src, ref EXCHANGE dst)
 			{
-				string from = ProjectFolder(ref src), to = ProjectFolder(ref dst);
-				if (!File.Exists(ProjectFile(ref src)) || Directory.Exists(to))
+				string from = ProjectFolder(ref src);
+				if (from == null || ProjectFolder(ref dst) != null || dst.DataPath == null || !Directory.Exists(dst.DataPath))
 					return -1;
+				string to = NewProjectFolder(dst.DataPath, dst.ProjectName);
 				CopyFolder(from, to);
-				return SetNameAndAuthor(ProjectFile(ref dst), dst.ProjectName, dst.Author, true);
+				return SetNameAndAuthor(Path.Combine(to, ProjectFileName), dst.ProjectName, dst.Author, true);
 			}
 
 			/// <summary>verschiebt das Projekt nach dst.DataPath/dst.ProjectName; liefert 1, wenn es gelang</summary>
 			public static int Move(ref EXCHANGE src, ref EXCHANGE dst)
 			{
-				string from = ProjectFolder(ref src), to = ProjectFolder(ref dst);
-				if (!File.Exists(ProjectFile(ref src)) || Directory.Exists(to))
+				string from = ProjectFolder(ref src);
+				if (from == null || dst.DataPath == null || !Directory.Exists(dst.DataPath))
 					return 0;
 				IniFile list = ListFile();
 				int index = ListIndexOfFile(list, ProjectFile(ref src));
+				string to = Path.Combine(dst.DataPath, Path.GetFileName(from));
+				if (Directory.Exists(to))
+					return 0;
 				CopyFolder(from, to);
 				Directory.Delete(from, true);
-				string file = ProjectFile(ref dst);
+				string file = Path.Combine(to, ProjectFileName);
 				SetNameAndAuthor(file, dst.ProjectName, dst.Author, false);
 				if (index >= 0)
 				{
@@ -438,10 +468,8 @@ namespace Zennelia.API.DB
 				PROINFO info = new PROINFO();
 				if (!ReadHeader(oldFile, ref info) || info.Name == null || info.Name.Length == 0)
 					return 0;
-				string folder = Path.Combine(destination, info.Name);
+				string folder = NewProjectFolder(destination, info.Name);
 				string file = Path.Combine(folder, ProjectFileName);
-				if (File.Exists(file))
-					return 0;
 				Directory.CreateDirectory(folder);
 				File.Copy(oldFile, file);
 				string oldFolder = Path.GetDirectoryName(oldFile);
