@@ -178,7 +178,12 @@ Module ServiceFunctions
             myProcess.StartInfo.FileName = path
             myProcess.Start()
         Catch ex As Exception
-            MsgBox(ex.Message & vbCrLf & " <" & path & ">")
+            ' Mono cannot open a document by itself; xdg-open hands it to its program there.
+            Try
+                Process.Start("xdg-open", ControlChars.Quote & path & ControlChars.Quote)
+            Catch
+                MsgBox(ex.Message & vbCrLf & " <" & path & ">")
+            End Try
         End Try
     End Sub
 

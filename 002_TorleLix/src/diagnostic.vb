@@ -279,12 +279,8 @@ Module diagnostic
         ' content and the file is not locked.
         m_SW.Close()
 
-        ' File im Editor anzeigen
-        Dim frm As New Process
-        ' Only a file name is set, so .NET Framework's default shell execution opens the .TXT with
-        ' its associated program.
-        frm.StartInfo.FileName = GetZenneliaStatusFilename()
-        frm.Start()
+        ' File im Editor anzeigen: the .TXT opens with its associated program.
+        ShowWindowsDataWithApplication(GetZenneliaStatusFilename())
 
         m_AnalysisDone = True
 

@@ -206,6 +206,8 @@ Partial Friend Class frmDialogFull
     Private Sub cbServer_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbServer.SelectedValueChanged
         If m_statusLoad Then Exit Sub
         Dim cb As ComboBox = DirectCast(sender, ComboBox)
+        ' Mono raises this with no item selected while the selected entry is removed.
+        If cb.SelectedItem Is Nothing Then Exit Sub
         cb.Refresh()
         If cb.SelectedItem.ToString <> m_CurrentServer.name Then
             m_CurrentServer = GetServerInfoFromList(cb.SelectedItem.ToString)
