@@ -30,9 +30,9 @@ namespace JalbeRa.Tests
 
         static JalbeRaTests()
         {
-            // Mono reads these once the registry or a special folder is first asked for.
+            // Mono reads these once the registry or a special folder is first asked for; HOME it takes at the
+            // start of the test host, which JalbeRa.runsettings gives a home of its own.
             System.Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(Root, "registry"));
-            System.Environment.SetEnvironmentVariable("HOME", Path.Combine(Root, "home"));
             System.Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(Root, "data"));
         }
 
