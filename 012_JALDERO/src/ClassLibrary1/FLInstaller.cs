@@ -19,7 +19,7 @@ namespace ClassLibrary1
         public FLInstaller()
         {
             m_LogPath = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData);
-            m_LogPath = Path.Combine(m_LogPath, "Zennelia\\ZenneliaSetup.log");
+            m_LogPath = Path.Combine(m_LogPath, "Zennelia", "ZenneliaSetup.log");
 
             log("Start Setup");
             InitializeComponent();
@@ -42,8 +42,8 @@ namespace ClassLibrary1
                 string strProgFolder = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData);
 
                 //Delete install package zip-file   
-                string sourcePath = Path.Combine(strProgFolder, "Zennelia\\FLInstall.zip");
-                sourcePath = Path.Combine(strProgFolder, "Zennelia\\FLService.zip");
+                string sourcePath = Path.Combine(strProgFolder, "Zennelia", "FLInstall.zip");
+                sourcePath = Path.Combine(strProgFolder, "Zennelia", "FLService.zip");
                 if (File.Exists(sourcePath))
                 {
                     log("Lösche '" + sourcePath + "'");
@@ -52,7 +52,7 @@ namespace ClassLibrary1
 
                 log("Starte Installation mit '" + sourcePath + "'");
 
-                string strPath = Path.Combine(strProgFolder, "Zennelia\\Service");
+                string strPath = Path.Combine(strProgFolder, "Zennelia", "Service");
 
                 sourcePath = Path.Combine(strPath, "TaltaTro.exe");
                 if (!File.Exists(sourcePath))
@@ -126,7 +126,7 @@ namespace ClassLibrary1
             try
             {
                 String strAllUserPathAndFile = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData);
-                String strFile = Path.Combine(strAllUserPathAndFile, "Zennelia\\FLDisk.cab");
+                String strFile = Path.Combine(strAllUserPathAndFile, "Zennelia", "FLDisk.cab");
                 log("Öffne Archiv <" + strFile + ">");
                 zipFile.Open(strFile);
 

@@ -23,7 +23,7 @@ namespace ProcessStart
 			APP = exe;
 			if (!File.Exists(EXE))
 			{
-				PATH = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "Zennelia\\Service");
+				PATH = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "Zennelia", "Service");
 			}
 			ARG = Param;
 		}

@@ -256,7 +256,7 @@ namespace JALDERO.Install.Const
             if (s != null)
             {
                 if (!s.EndsWith("/") && !s.EndsWith("\\"))
-                    return s + "\\";
+                    return s + System.IO.Path.DirectorySeparatorChar;
             }
             return s;
         }

@@ -259,8 +259,8 @@ namespace JALDERO.Install.Directories
 			_Paths = installFrom;
 
 			_Zennelia = Path.Combine(_Paths, "Zennelia");
-			_Install = Path.Combine(_Paths, "Zennelia\\Installation");
-			_Service = Path.Combine(_Paths, "Zennelia\\Service");
+			_Install = Path.Combine(_Paths, "Zennelia", "Installation");
+			_Service = Path.Combine(_Paths, "Zennelia", "Service");
 			_InstallTmp = _Zennelia;
 		}
 
