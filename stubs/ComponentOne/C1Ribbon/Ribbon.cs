@@ -52,8 +52,12 @@ namespace C1.Win.C1Ribbon
         private Image _smallImage, _largeImage;
         internal readonly List<ToolStripItem> Views = new List<ToolStripItem>();
 
+        private string _id;
+
         public string Name { get; set; }
-        public string ID { get; set; }
+
+        /// <summary>The item's identifier: its Name unless one was set.</summary>
+        public string ID { get { return _id ?? Name; } set { _id = value; } }
         public object Tag { get; set; }
 
         public string Text { get { return _text; } set { _text = value ?? ""; Refresh(); } }
