@@ -5,7 +5,8 @@ Imports Microsoft.Win32
 ''' <summary>
 ''' Paths from the registry keys Globals\Directories (HKLM for the installation, HKCU for the
 ''' user's own values), registry, file, process, socket, GAC and RegAsm helpers of the
-''' configuration. A Boolean currentUser lets a value under HKCU replace the one under HKLM.
+''' configuration. A Boolean currentUser lets a value under HKCU replace the one under HKLM; the
+''' ...LM and ...CU getters give the one value, empty where it is not set.
 ''' </summary>
 Friend Module GlobalFunctions
 
@@ -132,41 +133,40 @@ Friend Module GlobalFunctions
     End Function
 
     Public Function GetBasePathLM() As String
-        Return ReadDirectory(Registry.LocalMachine, mC_RY_Item_BasePath)
+        Return If(ReadDirectory(Registry.LocalMachine, mC_RY_Item_BasePath), "")
     End Function
     Public Function GetBasePathCU() As String
-        Return ReadDirectory(Registry.CurrentUser, mC_RY_Item_BasePath)
+        Return If(ReadDirectory(Registry.CurrentUser, mC_RY_Item_BasePath), "")
     End Function
     Public Function GetBasePath(ByVal currentUser As Boolean) As String
         Return ReadDirectory(mC_RY_Item_BasePath, currentUser)
     End Function
 
     Public Function GetUserPathLM() As String
-        Return ReadDirectory(Registry.LocalMachine, mC_RY_Item_UserPath)
+        Return If(ReadDirectory(Registry.LocalMachine, mC_RY_Item_UserPath), "")
     End Function
     Public Function GetUserPathCU() As String
-        Return ReadDirectory(Registry.CurrentUser, mC_RY_Item_UserPath)
+        Return If(ReadDirectory(Registry.CurrentUser, mC_RY_Item_UserPath), "")
     End Function
     ''' <summary>The user's folder: HKCU UserPath, else the user's name under HKLM UserPath.</summary>
     Public Function GetUserPath(ByVal currentUser As Boolean) As String
-        Dim value As String = Nothing
-        If currentUser Then value = GetUserPathCU()
-        If value Is Nothing AndAlso GetUserPathLM() IsNot Nothing Then value = Path.Combine(GetUserPathLM(), GetUserName())
-        Return value
+        If currentUser AndAlso GetUserPathCU() <> "" Then Return GetUserPathCU()
+        If GetUserPathLM() = "" Then Return Nothing
+        Return Path.Combine(GetUserPathLM(), GetUserName())
     End Function
 
     Public Function GetTempPathLM() As String
-        Return ReadDirectory(Registry.LocalMachine, mC_RY_Item_TempPath)
+        Return If(ReadDirectory(Registry.LocalMachine, mC_RY_Item_TempPath), "")
     End Function
     Public Function GetTempPathCU() As String
-        Return ReadDirectory(Registry.CurrentUser, mC_RY_Item_TempPath)
+        Return If(ReadDirectory(Registry.CurrentUser, mC_RY_Item_TempPath), "")
     End Function
     Public Function GetTempPath(ByVal currentUser As Boolean) As String
         Return ReadDirectory(mC_RY_Item_TempPath, currentUser)
     End Function
 
     Public Function GetDataPathCU() As String
-        Return ReadDirectory(Registry.CurrentUser, mC_RY_Item_DataPath)
+        Return If(ReadDirectory(Registry.CurrentUser, mC_RY_Item_DataPath), "")
     End Function
     Public Function GetDataPath(ByVal currentUser As Boolean) As String
         Return ReadDirectory(mC_RY_Item_DataPath, currentUser)
@@ -279,7 +279,7 @@ Friend Module GlobalFunctions
         m_PathProgram = Addpath(m_PathProgram, "")
         m_PathProgramRoot = GetParentPath(m_PathProgram)
         m_PathRoot = GetRootPath(True)
-        m_PathUser_SetByReg = GetUserPathCU() IsNot Nothing
+        m_PathUser_SetByReg = GetUserPathCU() <> ""
         m_PathUserCU = GetUserPath(True)
         m_PathUserLM = GetUserPathLM()
         m_PathBaseLM = GetBasePathLM()

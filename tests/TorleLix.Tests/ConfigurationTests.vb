@@ -90,4 +90,17 @@ Public Class ConfigurationTests
         Assert.Null(Zugriff.UpdateLicence())
         Assert.Empty(Directory.GetFiles(Path.Combine(Installation.DataRoot, "Basis"), "*.FLZ"))
     End Sub
+
+    <Fact>
+    Public Sub SaveRestoreCopiesTheSettingsToTheMedium()
+        File.WriteAllText(Path.Combine(Installation.DataRoot, "Basis", "AlvaNoHeader.xml"), "<header/>")
+        Dim medium = Directory.CreateDirectory(Path.Combine(Installation.Root, "medium")).FullName
+        Dim dialog As New frmSaveRestore
+        dialog.Show()
+        dialog.rbSettingsToStick.PerformClick()
+        dialog.txTransportPath.Text = medium
+        dialog.cmdSaveRestore.PerformClick()
+        Assert.Equal("<header/>", File.ReadAllText(Path.Combine(medium, "ZenneliaSettings", "AlvaNoHeader.xml")))
+        dialog.Close()
+    End Sub
 End Class
