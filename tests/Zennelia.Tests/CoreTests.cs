@@ -88,8 +88,7 @@ namespace Zennelia.Tests
             FLDisk.SetLanguageShell(0x407);
             try
             {
-                Shared.ProgramList = null;
-                ProgramList list = Shared.ProgramList;
+                ProgramList list = new ProgramList(true);   // as AlvaNo makes it
                 Assert.Equal("Stahlbau DE", list.Groups["4"].Name);
                 FLProgram program = list.Groups["4"].ProgramList[301];
                 Assert.Equal("Träger", program.Description);
@@ -100,7 +99,6 @@ namespace Zennelia.Tests
             finally
             {
                 File.Delete(xml);
-                Shared.ProgramList = null;
             }
         }
 

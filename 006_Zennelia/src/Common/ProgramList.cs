@@ -365,6 +365,10 @@ namespace Zennelia.Common
 				{
 					prg.ProgramList.Add(program.Key,program);
 				}
+				if(prg != null && program.Exist)
+				{
+					prg.HasExistPrgs = true;
+				}
 			}
 		}
 
