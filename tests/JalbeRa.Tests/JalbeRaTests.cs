@@ -13,6 +13,7 @@ using JALDERO.Install;
 using JALDERO.Install.Const;
 using JALDERO.Install.Directories;
 using JALDERO.Install.Interface;
+using JALDERO.Install.License;
 using JALDERO.Install.PreInstall;
 using JALDERO.Regedit;
 using Microsoft.Win32;
@@ -136,6 +137,31 @@ namespace JalbeRa.Tests
             PreInstaller pre = new PreInstaller { FLDIR = dirs };
             Assert.Equal(expected, pre.SearchFLZ());
             Assert.Null(pre.FLZ.Programs);
+        }
+
+        [Fact]
+        public void LicenceDialog_RefusesALicenceFileItCannotRead()
+        {
+            string dir = Path.Combine(Root, "licencedialog");
+            Directory.CreateDirectory(dir);
+            File.WriteAllBytes(Path.Combine(dir, "FLDisk.FLZ"), new byte[] { 1, 2, 3 });
+            List<string> shown = new List<string>();
+            using (LicenseDialog dialog = new LicenseDialog(dir))
+            using (System.Windows.Forms.Timer timer = new System.Windows.Forms.Timer { Interval = 100 })
+            {
+                // Mono's message box is a form whose text is in msgbox_text; the timer ticks in its modal loop
+                timer.Tick += (sender, e) =>
+                {
+                    foreach (Form box in Application.OpenForms.Cast<Form>().ToList())
+                    {
+                        shown.Add((string)box.GetType().GetField("msgbox_text", Any).GetValue(box));
+                        box.Close();
+                    }
+                };
+                timer.Start();
+                dialog.KUNR = 4711;
+            }
+            Assert.Equal(new[] { "Keine gültige ZENNELIA-Lizenz gewählt." }, shown);
         }
 
         [Fact]
@@ -304,6 +330,19 @@ namespace JalbeRa.Tests
                 string name;
                 dialog.GetValues(out lcidIn, out lcidOut, out server, out name, out update, out cleanUp);
                 Assert.Equal(new object[] { 1031, 1033, false, "", true, false }, new object[] { lcidIn, lcidOut, server, name, update, cleanUp });
+            }
+        }
+
+        [Theory]
+        [InlineData("127.0.0.1", true)]   // the Firebird server of this machine (README: start-firebird.sh)
+        [InlineData("127.0.0.2", false)]  // no server there
+        public void ExtrasDialog_ChecksTheDatabaseServerByName(string server, bool accepted)
+        {
+            using (ExtrasDlg dialog = new ExtrasDlg())
+            {
+                dialog.SetValues(1031, 1031, true, server, false, true);
+                Call(dialog, "_txtServer_KeyDown", null, new KeyEventArgs(Keys.Return));
+                Assert.Equal(accepted, Get<RibbonButton>(dialog, "_sbInstall").Enabled);
             }
         }
 
