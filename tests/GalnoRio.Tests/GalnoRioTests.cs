@@ -97,8 +97,7 @@ namespace GalnoRio.Tests
                 list.Groups[p.Group].ProgramList[key] = twin;
             }
             MainFrame frame = new MainFrame();
-            frame.Show();
-            Application.DoEvents();
+            Dialog(() => { frame.Show(); Application.DoEvents(); });
             return frame;
         }
 
@@ -165,6 +164,8 @@ namespace GalnoRio.Tests
             Timer timer = new Timer { Interval = 300 };
             timer.Tick += delegate
             {
+                foreach (Form box in Application.OpenForms.Cast<Form>().Where(f => f.Modal).ToList())
+                    box.Close();
                 Form main = Application.OpenForms.Cast<Form>().FirstOrDefault(f => f is MainFrame);
                 if (main == null)
                     return;

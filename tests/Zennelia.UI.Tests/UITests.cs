@@ -39,12 +39,15 @@ namespace Zennelia.UI.Tests
         private static void WhileModal(Action action, Action<Form> answer)
         {
             System.Windows.Forms.Timer timer = new System.Windows.Forms.Timer { Interval = 200 };
+            bool answered = false;
             timer.Tick += delegate
             {
                 Form form = Application.OpenForms.Cast<Form>().FirstOrDefault(f => f.Modal);
-                if (form != null)
+                if (form != null && answered)
+                    form.Close();
+                else if (form != null)
                 {
-                    timer.Stop();
+                    answered = true;
                     answer(form);
                 }
             };
@@ -84,13 +87,20 @@ namespace Zennelia.UI.Tests
             bool aborted = false;
             Thread worker = new Thread(() =>
             {
-                progress.Begin(0, 10);
-                progress.StepTo(5);
-                shown = (string)progress.Invoke(new Func<string>(() => progress.Text));
-                progress.Invoke(new MethodInvoker(() => Field<Button>(progress, "_buttonEsc").PerformClick()));
-                while (!progress.IsAborting)
-                    Thread.Sleep(50);
-                aborted = true;
+                try
+                {
+                    progress.Begin(0, 10);
+                    progress.StepTo(5);
+                    shown = (string)progress.Invoke(new Func<string>(() => progress.Text));
+                    progress.Invoke(new MethodInvoker(() => Field<Button>(progress, "_buttonEsc").PerformClick()));
+                    for (int i = 0; i < 100 && !progress.IsAborting; i++)
+                        Thread.Sleep(50);
+                    aborted = progress.IsAborting;
+                }
+                catch (Exception)
+                {
+                    progress.BeginInvoke(new MethodInvoker(progress.Close));
+                }
             });
             worker.Start();
             DialogResult result = progress.ShowDialog();
