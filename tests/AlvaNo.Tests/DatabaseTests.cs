@@ -1,0 +1,70 @@
+using System.IO;
+using Xunit;
+using Zennelia.API.DB;
+using Zennelia.API.DB.Structs;
+
+namespace AlvaNo.Tests
+{
+    /// <summary>
+    /// The project list the start reads and the projects page works on, through Zennelia.DB and the
+    /// database interface over the engine stand-in.
+    /// </summary>
+    public class DatabaseTests
+    {
+        [Fact]
+        public void NewProject_IsListedAtTheNextStart_AndItsNameOnlyOnce()
+        {
+            Machine.Ready();
+            Zennelia.DB.ProjectList list = new Zennelia.DB.ProjectList(null);
+
+            Assert.True(list.New(Machine.DataPath, "Halle Nord", "Tester"));
+            Assert.False(list.New(Machine.DataPath, "Halle Nord", "Tester"));
+
+            Zennelia.DB.ProjectList again = new Zennelia.DB.ProjectList(null);
+            Zennelia.DB.Project project = again.ProjectFromName("Halle Nord");
+            Assert.NotNull(project);
+            Assert.Equal("Tester", project.Author);
+            Assert.True(File.Exists(project.PathAndFile));
+        }
+
+        [Fact]
+        public void Position_ImportedRenamedCopiedAndDeleted()
+        {
+            Machine.Ready();
+            Zennelia.DB.ProjectList list = new Zennelia.DB.ProjectList(null);
+            Assert.True(list.New(Machine.DataPath, "Halle Ost", "Tester"));
+            Assert.True(list.New(Machine.DataPath, "Halle West", "Tester"));
+
+            // the demo backup's project database holds one position of the program Holzbalken
+            string source = Path.Combine(Machine.Root, "demo.fldb");
+            C1.C1Zip.C1ZipFile zip = new C1.C1Zip.C1ZipFile();
+            zip.Open("FL-Manager Beispiel.FLBAK");
+            zip.Entries.Extract(0, source);
+            zip.Close();
+
+            EXCHANGE east = new EXCHANGE();
+            east.DataPath = Machine.DataPath;
+            east.ProjectName = "Halle Ost";
+            east.ProgramName = Zennelia.Common.Shared.ProgramList[101].Name;
+            east.TmpFile = source;
+            east.PositionName = "Pos. 7";
+            Assert.True(Interface.Position.Import(ref east) > 0);
+            Assert.True(Interface.Position.Import(ref east) < 0);   // the name is taken
+
+            EXCHANGE renamed = new EXCHANGE(ref east);
+            renamed.PositionName = "Pos. 8";
+            Assert.True(Interface.Position.Rename(ref east, ref renamed) >= 0);
+
+            EXCHANGE west = new EXCHANGE(ref renamed);
+            west.ProjectName = "Halle West";
+            Assert.True(Interface.Position.Copy(ref renamed, ref west) > 0);
+
+            PositionRecord record = new PositionRecord();
+            Assert.True(Interface.Position.GetProperty(ref west, ref record) > 0);
+            Assert.Equal("Pos. 8", record.Extend.Name);
+
+            Assert.True(Interface.Position.Delete(ref renamed) >= 0);
+            Assert.True(Interface.Position.GetProperty(ref renamed, ref record) < 0);
+        }
+    }
+}

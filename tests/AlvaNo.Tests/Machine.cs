@@ -1,0 +1,83 @@
+using System;
+using System.IO;
+using System.Threading;
+using System.Windows.Forms;
+using Microsoft.Win32;
+using Xunit;
+
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
+namespace AlvaNo.Tests
+{
+    /// <summary>
+    /// An installation of the tests' own: registry, home and the FL folders under a temp folder,
+    /// with the program catalogue of one program (Holzbalken, key 101).
+    /// </summary>
+    internal static class Machine
+    {
+        internal const string Directories = @"Software\Valsatec + Beldevan GmbH\Globals\Directories";
+        internal static readonly string Root = Path.Combine(Path.GetTempPath(), "alvano-tests-" + Guid.NewGuid().ToString("N"));
+        internal static readonly string ExePath = Folder("exe");
+        internal static readonly string BasePath = Folder("base");
+        internal static readonly string DataPath = Folder("data");
+        internal static readonly string UserPath = Folder("user");
+        internal static readonly string TmpPath = Folder("tmp");
+        internal static readonly string UserBasePath = Folder("userbase");
+
+        private static string Folder(string name)
+        {
+            string folder = Path.Combine(Root, name) + "/";
+            Directory.CreateDirectory(folder);
+            return folder;
+        }
+
+        static Machine()
+        {
+            System.Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(Root, "registry"));
+            System.Environment.SetEnvironmentVariable("HOME", Path.Combine(Root, "home"));
+            File.WriteAllText(Path.Combine(ExePath, "FLKeys.INI"),
+                "[GRP1]\nGruppe=1\nName=Holzbau\n[PRG1]\nDBKey=101\nPrg=Balken\nName=Holzbalken\nExeName=Balken\nGruppe=1\nVersion=9.1\n");
+            using (RegistryKey key = Registry.LocalMachine.CreateSubKey(Directories))
+            {
+                key.SetValue("ExePath", ExePath);
+                key.SetValue("BasePath", BasePath);
+                key.SetValue("DataPath", DataPath);
+                key.SetValue("UserPath", UserPath);
+                key.SetValue("TmpPath", TmpPath);
+            }
+            using (RegistryKey key = Registry.CurrentUser.CreateSubKey(Directories))
+                key.SetValue("BasePath", UserBasePath);
+        }
+
+        internal static void Ready() { }
+
+        /// <summary>
+        /// for the next <paramref name="seconds"/> presses the button with one of the texts in every message box that opens
+        /// </summary>
+        internal static void Answer(int seconds, params string[] texts)
+        {
+            Thread thread = new Thread(delegate ()
+            {
+                for (int i = 0; i < seconds * 10; i++)
+                {
+                    Thread.Sleep(100);
+                    System.Collections.ArrayList forms = new System.Collections.ArrayList();
+                    foreach (Form open in Application.OpenForms)
+                        forms.Add(open);
+                    foreach (Form form in forms)
+                        foreach (Control control in form.Controls)
+                        {
+                            Button button = control as Button;
+                            if (button != null && Array.IndexOf(texts, button.Text.Replace("&", "")) >= 0)
+                            {
+                                form.BeginInvoke((MethodInvoker)delegate { button.PerformClick(); });
+                                Thread.Sleep(300);
+                            }
+                        }
+                }
+            });
+            thread.IsBackground = true;
+            thread.Start();
+        }
+    }
+}
