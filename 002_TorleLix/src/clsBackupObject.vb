@@ -25,9 +25,9 @@ Friend Class clsBackupObject
             ' A UNC path loses one leading backslash before splitting. The description is still
             ' the last segment, so "\\srv\share\bak" gives "bak".
             If path.StartsWith("\\") Then
-                sArr = cleanpath.Substring(1).Split(New Char() {"\"c})
+                sArr = cleanpath.Substring(1).Split(New Char() {"\"c, "/"c})
             Else
-                sArr = cleanpath.Split(New Char() {"\"c})
+                sArr = cleanpath.Split(New Char() {"\"c, "/"c})
             End If
             _description = sArr(sArr.Length - 1)
             _folderpath = cleanpath
@@ -53,7 +53,7 @@ Friend Class clsBackupObject
 
             Dim aPath() As String = Nothing
 
-            aPath = _folderpath.Split(New Char() {"\"c})
+            aPath = _folderpath.Split(New Char() {"\"c, "/"c})
             If aPath.Length > 0 Then
                 Return aPath(aPath.Length - 1)
             End If

@@ -103,4 +103,37 @@ Public Class ConfigurationTests
         Assert.Equal("<header/>", File.ReadAllText(Path.Combine(medium, "ZenneliaSettings", "AlvaNoHeader.xml")))
         dialog.Close()
     End Sub
+
+    <Fact>
+    Public Sub BackupIsActivatedAndTheInstallationKeptAsBackup()
+        ' A backup beside the installation, both of more than ten files (a smaller one is taken
+        ' for a leftover and dropped) and with the run-time licence file.
+        Dim backup = Directory.CreateDirectory(Path.Combine(Installation.Root, "Zennelia.Backup", "Release-2025")).FullName
+        File.WriteAllText(Path.Combine(backup, "FLDISK.BIN"), "backup")
+        File.WriteAllText(Path.Combine(Installation.Programs, "FLDISK.BIN"), "current")
+        For i = 1 To 10
+            File.WriteAllText(Path.Combine(Installation.Programs, "FLPart" & i & ".TXT"), "")
+            File.WriteAllText(Path.Combine(backup, "FLPart" & i & ".TXT"), "")
+        Next
+        Using key = Registry.LocalMachine.CreateSubKey("Software\Valsatec + Beldevan GmbH\Globals\Backup")
+            key.SetValue("activeInstallation", "Release-2026")
+        End Using
+
+        Dim form = OpenMainWindow()
+        Assert.Equal({"Release-2025"}, form.comboBackup.Items.Cast(Of Object).Select(Function(item) item.ToString()))
+        Installation.CloseWindows(Sub() Invoke(form, "BackupActivate"))
+        Assert.Equal("backup", File.ReadAllText(Path.Combine(Installation.Programs, "FLDISK.BIN")))
+        Assert.Equal("Release-2025", Zugriff_ActiveInstallation())
+
+        ' The former installation is listed now, and activating it swaps back.
+        form.comboBackup.SelectedItem = form.comboBackup.Items.Cast(Of Object).Single(Function(item) item.ToString() = "Release-2026")
+        Installation.CloseWindows(Sub() Invoke(form, "BackupActivate"))
+        Assert.Equal("current", File.ReadAllText(Path.Combine(Installation.Programs, "FLDISK.BIN")))
+        Assert.True(File.Exists(Path.Combine(Installation.Root, "Zennelia.Backup", "Release-2025", "FLDISK.BIN")))
+        form.Close()
+    End Sub
+
+    Private Shared Function Zugriff_ActiveInstallation() As String
+        Return CStr(Registry.LocalMachine.OpenSubKey("Software\Valsatec + Beldevan GmbH\Globals\Backup").GetValue("activeInstallation"))
+    End Function
 End Class
