@@ -420,7 +420,8 @@ Friend Module GlobalFunctions
 
     Public Sub DirectoryDeleteFiles(ByVal folder As String, ByVal pattern As String)
         If String.IsNullOrEmpty(folder) OrElse Not Directory.Exists(folder) Then Exit Sub
-        For Each f As String In Directory.GetFiles(folder, pattern)
+        ' The pattern is matched without regard to case, as on Windows.
+        For Each f As String In Directory.GetFiles(folder).Where(Function(name) LCase(Path.GetFileName(name)) Like LCase(pattern))
             DeleteFile(f, 0)
         Next
     End Sub

@@ -407,12 +407,13 @@ Partial Friend Class frmDialogFull
         Dim slistInfo As New List(Of String)
         ' Both .CFG files and older .XML files are listed, each shown by its name without the
         ' extension.
-        asInfo = Directory.GetFiles(m_PathUserCU, "*.CFG")
+        ' The patterns are matched without regard to case, as on Windows.
+        asInfo = Directory.GetFiles(m_PathUserCU).Where(Function(f) LCase(f) Like "*.cfg").ToArray()
         For Each sPath In asInfo
             slistInfo.Add(sPath)
         Next
         'alte .XML-Dateien: Name kann "Friloxyz.xml" oder "Zennelia-Setup.xml" sein:
-        asInfo = Directory.GetFiles(m_PathUserCU, "*.XML")
+        asInfo = Directory.GetFiles(m_PathUserCU).Where(Function(f) LCase(f) Like "*.xml").ToArray()
         For Each sPath In asInfo
             slistInfo.Add(sPath)
         Next

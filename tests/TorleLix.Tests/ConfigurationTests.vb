@@ -133,6 +133,21 @@ Public Class ConfigurationTests
         form.Close()
     End Sub
 
+    <Fact>
+    Public Sub MaintenanceDeletesTheUsersCfgAndXmlFiles()
+        For Each name In {"FCC.CFG", "GalnoRio.Layout.XML", "keep.txt"}
+            File.WriteAllText(Path.Combine(Installation.UserFolder, name), "")
+        Next
+        Dim form = OpenMainWindow()
+        Invoke(form, "ShowListBoxCFG")
+        Assert.Equal({"FCC", "GalnoRio.Layout"}, form.chkListCFG.Items.Cast(Of String).OrderBy(Function(name) name))
+        form.chkCFGRemoveAll.Checked = True
+        Invoke(form, "cmdDeleteCFG_Click", form.cmdDeleteCFG, EventArgs.Empty)
+        Assert.Empty(form.chkListCFG.Items)
+        Assert.True(File.Exists(Path.Combine(Installation.UserFolder, "keep.txt")))
+        form.Close()
+    End Sub
+
     Private Shared Function Zugriff_ActiveInstallation() As String
         Return CStr(Registry.LocalMachine.OpenSubKey("Software\Valsatec + Beldevan GmbH\Globals\Backup").GetValue("activeInstallation"))
     End Function
