@@ -148,6 +148,17 @@ Public Class ConfigurationTests
         form.Close()
     End Sub
 
+    <Fact>
+    Public Sub LicenceManagerFindsNoLicenceWhereNoneIsInstalled()
+        Dim manager As New frmLicenceManager
+        Dim shown = Installation.CloseWindows(Sub() manager.Show())
+        ' Only the header rows: there is no licence here, and the manager makes none.
+        Assert.Equal(1, manager.fxLicenceActive.Rows.Count)
+        Assert.Equal(1, manager.fxLicenceSaved.Rows.Count)
+        manager.Close()
+        Assert.Empty(Directory.GetFiles(Path.Combine(Installation.DataRoot, "Basis"), "*.FLZ"))
+    End Sub
+
     Private Shared Function Zugriff_ActiveInstallation() As String
         Return CStr(Registry.LocalMachine.OpenSubKey("Software\Valsatec + Beldevan GmbH\Globals\Backup").GetValue("activeInstallation"))
     End Function
