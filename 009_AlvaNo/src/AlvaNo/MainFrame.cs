@@ -1095,11 +1095,28 @@ namespace AlvaNo
         #endregion
         #region main
 
+        private static FileStream _instanceLock;
+
+        // ein benannter Mutex gilt unter Mono nur im eigenen Prozess: die gesperrte Datei hält die Einzelinstanz
+        private static bool LockInstance()
+        {
+            try
+            {
+                _instanceLock = new FileStream(Path.Combine(Path.GetTempPath(), "AlvaNo.lock"), FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite);
+                _instanceLock.Lock(0, 1);
+                return true;
+            }
+            catch (IOException)
+            {
+                return false;
+            }
+        }
+
         [STAThread]
         static void Main(string[] args)
         {
             _mutex = new Mutex(true, "AlvaNo");
-            if( _mutex.WaitOne(0, false) == true )
+            if( _mutex.WaitOne(0, false) == true && LockInstance() )
             {
                 if (DBVersion == 1)
                 {
