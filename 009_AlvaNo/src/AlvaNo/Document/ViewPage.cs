@@ -47,17 +47,19 @@ namespace AlvaNo.Document
 				int next = 1;
 				if (project == null)
 					return next;
-				Sections.Manager manager = project.SectionManager;
 				for (int row = 1; row < _tree.Rows.Count; row++)
 				{
-					Sections.Section section = manager.SectionFromRow(row);
-					if (section == null || !section.Visible || section.Empty)
+					Processor.Base processor = _tree.Rows[row].UserData as Processor.Base;
+					if (processor == null || !processor.IsSection())
+						continue;
+					Sections.Section section = (Sections.Section)processor.Data;
+					if (!section.Visible)
 					{
 						_tree[row, Sections.Manager.COL_SHEET] = null;
 						continue;
 					}
 					section.PageStart = next;
-					_tree[row, Sections.Manager.COL_SHEET] = next.ToString();
+					_tree[row, Sections.Manager.COL_SHEET] = section.PageCount > 0 ? next.ToString() : null;
 					next += section.PageCount;
 				}
 				return next;
