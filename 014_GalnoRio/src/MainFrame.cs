@@ -475,7 +475,7 @@ namespace GalnoRio
 
         private void _rbnBtnInstall_Click(object sender, EventArgs e)
         {
-            string fileName = Path.Combine(Zennelia.Environment.ExePath, "Label.ID");
+            string fileName = Path.Combine(Zennelia.Environment.ExePath, "LABEL.ID");
             string programVersion;
             if (File.Exists(fileName))
             {

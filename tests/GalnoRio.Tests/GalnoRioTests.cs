@@ -29,9 +29,8 @@ namespace GalnoRio.Tests
 
         static GalnoRioTests()
         {
-            // Mono reads these once the registry or a special folder is first asked for.
+            // Mono reads these once the registry or a special folder is first asked for (HOME: GalnoRio.runsettings).
             System.Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(Root, "registry"));
-            System.Environment.SetEnvironmentVariable("HOME", Path.Combine(Root, "home"));
             System.Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(Root, "data"));
             Directory.CreateDirectory(Path.Combine(Exe, "Deu", "PDF"));
             Directory.CreateDirectory(Path.Combine(Exe, "Enu"));
@@ -52,7 +51,7 @@ namespace GalnoRio.Tests
                 File.Copy(options.OutputAssembly, Path.Combine(Exe, copy));
             using (FileStream db = File.Create(Path.Combine(Exe, "FLDB900.DLL")))
                 db.SetLength(800000);
-            File.WriteAllText(Path.Combine(Exe, "Label.ID"), "Zennelia 2026.1\nBuild 4711\n");
+            File.WriteAllText(Path.Combine(Exe, "LABEL.ID"), "Zennelia 2026.1\nBuild 4711\n");
             File.WriteAllText(Path.Combine(Exe, "ZenneliaSetup.log"), "setup log\n");
             File.WriteAllText(Path.Combine(Exe, "Deu", "fl-info-Balken.rtf"), @"{\rtf1\ansi Holzbalken nach EC 5\par}");
             File.WriteAllText(Path.Combine(Exe, "Deu", "PDF", "Balken.pdf"), "%PDF-1.1\n");
