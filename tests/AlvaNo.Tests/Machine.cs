@@ -37,6 +37,11 @@ namespace AlvaNo.Tests
             System.Environment.SetEnvironmentVariable("HOME", Path.Combine(Root, "home"));
             File.WriteAllText(Path.Combine(ExePath, "FLKeys.INI"),
                 "[GRP1]\nGruppe=1\nName=Holzbau\n[PRG1]\nDBKey=101\nPrg=Balken\nName=Holzbalken\nExeName=Balken\nGruppe=1\nVersion=9.1\n");
+            // the engine's files the start checks, the demo backup the first start restores
+            foreach (string file in new string[] { "FLDB900.dll", "FLDB901.dll" })
+                if (File.Exists(file))
+                    File.Copy(file, Path.Combine(ExePath, file));
+            File.Copy("FL-Manager Beispiel.FLBAK", Path.Combine(BasePath, "FL-Manager Beispiel.FLBAK"));
             using (RegistryKey key = Registry.LocalMachine.CreateSubKey(Directories))
             {
                 key.SetValue("ExePath", ExePath);

@@ -1,0 +1,80 @@
+using System.Drawing;
+using System.IO;
+using System.Windows.Forms;
+using AlvaNo.Common;
+using Xunit;
+
+namespace AlvaNo.Tests
+{
+    /// <summary>
+    /// The main window as the program opens it: first run in demo mode, the view menu, the window state.
+    /// </summary>
+    public class MainWindowTests
+    {
+        private static MainFrame Open()
+        {
+            Machine.Ready();
+            Machine.Answer(30, "OK", "Ja");
+            MainFrame frame = new MainFrame();
+            frame.Show();
+            Application.DoEvents();
+            return frame;
+        }
+
+        [Fact]
+        public void FirstRunInDemo_RestoresTheDemoProject()
+        {
+            MainFrame frame = Open();
+            try
+            {
+                Assert.True(MainFrame.IsDemo);
+                Assert.NotNull(MainFrame.ProjectList.ProjectFromName("FL-Manager Beispiel"));
+            }
+            finally
+            {
+                frame.Close();
+            }
+        }
+
+        [Fact]
+        public void ViewMenu_SelectsTheProgramAndTheProjectPage()
+        {
+            MainFrame frame = Open();
+            try
+            {
+                ViewManager views = frame.ViewManager;
+                Assert.IsType<AlvaNo.Projects.ViewPage>(views.SelectedPage);
+                Assert.True(views.SelectPage(typeof(AlvaNo.Programmes.ViewPage)));
+                Application.DoEvents();
+                Assert.IsType<AlvaNo.Programmes.ViewPage>(views.SelectedPage);
+                Assert.True(views.SelectPage(typeof(AlvaNo.Projects.ViewPage)));
+                Application.DoEvents();
+                Assert.IsType<AlvaNo.Projects.ViewPage>(views.SelectedPage);
+            }
+            finally
+            {
+                frame.Close();
+            }
+        }
+
+        [Fact]
+        public void Closing_KeepsTheWindowPlacementForTheNextStart()
+        {
+            MainFrame frame = Open();
+            frame.Bounds = new Rectangle(40, 50, 760, 520);
+            frame.Close();
+            Application.DoEvents();
+            Assert.True(File.Exists(Path.Combine(Machine.UserPath, FileNames.StateFileName)));
+
+            MainFrame again = Open();
+            try
+            {
+                Assert.Equal(new Size(760, 520), again.Size);
+            }
+            finally
+            {
+                again.Close();
+            }
+        }
+    }
+}
