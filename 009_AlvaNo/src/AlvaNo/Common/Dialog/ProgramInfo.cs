@@ -357,7 +357,7 @@ namespace AlvaNo.Common.Dialog
 			_listProperty.Items[5].SubItems.Add("FLM");
 
             AlvaNo.Common.VersionInfo file_version = new AlvaNo.Common.VersionInfo();
-            file_version.File = Zennelia.Environment.ExePath + "fldb900.dll";
+            file_version.File = Zennelia.Environment.ExePath + "FLDB900.dll";
 			_listProperty.Items[6].SubItems.Add(file_version.FileVersion);
 		}
 
