@@ -428,12 +428,12 @@ namespace GalnoRio
 
         private void _rbnBtnZenneliaHome_Click(object sender, EventArgs e)
         {
-            Process.Start("http://www.zennelia.example");
+            ShellExecute.ShowFile("http://www.zennelia.example", null, false);
         }
 
         private void _rbnBtnSSV_Click(object sender, EventArgs e)
         {
-            Process.Start("http://www.zennelia.example/SSV_Kunden.htm");
+            ShellExecute.ShowFile("http://www.zennelia.example/SSV_Kunden.htm", null, false);
         }
 
         private void _rbnSplitInfo_DropDown(object sender, EventArgs e)

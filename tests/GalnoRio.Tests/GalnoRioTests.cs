@@ -366,6 +366,12 @@ namespace GalnoRio.Tests
             string install = Dialog(() => Click(Field<RibbonButton>(frame, "_rbnBtnInstall")));
             Click(Field<RibbonButton>(frame, "_rbnBtnSendMail"));
             string about = Dialog(() => Click(Field<RibbonButton>(frame, "_rbnBtnAbout")));
+            FieldInfo opener = typeof(ShellExecute).GetField("Opener", Any);
+            opener.SetValue(null, Path.Combine(Exe, "FLExplorer.exe"));
+            Click(Field<RibbonButton>(frame, "_rbnBtnZenneliaHome"));
+            for (int i = 0; i < 50 && !StartedLines().Contains("http://www.zennelia.example"); i++)
+                System.Threading.Thread.Sleep(100);
+            opener.SetValue(null, "xdg-open");
             frame.Close();
             sink.Kill();
 
@@ -376,6 +382,7 @@ namespace GalnoRio.Tests
             Assert.Contains("ZenneliaSetup.log", mail);
             Assert.Contains("Startprogramm", about);
             Assert.Contains("FLS", about);
+            Assert.Contains("http://www.zennelia.example", StartedLines());
         }
 
         [Fact]
