@@ -181,12 +181,15 @@ namespace GalnoRio.Tests
                 main.Close();
             };
             timer.Start();
+            FLDisk.SetLanguageShell(1033);
             typeof(MainFrame).Assembly.GetType("GalnoRio.Program").GetMethod("Main", Any).Invoke(null, null);
             timer.Dispose();
+            int language = System.Threading.Thread.CurrentThread.CurrentUICulture.LCID;
+            FLDisk.SetLanguageShell(1031);
 
             Assert.EndsWith("( Demo )", title);
             Assert.Equal("False", second);
-            Assert.Equal(1031, System.Threading.Thread.CurrentThread.CurrentUICulture.LCID);
+            Assert.Equal(1033, language);
         }
 
         [Fact]
