@@ -36,8 +36,21 @@ namespace Crownwood.DotNetMagic.Controls
             set { _title = value ?? ""; if (TitleChanged != null) TitleChanged(this, EventArgs.Empty); }
         }
 
+        internal bool IsSelected;
+        internal TabControl Owner;
+
         public int ImageIndex { get; set; } = -1;
-        public bool Selected { get; set; }
+
+        /// <summary>Setting it selects the page in its tab control, as a click on its tab does.</summary>
+        public bool Selected
+        {
+            get { return IsSelected; }
+            set
+            {
+                IsSelected = value;
+                if (value && Owner != null) Owner.SelectedTab = this;
+            }
+        }
         public Color SelectBackColor { get; set; }
         public Color SelectTextColor { get; set; }
         public Color SelectTextBackColor { get; set; }
@@ -134,6 +147,7 @@ namespace Crownwood.DotNetMagic.Controls
                 TabPage p = page;
                 var button = new ToolStripButton(p.Title) { ImageIndex = p.ImageIndex, Tag = p };
                 button.Click += delegate { SelectedTab = p; };
+                p.Owner = this;
                 p.TitleChanged -= OnTitleChanged;
                 p.TitleChanged += OnTitleChanged;
                 _strip.Items.Add(button);
@@ -141,7 +155,7 @@ namespace Crownwood.DotNetMagic.Controls
             if (_selected < 0 || _selected >= _pages.Count)
             {
                 int wanted = 0;
-                for (int i = 0; i < _pages.Count; i++) if (_pages[i].Selected) wanted = i;
+                for (int i = 0; i < _pages.Count; i++) if (_pages[i].IsSelected) wanted = i;
                 _selected = _pages.Count == 0 ? -1 : wanted;
             }
             ShowSelected();
@@ -157,7 +171,7 @@ namespace Crownwood.DotNetMagic.Controls
             TabPage current = SelectedTab;
             foreach (TabPage p in _pages)
             {
-                p.Selected = p == current;
+                p.IsSelected = p == current;
                 if (p == current && p.Parent != _body) _body.Controls.Add(p);
                 p.Visible = p == current;
             }
@@ -278,7 +292,7 @@ namespace Crownwood.DotNetMagic.Controls
                 {
                     if (p == page && p.Parent != _body) _body.Controls.Add(p);
                     p.Visible = p == page;
-                    p.Selected = p == page;
+                    p.IsSelected = p == page;
                 }
                 UpdateState();
                 if (WizardPageEnter != null) WizardPageEnter(page, this);
