@@ -64,9 +64,14 @@ Partial Class frmDialogFull
         '
         sUserFileFull = Path.Combine(sUserPath, sUserFile)
         Try
-            ' Append is False, so every start truncates the global log. If the writer cannot be
-            ' created and the file already exists, another running instance is assumed to hold it.
-            _globalProtocol = New StreamWriter(sUserFileFull, False)
+            ' Every start empties the global log. If the file cannot be opened and locked and it
+            ' already exists, another running instance is assumed to hold it.
+            ' The lock is what a second instance meets where open files are shared (Mono).
+            Dim protocolStream As New FileStream(sUserFileFull, FileMode.OpenOrCreate, FileAccess.Write, FileShare.Read)
+            protocolStream.Lock(0, 1)
+            protocolStream.SetLength(0)
+            _globalProtocol = New StreamWriter(protocolStream)
+            _globalProtocolFile = sUserFileFull
         Catch ioex As Exception
             If File.Exists(sUserFileFull) Then
                 Dim Info As String
