@@ -59,7 +59,7 @@ public class PositionStartNew : System.Windows.Forms.Form
             if(!grp.IsService && grp.ProgramList.Count > 0)
             {
                 TreeNode node = new TreeNode(grp.Name, grp.IconID, grp.IconID);
-                node.Tag = grp.ProgramList; // Progremliste speichern
+                node.Tag = new SortedList(grp.ProgramList); // Progremliste speichern
                 _treeGroups.Nodes[0].Nodes.Add(node);
 
                 // Alle Programme in alle Programm
