@@ -211,6 +211,9 @@ namespace C1.Win.C1PrintPreview
             }
         }
 
+        /// <summary>Appends a page image to the pages shown.</summary>
+        public void AddPage(Image page) { _pages.AddRange(new[] { page }); }
+
         /// <summary>The page shown at the top (1-based); setting it scrolls there.</summary>
         public int StartPage
         {
