@@ -11,29 +11,47 @@ namespace AlvaNo.Tests
     /// </summary>
     public class DatabaseTests
     {
+        private static EXCHANGE NewProject(string name)
+        {
+            EXCHANGE exchange = new EXCHANGE();
+            exchange.DataPath = Machine.DataPath;
+            exchange.ProjectName = name;
+            exchange.Author = "Tester";
+            return exchange;
+        }
+
         [Fact]
         public void NewProject_IsListedAtTheNextStart_AndItsNameOnlyOnce()
         {
             Machine.Ready();
-            Zennelia.DB.ProjectList list = new Zennelia.DB.ProjectList(null);
+            EXCHANGE north = NewProject("Halle Nord");
+            try
+            {
+                Assert.True(Interface.Project.New(ref north) > 0);
+                Assert.True(Interface.Project.New(ref north) < 0);
 
-            Assert.True(list.New(Machine.DataPath, "Halle Nord", "Tester"));
-            Assert.False(list.New(Machine.DataPath, "Halle Nord", "Tester"));
-
-            Zennelia.DB.ProjectList again = new Zennelia.DB.ProjectList(null);
-            Zennelia.DB.Project project = again.ProjectFromName("Halle Nord");
-            Assert.NotNull(project);
-            Assert.Equal("Tester", project.Author);
-            Assert.True(File.Exists(project.PathAndFile));
+                Zennelia.DB.ProjectList again = new Zennelia.DB.ProjectList(null);
+                Zennelia.DB.Project project = again.ProjectFromName("Halle Nord");
+                Assert.NotNull(project);
+                Assert.Equal("Tester", project.Author);
+                Assert.True(File.Exists(project.PathAndFile));
+            }
+            finally
+            {
+                // the list the main window's first run finds empty
+                Interface.Project.Remove(ref north);
+            }
         }
 
         [Fact]
         public void Position_ImportedRenamedCopiedAndDeleted()
         {
             Machine.Ready();
-            Zennelia.DB.ProjectList list = new Zennelia.DB.ProjectList(null);
-            Assert.True(list.New(Machine.DataPath, "Halle Ost", "Tester"));
-            Assert.True(list.New(Machine.DataPath, "Halle West", "Tester"));
+            EXCHANGE newEast = NewProject("Halle Ost"), newWest = NewProject("Halle West");
+            Assert.True(Interface.Project.New(ref newEast) > 0);
+            Assert.True(Interface.Project.New(ref newWest) > 0);
+            Interface.Project.Remove(ref newEast);
+            Interface.Project.Remove(ref newWest);
 
             // the demo backup's project database holds one position of the program Holzbalken
             string source = Path.Combine(Machine.Root, "demo.fldb");
