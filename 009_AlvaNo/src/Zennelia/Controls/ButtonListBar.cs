@@ -158,6 +158,15 @@ namespace Zennelia.Controls
 			ShowSelected();
 		}
 
+		/// <summary>
+		/// die Schaltflächen entstehen neu, wenn das Fenster erscheint: der Designer setzt Text und Bild der Einträge erst nach Items.AddRange
+		/// </summary>
+		protected override void OnCreateControl()
+		{
+			base.OnCreateControl();
+			CreateButtons();
+		}
+
 		private void button_Click(object sender, EventArgs e)
 		{
 			SelectedItem = (int)((Control)sender).Tag;
