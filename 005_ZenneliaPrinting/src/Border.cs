@@ -59,9 +59,19 @@ namespace Zennelia.Printing
 			get { return _side == EnumBorderSide.None; }
 		}
 
+		/// <summary>
+		/// Rand an allen vier Seiten; false nimmt einen solchen Rahmen weg.
+		/// </summary>
 		public bool Frame
 		{
 			get { return _side == AllSides; }
+			set
+			{
+				if (value)
+					_side = AllSides;
+				else if (Frame)
+					_side = EnumBorderSide.None;
+			}
 		}
 
 		public void Render(RectangleF rect, Graphics graphics)

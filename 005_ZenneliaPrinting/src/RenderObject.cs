@@ -46,6 +46,7 @@ namespace Zennelia.Printing
 		public virtual float Width
 		{
 			get { return _width; }
+			set { _width = value; }
 		}
 
 		public virtual Style Style

@@ -240,6 +240,20 @@ namespace Zennelia.Printing
 			_body   = new TableSingleBand(this, style);
 		}
 		
+		/// <summary>
+		/// Breite der Tabelle; die Bänder folgen ihr.
+		/// </summary>
+		public override float Width
+		{
+			get { return _width; }
+			set
+			{
+				_width = value;
+				_header.Style = _header.Style;
+				_body.Style = _body.Style;
+			}
+		}
+
 		public TableSingleBand Header
 		{
 			get

@@ -210,6 +210,20 @@ namespace Zennelia.Tests
         }
 
         [Fact]
+        public void StaticSaveCollectsTheLayoutOfEveryManager()
+        {
+            LayoutManager.Path = Machine.NewFolder();
+            LayoutManager.FileName = "Pages.xml";
+            PersistentPanel page = new PersistentPanel { Name = "Page", Value = "page state" };
+            using (LayoutManager manager = new LayoutManager { Parent = page })
+            {
+                manager.SetRestoreSpecific(page, true);
+                LayoutManager.Save();
+            }
+            Assert.Contains("page state", File.ReadAllText(Path.Combine(LayoutManager.Path, "Pages.xml")));
+        }
+
+        [Fact]
         public void ShortcutIsSavedAndReadBack()
         {
             string link = Path.Combine(Zennelia.Environment.GetSpecialFolderPath(Zennelia.Environment.SpecialFolder.AllUsersStartMenu), "FLHolz.lnk");

@@ -11,8 +11,9 @@ namespace Zennelia.Components
     /// <summary>
     /// Saves and restores the layout of the controls registered with it: bounds (and a form's window
     /// state), list view column widths, and the values of IPersistent controls. It restores when its
-    /// parent loads and saves when the parent form closes (or is disposed), into the profile: the file
-    /// Path/FileName when they are set, else Shared.Profile.
+    /// parent loads and saves when the parent form closes (another parent: when its window goes), into
+    /// the profile: the file Path/FileName when they are set, else Shared.Profile. The static Save
+    /// collects the layout of all managers whose parent lives and writes the file.
     /// </summary>
     [ProvideProperty("RestoreLocation", typeof(Control))]
     [ProvideProperty("RestoreSpecific", typeof(Control))]
@@ -23,17 +24,30 @@ namespace Zennelia.Components
         private static string _path;
         private static string _fileName;
         private static string _version = "1";
+        private static readonly List<LayoutManager> _managers = new List<LayoutManager>();
 
         private Control _parent;
         private readonly List<Control> _location = new List<Control>();
         private readonly List<Control> _specific = new List<Control>();
         private readonly List<Control> _columns = new List<Control>();
 
-        public LayoutManager() { }
+        public LayoutManager()
+        {
+            lock (_managers)
+                _managers.Add(this);
+        }
 
         public LayoutManager(IContainer container)
+            : this()
         {
             container.Add(this);
+        }
+
+        protected override void Dispose(bool disposing)
+        {
+            lock (_managers)
+                _managers.Remove(this);
+            base.Dispose(disposing);
         }
 
         #region Static settings
@@ -55,9 +69,13 @@ namespace Zennelia.Components
             }
         }
 
-        /// <summary>Writes the layout file.</summary>
+        /// <summary>Collects the layout of every living manager's controls and writes the layout file.</summary>
         public static void Save()
         {
+            lock (_managers)
+                foreach (LayoutManager manager in _managers)
+                    if (manager._parent == null || !manager._parent.IsDisposed)
+                        manager.Collect();
             Profile.Save();
         }
         #endregion
@@ -103,7 +121,7 @@ namespace Zennelia.Components
                     user.Load += delegate { Restore(); };
                 else
                     _parent.HandleCreated += delegate { Restore(); };
-                _parent.Disposed += delegate { Store(); };
+                _parent.HandleDestroyed += delegate { Store(); };
             }
         }
 
@@ -150,8 +168,17 @@ namespace Zennelia.Components
             }
         }
 
-        /// <summary>Saves the registered controls into the profile.</summary>
+        /// <summary>Saves the registered controls into the profile (and the file, when SaveAllways).</summary>
         public void Store()
+        {
+            if (SaveAllways)
+                Save();
+            else
+                Collect();
+        }
+
+        // Puts the layout of the registered controls into the profile.
+        private void Collect()
         {
             foreach (Control c in _location)
             {
@@ -180,8 +207,6 @@ namespace Zennelia.Components
                 s.RemoveAll();
                 persistent.OnLayoutState(s, EnumStateAction.Save);
             }
-            if (SaveAllways)
-                Save();
         }
     }
 }
