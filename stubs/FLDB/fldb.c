@@ -8,12 +8,17 @@
  *   record's size (> 0) while records remain, 0 at the end; ReadNext goes on with the same pattern;
  *   GetKeys gives the keys of the last record read; Write/WriteNext/WriteAdd store (0 = ok,
  *   WriteAdd returns the new number); Del/DelNext remove.
+ * Changes of position records are announced to the programs that registered a window (see the
+ * change notifications below).
  * Built by 007_Zennelia/src/Zennelia.csproj into bin/ as libfldb900.so and libFLDBBase.so.
  */
 #include <stdio.h>
 #include <stdlib.h>
 #include <string.h>
 #include <stdint.h>
+#include <dlfcn.h>
+#include <unistd.h>
+#include <signal.h>
 
 #define K_WILD 32762
 #define MAX_DB 64
@@ -125,6 +130,122 @@ static int16_t next_num(db_t *d, int16_t k1, int16_t k2)
     return num;
 }
 
+/* The engine's change notifications between programs. A process registers its window with
+ * FL_RegisterEvent_NET; each change of a position record (key K_POSINFO) that any process makes
+ * through the engine is appended to a shared log and posted to every registered window as the
+ * window message that FL_RegisterEvent_NET handed out; the receiver gets the details with
+ * FL_DBMessageInfo_NET. Windows are X11 windows of Mono's Windows Forms: the message is posted as
+ * the client message through which Mono delivers posted window messages (atom _SWF_PostMessageAtom,
+ * data: window, message, wParam, lParam). Log and window list lie in $TMPDIR (else /tmp). */
+
+#define EVENT_MESSAGE 0xC0F1
+#define K_POSINFO 30002
+#define K_PROINFO 30003
+#define PROINFO_IDENT 46            /* offset of Ident in the project header PROINFO (pack 2) */
+#define POSITION_SAVE 26
+#define POSITION_DELETE 22
+
+#pragma pack(push, 2)
+typedef struct {
+    uint32_t ctrl; char network[32]; uint32_t handle, action, programKey;
+    uint32_t posIdFrom, prjIdFrom, posIdTo, prjIdTo, buffer;
+} dbmessage_t;
+#pragma pack(pop)
+
+typedef struct { int type; unsigned long serial; int send_event; void *display; unsigned long window;
+    unsigned long message_type; int format; long l[5]; } xclient_t;
+typedef union { xclient_t xclient; long pad[24]; } xevent_t;
+
+static long readAt = -1;   /* where this process reads the log next */
+
+static void event_file(char *path, size_t size, const char *name)
+{
+    const char *tmp = getenv("TMPDIR");
+    snprintf(path, size, "%s/fldb900.%s", tmp && *tmp ? tmp : "/tmp", name);
+}
+
+static void post(const char *display, unsigned long window, unsigned long wparam)
+{
+    static void *x11;
+    if (!x11 && !(x11 = dlopen("libX11.so.6", RTLD_LAZY))) return;
+    void *(*openDisplay)(const char *) = dlsym(x11, "XOpenDisplay");
+    unsigned long (*internAtom)(void *, const char *, int) = dlsym(x11, "XInternAtom");
+    int (*sendEvent)(void *, unsigned long, int, long, xevent_t *) = dlsym(x11, "XSendEvent");
+    int (*closeDisplay)(void *) = dlsym(x11, "XCloseDisplay");
+    void *dpy = openDisplay ? openDisplay(display) : NULL;
+    if (!dpy) return;
+    xevent_t ev;
+    memset(&ev, 0, sizeof ev);
+    ev.xclient.type = 33;   /* ClientMessage */
+    ev.xclient.window = window;
+    ev.xclient.message_type = internAtom(dpy, "_SWF_PostMessageAtom", 0);
+    ev.xclient.format = 32;
+    ev.xclient.l[0] = (long)window; ev.xclient.l[1] = EVENT_MESSAGE; ev.xclient.l[2] = (long)wparam;
+    sendEvent(dpy, window, 0, 0, &ev);
+    closeDisplay(dpy);   /* flushes */
+}
+
+/* the window a process registered, 0 if none */
+static unsigned long window_of(int pid)
+{
+    char path[4096], display[256]; int p; unsigned long w, found = 0;
+    event_file(path, sizeof path, "windows");
+    FILE *f = fopen(path, "r");
+    if (!f) return 0;
+    while (fscanf(f, "%d %255s %lu", &p, display, &w) == 3)
+        if (p == pid) found = w;
+    fclose(f);
+    return found;
+}
+
+static void notify(db_t *d, int16_t k2, int16_t num, uint32_t action)
+{
+    dbmessage_t msg;
+    memset(&msg, 0, sizeof msg);
+    int i = find(d, 0, K_PROINFO, 0, 0);
+    if (i >= 0 && d->rec[i].size >= PROINFO_IDENT + 4) memcpy(&msg.prjIdFrom, d->rec[i].data + PROINFO_IDENT, 4);
+    msg.handle = (uint32_t)window_of(getpid());
+    msg.action = action; msg.programKey = (uint16_t)k2; msg.posIdFrom = (uint16_t)num;
+    msg.prjIdTo = msg.prjIdFrom; msg.posIdTo = msg.posIdFrom;
+    char path[4096], display[256]; int p; unsigned long w;
+    event_file(path, sizeof path, "log");
+    FILE *f = fopen(path, "ab");
+    if (!f) return;
+    fwrite(&msg, sizeof msg, 1, f);
+    fclose(f);
+    event_file(path, sizeof path, "windows");
+    if (!(f = fopen(path, "r"))) return;
+    while (fscanf(f, "%d %255s %lu", &p, display, &w) == 3)
+        if (kill(p, 0) == 0) post(display, w, msg.handle);
+    fclose(f);
+}
+
+int64_t FL_RegisterEvent_NET(void *window, int ctrl)
+{
+    char path[4096];
+    const char *display = getenv("DISPLAY");
+    event_file(path, sizeof path, "log");
+    FILE *f = fopen(path, "ab");
+    if (f) { readAt = ftell(f); fclose(f); }
+    event_file(path, sizeof path, "windows");
+    if (!(f = fopen(path, "a"))) return 0;
+    fprintf(f, "%d %s %lu\n", getpid(), display && *display ? display : ":0", (unsigned long)window);
+    fclose(f);
+    return EVENT_MESSAGE;
+}
+
+void FL_DBMessageInfo_NET(dbmessage_t *info)
+{
+    char path[4096];
+    memset(info, 0, sizeof *info);
+    event_file(path, sizeof path, "log");
+    FILE *f = fopen(path, "rb");
+    if (!f) return;
+    if (readAt >= 0 && fseek(f, readAt, SEEK_SET) == 0 && fread(info, sizeof *info, 1, f) == 1)
+        readAt += sizeof *info;
+    fclose(f);
+}
+
 int16_t DBOpen(const char *path) { return open_db(path, 0); }
 int16_t DBOpenReadOnly(const char *path) { return open_db(path, 1); }
 
@@ -165,15 +286,20 @@ int16_t DBWrite(int16_t h, int16_t k1, int16_t k2, int16_t num, int16_t size, co
     if (i >= 0) remove_at(d, i);
     add(d, k1, k2, num, size, data);
     d->current = d->walkAt = -1;
-    return save(d);
+    int16_t result = save(d);
+    if (result == 0 && k1 == K_POSINFO) notify(d, k2, num, POSITION_SAVE);
+    return result;
 }
 
 int16_t DBWriteNext(int16_t h, const void *data)
 {
     db_t *d = db(h);
     if (!d || d->readOnly || d->current < 0) return -1;
-    memcpy(d->rec[d->current].data, data, d->rec[d->current].size);
-    return save(d);
+    record_t *r = &d->rec[d->current];
+    memcpy(r->data, data, r->size);
+    int16_t result = save(d);
+    if (result == 0 && r->key1 == K_POSINFO) notify(d, r->key2, r->num, POSITION_SAVE);
+    return result;
 }
 
 int16_t DBWriteAdd(int16_t h, int16_t k1, int16_t k2, int16_t num, int16_t size, const void *data)
@@ -182,7 +308,9 @@ int16_t DBWriteAdd(int16_t h, int16_t k1, int16_t k2, int16_t num, int16_t size,
     if (!d || d->readOnly || k1 == K_WILD || k2 == K_WILD) return -1;
     int16_t added = next_num(d, k1, k2);
     add(d, k1, k2, added, size, data);
-    return save(d) == 0 ? added : -1;
+    if (save(d) != 0) return -1;
+    if (k1 == K_POSINFO) notify(d, k2, added, POSITION_SAVE);
+    return added;
 }
 
 int16_t DBDel(int16_t h, int16_t k1, int16_t k2, int16_t num)
@@ -193,16 +321,21 @@ int16_t DBDel(int16_t h, int16_t k1, int16_t k2, int16_t num)
     for (int i = d->count - 1; i >= 0; i--)
         if (matches(&d->rec[i], k1, k2, num)) { remove_at(d, i); deleted++; }
     d->current = d->walkAt = -1;
-    return save(d) == 0 ? deleted : -1;
+    if (save(d) != 0) return -1;
+    if (deleted > 0 && k1 == K_POSINFO) notify(d, k2, num, POSITION_DELETE);
+    return deleted;
 }
 
 int16_t DBDelNext(int16_t h)
 {
     db_t *d = db(h);
     if (!d || d->readOnly || d->current < 0) return -1;
+    record_t removed = d->rec[d->current];
     remove_at(d, d->current);
     d->walkAt = d->current; d->current = -1;
-    return save(d);
+    int16_t result = save(d);
+    if (result == 0 && removed.key1 == K_POSINFO) notify(d, removed.key2, removed.num, POSITION_DELETE);
+    return result;
 }
 
 /* FLDBBase.dll names of the same functions */
@@ -217,8 +350,3 @@ int16_t DB_WriteNext(int16_t h, const void *p) { return DBWriteNext(h, p); }
 int16_t DB_WriteAdd(int16_t h, int16_t k1, int16_t k2, int16_t n, int16_t s, const void *p) { return DBWriteAdd(h, k1, k2, n, s, p); }
 int16_t DB_Del(int16_t h, int16_t k1, int16_t k2, int16_t n) { return DBDel(h, k1, k2, n); }
 int16_t DB_DelNext(int16_t h) { return DBDelNext(h); }
-
-/* The engine's change notifications between programs: there are no other FL programs here,
- * so registering succeeds and there is never a message. */
-int64_t FL_RegisterEvent_NET(void *window, int ctrl) { return 0; }
-void FL_DBMessageInfo_NET(void *info) { }

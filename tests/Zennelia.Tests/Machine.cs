@@ -23,6 +23,8 @@ namespace Zennelia.Tests
             System.Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(Root, "registry"));
             System.Environment.SetEnvironmentVariable("HOME", Path.Combine(Root, "home"));
             System.Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(Root, "data"));
+            System.Environment.SetEnvironmentVariable("TMPDIR", Path.Combine(Root, "tmp"));   // the engine's change log
+            Directory.CreateDirectory(Path.Combine(Root, "tmp"));
             Directory.CreateDirectory(Path.Combine(ExePath, "Deu"));
             Directory.CreateDirectory(Path.Combine(ExePath, "Fra"));
             Directory.CreateDirectory(UserPath);
