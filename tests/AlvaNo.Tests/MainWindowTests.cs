@@ -58,13 +58,15 @@ namespace AlvaNo.Tests
         }
 
         [Fact]
-        public void Closing_KeepsTheWindowPlacementForTheNextStart()
+        public void Closing_KeepsWindowDockingAndColumnsForTheNextStart()
         {
             MainFrame frame = Open();
             frame.Bounds = new Rectangle(40, 50, 760, 520);
             frame.Close();
             Application.DoEvents();
-            Assert.True(File.Exists(Path.Combine(Machine.UserPath, FileNames.StateFileName)));
+            string state = File.ReadAllText(Path.Combine(Machine.UserPath, FileNames.StateFileName));
+            Assert.Contains("<DockState>", state);      // the project page's docking
+            Assert.Contains("<ColumnHeader>", state);   // and its grid columns
 
             MainFrame again = Open();
             try
