@@ -273,7 +273,7 @@ namespace AlvaNo.Document.Dialog.Header
             _builder.RenderStart();
             _builder.RenderEnd();
             _panelRowText.PrintPreview.Pages.Clear();
-            _panelRowText.PrintPreview.AddPage((Metafile)_builder.PrintDocument.Pages[0]);
+            _panelRowText.PrintPreview.AddPage((Image)_builder.PrintDocument.Pages[0]);
         }
 
         private void PresetHeader()
@@ -301,7 +301,7 @@ namespace AlvaNo.Document.Dialog.Header
                     ContentAlignment align = _panelRowText.ColumnCtrl(column).Alignment;
                     int width = _panelRowText.ColumnWidth(column, widthBitmap);
 
-                    int  anc = (column == 0)? (int)Page.HeaderEntity.Anchor.Left : (int)Page.HeaderEntity.Anchor.Right;
+                    int  anc = (column == 0)? (int)Page.HeaderEntity.Anchor.Links : (int)Page.HeaderEntity.Anchor.Rechts;
                     _headerItems[row, column] = new Page.HeaderEntity.TextItem(_header, _panelRowText.RowColText(row, column), item, 
                         align,
                         new Rectangle(left, top, (int)width, height),
@@ -319,7 +319,7 @@ namespace AlvaNo.Document.Dialog.Header
             _bitmapBox = _header.AddBox(new Rectangle(0, 0, _panelCommon.BitmapWidth, _header.Bounds.Height));
             _bitmapBox.Bitmap = (System.Drawing.Bitmap)_panelCommon.Image;
             _bitmapBox.Anchor = (_panelCommon.BitmapAlignRight)? 
-                Page.HeaderEntity.Anchor.Right : Page.HeaderEntity.Anchor.Left;
+                Page.HeaderEntity.Anchor.Rechts : Page.HeaderEntity.Anchor.Links;
 
             top = System.Math.Max(HeaderHeight, _panelCommon.BitmapWidth);
             _header.Height = top;

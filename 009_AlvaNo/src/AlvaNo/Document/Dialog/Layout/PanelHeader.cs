@@ -2,16 +2,20 @@ using System;
 using System.Drawing.Printing;
 using System.Windows.Forms;
 using AlvaNo.Document.Page;
+using AlvaNo.Document.Dialog.Header;
 
 namespace AlvaNo.Document.Dialog.Layout
 {
 	/// <summary>
-	/// Seite "Kopfzeile" der Seiteneinstellungen: Wahl der Kopfzeile aus den gespeicherten
+	/// Seite "Kopfzeile" der Seiteneinstellungen: Wahl der Kopfzeile aus den gespeicherten;
+	/// die gewählte wird im Kopfzeileneditor bearbeitet, eine neue im Seitenkopfassistenten erstellt
 	/// </summary>
 	public class PanelHeader : Zennelia.Controls.ButtonListPanel
 	{
 		private ListBox _listHeaders;
 		private Label _labelHeaders;
+		private Button _buttonEdit;
+		private Button _buttonWizard;
 		private HeaderCollection _headers;
 		private PageSettings _pageSettings;
 		private string _headerName;

@@ -23,14 +23,14 @@ namespace AlvaNo.Document.Page.HeaderEntity
 		private Anchor _anchor;
 
 		/// <summary>Lage und Grösse in mm</summary>
-		public RectangleF Bounds;
+		public Rectangle Bounds;
 
 		protected BaseItem(Header header)
 		{
 			_header = header;
 			_border = new Border(false);
 			_anchor = Anchor.Links;
-			Bounds = RectangleF.Empty;
+			Bounds = Rectangle.Empty;
 		}
 
 		protected BaseItem(Header header, Rectangle bounds, Anchor anchor)
@@ -68,8 +68,7 @@ namespace AlvaNo.Document.Page.HeaderEntity
 		{
 			entitySection.AppendAttribute(TYPE, GetType().Name);
 			entitySection.AppendAttribute(ANCHOR, _anchor);
-			Rectangle bounds = Rectangle.Round(Bounds);
-			entitySection.AppendChild(BOUNDS, bounds);
+			entitySection.AppendChild(BOUNDS, Bounds);
 			_border.Save(entitySection, BORDER);
 		}
 
@@ -109,13 +108,13 @@ namespace AlvaNo.Document.Page.HeaderEntity
 			}
 		}
 
-		public PointF Location
+		public Point Location
 		{
 			get { return Bounds.Location; }
 			set { Bounds.Location = value; }
 		}
 
-		public SizeF Size
+		public Size Size
 		{
 			get { return Bounds.Size; }
 			set { Bounds.Size = value; }

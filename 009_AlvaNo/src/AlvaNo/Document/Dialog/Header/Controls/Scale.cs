@@ -29,35 +29,33 @@ namespace AlvaNo.Document.Dialog.Header.Controls
 			get { return _dotsPerMM * _zoomFactor; }
 		}
 
-		public Point ToDot(PointF mm)
+		public Point ToDot(Point mm)
 		{
 			return new Point((int)Math.Round(mm.X * Factor), (int)Math.Round(mm.Y * Factor));
 		}
 
-		public Size ToDot(SizeF mm)
+		public Size ToDot(Size mm)
 		{
 			return new Size((int)Math.Round(mm.Width * Factor), (int)Math.Round(mm.Height * Factor));
 		}
 
-		public Rectangle ToDot(RectangleF mm)
+		public Rectangle ToDot(Rectangle mm)
 		{
 			return new Rectangle(ToDot(mm.Location), ToDot(mm.Size));
 		}
 
-		public void ToMM(ref PointF dot)
-		{
-			dot = new PointF(dot.X / Factor, dot.Y / Factor);
-		}
-
 		public void ToMM(ref Point dot)
 		{
-			PointF mm = new PointF(dot.X / Factor, dot.Y / Factor);
-			dot = new Point((int)Math.Round(mm.X), (int)Math.Round(mm.Y));
+			dot = new Point((int)Math.Round(dot.X / Factor), (int)Math.Round(dot.Y / Factor));
 		}
 
-		public RectangleF ToMM(Rectangle dot)
+		public Rectangle ToMM(Rectangle dot)
 		{
-			return new RectangleF(dot.X / Factor, dot.Y / Factor, dot.Width / Factor, dot.Height / Factor);
+			Point location = dot.Location;
+			Point corner = new Point(dot.Right, dot.Bottom);
+			ToMM(ref location);
+			ToMM(ref corner);
+			return Rectangle.FromLTRB(location.X, location.Y, corner.X, corner.Y);
 		}
 
 		/// <summary>rückt einen Punkt (Bildpunkte) auf das Fangraster</summary>
@@ -68,12 +66,13 @@ namespace AlvaNo.Document.Dialog.Header.Controls
 		}
 
 		/// <summary>rückt ein verschobenes Rechteck (Bildpunkte) auf das Raster und übernimmt die Lage in mm</summary>
-		public void MoveToMM(ref Rectangle dot, ref RectangleF mm)
+		public void MoveToMM(ref Rectangle dot, ref Rectangle mm)
 		{
 			Point location = dot.Location;
 			Snap(ref location);
 			dot.Location = location;
-			mm.Location = new PointF(location.X / Factor, location.Y / Factor);
+			ToMM(ref location);
+			mm.Location = location;
 		}
 	}
 }
