@@ -12,7 +12,7 @@ namespace Zennelia.MWLib.Example
 	/// "dialog DIN_1053_1|DIN_1053_100|ÖNORM_B_1996|NA_BS_EN_1996 [Norm|Approval|Userdefined]", shows
 	/// the material dialog.
 	/// </summary>
-	internal static class Program
+	public static class Program
 	{
 		[STAThread]
 		private static int Main(string[] args)
@@ -74,7 +74,7 @@ namespace Zennelia.MWLib.Example
 		/// <summary>
 		/// Legt die Materialdatenbank aus den mitgelieferten Tabellen an (Aufgabe des Installationsprogramms).
 		/// </summary>
-		internal static void CreateMaterialDatabase(string sqlFile, string db)
+		public static void CreateMaterialDatabase(string sqlFile, string db)
 		{
 			if (File.Exists(db)) File.Delete(db);
 			using (SqliteConnection cn = new SqliteConnection("Data Source=" + db + ";Version=3;"))
@@ -88,7 +88,7 @@ namespace Zennelia.MWLib.Example
 		/// <summary>
 		/// Eine Außenwand im Dachgeschoss nach DIN 1053-100 mit Decke, Lasten, Einwirkungen und Erddruck.
 		/// </summary>
-		internal static CMWSystem CreateSystem()
+		public static CMWSystem CreateSystem()
 		{
 			CMWSystem sys = new CMWSystem();
 			sys.System = eMWWallSystem.TopFloor;

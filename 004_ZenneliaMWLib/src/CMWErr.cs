@@ -583,6 +583,7 @@ namespace Zennelia.MWLib
                         }
                     case eMWErrNumber.WallsCountIsNull:
                     case eMWErrNumber.WallLenghtIsDifferent:
+                    case eMWErrNumber.WallLengthIsLessThanThickness:
                         {
                             return (m_ResMan.GetString("ERR_SYS_WALLS_TITLE"));
                         }

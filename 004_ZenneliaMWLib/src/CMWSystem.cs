@@ -8,6 +8,8 @@ using Zennelia.MWLib.Helper;
 using Zennelia.MWLib.Interfaces;
 using Zennelia.MWLib.Material;
 
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("Zennelia.MWLib.Tests")]
+
 namespace Zennelia.MWLib
 {
 	/// <summary>

@@ -725,6 +725,10 @@ namespace Zennelia.MWLib.Material
 			sb.Append(' ').Append((ef.ToString("R")).PadLeft(10));
 			sb.Append(' ').Append((phi.ToString("R")).PadLeft(10));
 			sb.Append(' ').Append((aT.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((Gamma.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((fxk1.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((fxk2.ToString("R")).PadLeft(10));
+			sb.Append(' ').Append((Gk.ToString("R")).PadLeft(10));
 			tw.WriteLine(sb.ToString());
 			return true;
 		}
@@ -734,7 +738,7 @@ namespace Zennelia.MWLib.Material
 		/// </summary>
 		internal bool AsciiRead(string line)
 		{
-			object[] v = TextHelper.GetValues(line, 54);
+			object[] v = TextHelper.GetValues(line, 58);
 			int i = 0;
 			ID = Convert.ToInt32(v[i++]);
 			Norm = (eMWNorm)Convert.ToInt32(v[i++]);
@@ -790,6 +794,10 @@ namespace Zennelia.MWLib.Material
 			ef = Convert.ToDouble(v[i++]);
 			phi = Convert.ToDouble(v[i++]);
 			aT = Convert.ToDouble(v[i++]);
+			Gamma = Convert.ToDouble(v[i++]);
+			fxk1 = Convert.ToDouble(v[i++]);
+			fxk2 = Convert.ToDouble(v[i++]);
+			Gk = Convert.ToDouble(v[i++]);
 			return true;
 		}
 	}
