@@ -159,6 +159,17 @@ Public Class ConfigurationTests
         Assert.Empty(Directory.GetFiles(Path.Combine(Installation.DataRoot, "Basis"), "*.FLZ"))
     End Sub
 
+    <Fact>
+    Public Sub SystemTabListsTheGacAndNoServicesWithoutEnding()
+        Dim form = OpenMainWindow()
+        form.rbShowVariousAll.Checked = True
+        Invoke(form, "ShowGAC")
+        Assert.Contains(Enumerable.Range(1, form.fxShowVarious.Rows.Count - 1), Function(row) CStr(form.fxShowVarious(row, 1)).Trim() = "System.Drawing")
+        Invoke(form, "ShowServices")
+        Assert.Equal(1, form.fxShowVarious.Rows.Count)
+        form.Close()
+    End Sub
+
     Private Shared Function Zugriff_ActiveInstallation() As String
         Return CStr(Registry.LocalMachine.OpenSubKey("Software\Valsatec + Beldevan GmbH\Globals\Backup").GetValue("activeInstallation"))
     End Function

@@ -28,8 +28,11 @@ Public Class Installation
         File.Copy(Path.Combine(mono, "System.Windows.Forms.dll"), Path.Combine(Programs, "FLDB900.900"), True)
         File.Copy(Path.Combine(mono, "System.Data.dll"), Path.Combine(Programs, "FLDB901.DLL"), True)
         File.WriteAllText(Path.Combine(Programs, "fcc.exe"), "")
-        ' The Firebird folder that the basic installation sets up: the stand-ins of its Windows tools.
-        Dim firebird = Path.GetFullPath(Path.Combine(Path.GetDirectoryName(New Uri(GetType(Installation).Assembly.CodeBase).LocalPath), "..", "..", "..", "stubs", "Firebird"))
+        ' The Firebird folder that the basic installation sets up, and the service folder's GAC
+        ' tool: the stand-ins of the Windows tools.
+        Dim stubs = Path.GetFullPath(Path.Combine(Path.GetDirectoryName(New Uri(GetType(Installation).Assembly.CodeBase).LocalPath), "..", "..", "..", "stubs"))
+        File.Copy(Path.Combine(stubs, "WindowsTools", "gacutil.exe"), Path.Combine(Root, "Zennelia.Service", "gacutil.exe"))
+        Dim firebird = Path.Combine(stubs, "Firebird")
         For Each file In Directory.GetFiles(firebird, "*", SearchOption.AllDirectories)
             Dim target = Path.Combine(Root, "Zennelia.Firebird", file.Substring(firebird.Length + 1))
             Directory.CreateDirectory(Path.GetDirectoryName(target))
