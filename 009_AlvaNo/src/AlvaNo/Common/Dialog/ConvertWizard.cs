@@ -995,7 +995,7 @@ namespace AlvaNo.Common.Dialog
 					pr = new Zennelia.API.DB.Structs.ProjectRecord ();
 						try
 						{
-							result = Zennelia.API.DB.Interface.Project.Convert ( filePath.ToUpper (), _pathDestination.SelectedLocation, ref pr );
+							result = Zennelia.API.DB.Interface.Project.Convert ( filePath, _pathDestination.SelectedLocation, ref pr );
 						}
 						catch ( Exception )
 						{

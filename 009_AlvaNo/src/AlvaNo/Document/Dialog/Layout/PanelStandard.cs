@@ -1,3 +1,5 @@
+using System.Drawing;
+using System.Resources;
 using System.Windows.Forms;
 using Zennelia.Printing;
 
@@ -13,19 +15,31 @@ namespace AlvaNo.Document.Dialog.Layout
 
 		public PanelStandard()
 		{
-			_styleStandard = NewStyleControl(this, "Standard", 0);
-			_styleHighlight = NewStyleControl(this, "Hervorgehoben", 1);
+			InitializeComponent();
+		}
+
+		private void InitializeComponent()
+		{
+			ResourceManager resources = new ResourceManager(typeof(PanelStandard));
+			this.SuspendLayout();
+			this._styleStandard = PanelStandard.NewStyleControl(this, resources, "_styleStandard");
+			this._styleHighlight = PanelStandard.NewStyleControl(this, resources, "_styleHighlight");
+			this.Name = "PanelStandard";
+			this.Size = ((Size)(resources.GetObject("$this.Size")));
+			this.ResumeLayout(false);
 		}
 
 		/// <summary>
-		/// legt einen StyleControl in der oberen oder unteren Hälfte des Panels an
+		/// legt einen StyleControl an, dessen Titel, Lage und Größe in den Ressourcen des Panels unter <paramref name="name"/> stehen
 		/// </summary>
-		internal static StyleControl NewStyleControl(Control panel, string title, int index)
+		internal static StyleControl NewStyleControl(Control panel, ResourceManager resources, string name)
 		{
 			StyleControl control = new StyleControl();
-			control.Title = title;
-			control.SetBounds(4, 4 + index * 150, 392, 146);
 			control.Anchor = AnchorStyles.Left | AnchorStyles.Top | AnchorStyles.Right;
+			control.Location = ((Point)(resources.GetObject(name + ".Location")));
+			control.Name = name;
+			control.Size = ((Size)(resources.GetObject(name + ".Size")));
+			control.Title = resources.GetString(name + ".Title");
 			panel.Controls.Add(control);
 			return control;
 		}

@@ -1,3 +1,5 @@
+using System.Drawing;
+using System.Resources;
 using System.Windows.Forms;
 using Zennelia.Printing;
 
@@ -13,8 +15,18 @@ namespace AlvaNo.Document.Dialog.Layout
 
 		public PanelStyles()
 		{
-			_styleSelect = PanelStandard.NewStyleControl(this, "Markiert", 0);
-			_styleWarning = PanelStandard.NewStyleControl(this, "Warnung", 1);
+			InitializeComponent();
+		}
+
+		private void InitializeComponent()
+		{
+			ResourceManager resources = new ResourceManager(typeof(PanelStyles));
+			this.SuspendLayout();
+			this._styleSelect = PanelStandard.NewStyleControl(this, resources, "_styleSelect");
+			this._styleWarning = PanelStandard.NewStyleControl(this, resources, "_styleWarning");
+			this.Name = "PanelStyles";
+			this.Size = ((Size)(resources.GetObject("$this.Size")));
+			this.ResumeLayout(false);
 		}
 
 		public Style SelectStyle

@@ -1,3 +1,5 @@
+using System.Drawing;
+using System.Resources;
 using System.Windows.Forms;
 using Zennelia.Printing;
 
@@ -13,8 +15,18 @@ namespace AlvaNo.Document.Dialog.Layout
 
 		public PanelTitle()
 		{
-			_styleTitle1 = PanelStandard.NewStyleControl(this, "Kapitel", 0);
-			_styleTitle2 = PanelStandard.NewStyleControl(this, "Abschnitt", 1);
+			InitializeComponent();
+		}
+
+		private void InitializeComponent()
+		{
+			ResourceManager resources = new ResourceManager(typeof(PanelTitle));
+			this.SuspendLayout();
+			this._styleTitle1 = PanelStandard.NewStyleControl(this, resources, "_styleTitle1");
+			this._styleTitle2 = PanelStandard.NewStyleControl(this, resources, "_styleTitle2");
+			this.Name = "PanelTitle";
+			this.Size = ((Size)(resources.GetObject("$this.Size")));
+			this.ResumeLayout(false);
 		}
 
 		public Style Title1Style

@@ -1,0 +1,172 @@
+using System.IO;
+using System.Reflection;
+using System.Windows.Forms;
+using Xunit;
+using Zennelia.API;
+
+namespace AlvaNo.Tests
+{
+    /// <summary>
+    /// The Extras menu's jobs through their dialogs and processors: backup and restore, settings,
+    /// conversion of an old project, page layouts, data recovery.
+    /// </summary>
+    public class ExtrasTests
+    {
+        /// <summary>the start as far as the program gets here (demo licence), then the project list the main window keeps</summary>
+        private static Zennelia.DB.ProjectList Started()
+        {
+            Machine.Ready();
+            Machine.Answer(5, "OK");
+            Assert.NotNull(MainFrame.ProjectList);
+            // pages of a main window that another test closed still listen: the program has one window a process
+            foreach (string name in new string[] { "OnProjectEvent", "OnPositionEvent" })
+                typeof(Zennelia.DB.Notify).GetField(name, BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, null);
+            typeof(AlvaNo.Common.Dialog.ConvertWizard).GetField("ar", BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, null);
+            if (MainFrame.Profile == null)   // the main window makes it
+                typeof(MainFrame).GetField("_profile", BindingFlags.NonPublic | BindingFlags.Static)
+                    .SetValue(null, new Zennelia.Common.Profile(FileNames.SettingsFile, "1.0"));
+            return MainFrame.ProjectList;
+        }
+
+        private static T Field<T>(object owner, string name)
+        {
+            return (T)owner.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(owner);
+        }
+
+        [Fact]
+        public void Backup_DeleteAndRestore_GivesTheProjectBack()
+        {
+            Zennelia.DB.ProjectList list = Started();
+            Assert.True(list.New(Machine.DataPath, "Halle Süd", "Tester"));
+            Zennelia.DB.Project project = list.ProjectFromName("Halle Süd");
+            byte[] data = File.ReadAllBytes(project.PathAndFile);
+            string backup = Path.Combine(Machine.Root, "Halle Süd.FLBAK");
+
+            Assert.True(AlvaNo.Common.Processor.Project.Backup(project, backup));
+            Assert.True(list.Delete(project));
+            Assert.Null(list.ProjectFromName("Halle Süd"));
+
+            AlvaNo.Common.Dialog.Restore restore = new AlvaNo.Common.Dialog.Restore();
+            restore.DataPath = Machine.DataPath;
+            restore.Show();
+            typeof(AlvaNo.Common.Dialog.Restore).GetMethod("SetZipInfo", BindingFlags.NonPublic | BindingFlags.Instance)
+                .Invoke(restore, new object[] { backup });
+            Field<ComboBox>(restore, "_comboSelect").Text = backup;
+            Field<Button>(restore, "_buttonRestore").PerformClick();
+
+            Zennelia.DB.Project back = list.ProjectFromName("Halle Süd");
+            Assert.NotNull(back);
+            Assert.Equal(data, File.ReadAllBytes(back.PathAndFile));
+            list.Delete(back);
+        }
+
+        [Fact]
+        public void Restore_OfAMissingBackupFile_CannotBeStarted()
+        {
+            Started();
+            AlvaNo.Common.Dialog.Restore restore = new AlvaNo.Common.Dialog.Restore();
+            restore.DataPath = Machine.DataPath;
+            ComboBox select = Field<ComboBox>(restore, "_comboSelect");
+
+            select.Text = Path.Combine(Machine.Root, "fehlt.FLBAK");
+            Assert.False(Field<Button>(restore, "_buttonRestore").Enabled);
+        }
+
+        [Fact]
+        public void Settings_TempFolderSavedWithOK_IsShownAgain()
+        {
+            Started();
+            string folder = Path.Combine(Machine.Root, "tmp-settings") + "/";
+            Directory.CreateDirectory(folder);
+            try
+            {
+                AlvaNo.Common.Dialog.Settings.Settings settings = new AlvaNo.Common.Dialog.Settings.Settings();
+                settings.Show();
+                AlvaNo.Common.Dialog.Settings.PanelDirectories directories = Field<AlvaNo.Common.Dialog.Settings.PanelDirectories>(settings, "_panelDirectories");
+                Field<Zennelia.Controls.PathSelect>(directories, "_ctrlTmp").SelectedLocation = folder;
+                Field<Button>(settings, "_buttonOK").PerformClick();
+                Assert.Equal(folder, FLDisk.TmpPath);
+
+                AlvaNo.Common.Dialog.Settings.Settings again = new AlvaNo.Common.Dialog.Settings.Settings();
+                again.Show();
+                directories = Field<AlvaNo.Common.Dialog.Settings.PanelDirectories>(again, "_panelDirectories");
+                Assert.Equal(folder, Field<Zennelia.Controls.PathSelect>(directories, "_ctrlTmp").SelectedLocation);
+                again.Close();
+            }
+            finally
+            {
+                FLDisk.TmpPath = Machine.TmpPath;
+            }
+        }
+
+        [Fact]
+        public void ConvertWizard_ConvertsAnOldProjectFile()
+        {
+            Zennelia.DB.ProjectList list = Started();
+            // an old project: its database as PRO?????.PRO in a folder of its own
+            Assert.True(list.New(Machine.DataPath, "Altbau", "Tester"));
+            Zennelia.DB.Project project = list.ProjectFromName("Altbau");
+            string old = Path.Combine(Machine.Root, "alt");
+            Directory.CreateDirectory(old);
+            File.Copy(project.PathAndFile, Path.Combine(old, "PRO00001.PRO"));
+            Assert.True(list.Delete(project));
+            string target = Path.Combine(Machine.Root, "neu");
+
+            AlvaNo.Common.Dialog.ConvertWizard wizard = new AlvaNo.Common.Dialog.ConvertWizard();
+            wizard.SearchPath = old;
+            C1.Win.C1FlexGrid.C1FlexGrid projects = Field<C1.Win.C1FlexGrid.C1FlexGrid>(wizard, "_listProjects");
+            int found = 0;
+            wizard.Shown += delegate
+            {
+                found = projects.Rows.Count - 1;
+                projects[1, 0] = true;   // the user's check, which ends in CheckSelected
+                typeof(AlvaNo.Common.Dialog.ConvertWizard).GetMethod("CheckSelected", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(wizard, null);
+                Field<Zennelia.Controls.PathSelect>(wizard, "_pathDestination").SelectedLocation = target;
+                Field<Crownwood.DotNetMagic.Controls.WizardControl>(wizard, "_wizardControl").FinishButton.PerformClick();
+            };
+            Machine.Answer(10, "OK", "Ja", "Yes");
+            wizard.ShowDialog();
+
+            Assert.Equal(1, found);
+            Zennelia.DB.Project converted = list.ProjectFromName("Altbau");
+            Assert.NotNull(converted);
+            Assert.StartsWith(Path.GetFullPath(target), Path.GetFullPath(converted.PathAndFile));
+            list.Delete(converted);
+        }
+
+        [Fact]
+        public void LayoutSavedUnderANewName_IsOfferedByLayoutLoad()
+        {
+            Started();
+            AlvaNo.Document.Page.LayoutCollection layouts = new AlvaNo.Document.Page.LayoutCollection();
+            AlvaNo.Document.Page.Layout copy = new AlvaNo.Document.Page.Layout(layouts.Default);
+            copy.Name = "Querformat";
+            copy.PageSettings.Landscape = !copy.PageSettings.Landscape;
+            layouts.Add(copy.Name, copy);
+            Assert.True(layouts.Save());
+
+            AlvaNo.Document.Dialog.Layout.LayoutLoad load = new AlvaNo.Document.Dialog.Layout.LayoutLoad(new AlvaNo.Document.Page.LayoutCollection());
+            ListBox names = Field<ListBox>(load, "_listLayouts");
+            names.SelectedIndex = names.FindStringExact("Querformat");
+            AlvaNo.Document.Page.Layout selected = load.LayoutSelected;
+            Assert.Equal("Querformat", selected.Name);
+            Assert.Equal(copy.PageSettings.Landscape, selected.PageSettings.Landscape);
+        }
+
+        [Fact]
+        public void Recovery_ListsTheProgramsFilesLeftInTheTempFolder()
+        {
+            Started();
+            string trash = Path.Combine(Machine.Root, "trash");
+            Directory.CreateDirectory(trash);
+            File.WriteAllText(Path.Combine(trash, "Balken_3.pos"), "x");
+            File.WriteAllText(Path.Combine(trash, "Notiz.txt"), "x");
+
+            AlvaNo.Common.Dialog.Recovery recovery = new AlvaNo.Common.Dialog.Recovery();
+            recovery.CreateTrash(MainFrame.ProgramList, trash);
+            ListView files = Field<ListView>(recovery, "_listFiles");
+            Assert.Single(files.Items);
+            Assert.Equal("Balken_3.pos", files.Items[0].Text);
+        }
+    }
+}
