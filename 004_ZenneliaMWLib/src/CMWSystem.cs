@@ -386,9 +386,9 @@ namespace Zennelia.MWLib
 			return e;
 		}
 
-		private static void WriteText(TextWriter tw, string Ctrl, string Text)
+		private void WriteText(TextWriter tw, string Ctrl, string Text)
 		{
-			foreach (string row in new CMWSystem().SplitTextIntoRows(Text))
+			foreach (string row in SplitTextIntoRows(Text))
 				tw.WriteLine(" {0} '{1}'", Ctrl, row);
 		}
 
