@@ -36,4 +36,18 @@ Public Class PathTests
         Assert.Equal(Installation.Programs & Path.DirectorySeparatorChar, GlobalDefinition.m_PathProgram)
         Assert.Equal(Installation.Root & Path.DirectorySeparatorChar, GlobalDefinition.m_PathProgramRoot)
     End Sub
+
+    <Fact>
+    Public Sub EditingAPathWritesItUnderHklm()
+        Dim temp = Directory.CreateDirectory(Path.Combine(Installation.Root, "temp2")).FullName
+        Dim dialog As New frmRegSetting With {.keyType = "HKLM", .KeyName = "TmpPath", .KeyValue = temp}
+        dialog.Show()
+        dialog.cmdOK.PerformClick()
+        Try
+            Assert.Equal(DialogResult.OK, dialog.DialogResult)
+            Assert.Equal(temp, GlobalFunctions.GetTempPathLM())
+        Finally
+            GlobalFunctions.ZenneliaGlobals_SetValueLM("Directories", "TmpPath", Path.Combine(Installation.DataRoot, "Tmp"))
+        End Try
+    End Sub
 End Class
