@@ -160,13 +160,15 @@ Public Class ConfigurationTests
     End Sub
 
     <Fact>
-    Public Sub SystemTabListsTheGacAndNoServicesWithoutEnding()
+    Public Sub SystemTabListsTheGacNoServicesAndTheDisks()
         Dim form = OpenMainWindow()
         form.rbShowVariousAll.Checked = True
         Invoke(form, "ShowGAC")
         Assert.Contains(Enumerable.Range(1, form.fxShowVarious.Rows.Count - 1), Function(row) CStr(form.fxShowVarious(row, 1)).Trim() = "System.Drawing")
         Invoke(form, "ShowServices")
         Assert.Equal(1, form.fxShowVarious.Rows.Count)
+        Invoke(form, "ShowDrives")
+        Assert.Contains(Enumerable.Range(1, form.fxShowVarious.Rows.Count - 1), Function(row) CStr(form.fxShowVarious(row, 0)) = "/")
         form.Close()
     End Sub
 
