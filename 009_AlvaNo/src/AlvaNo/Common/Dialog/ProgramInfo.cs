@@ -374,7 +374,7 @@ namespace AlvaNo.Common.Dialog
 		private void _linkWeb_LinkClicked(object sender, System.Windows.Forms.LinkLabelLinkClickedEventArgs e)
 		{
 			_linkWeb.LinkVisited = true;
-			System.Diagnostics.Process.Start(_linkWeb.Text);
+			Zennelia.Common.ShellExecute.ShowFile(_linkWeb.Text, null, false);
 		}
 
 		private void _btnSysInfo_Click(object sender, System.EventArgs e)
