@@ -7,6 +7,7 @@ using System.Collections;
 using System.Collections.Generic;
 using System.ComponentModel;
 using System.Drawing;
+using System.Drawing.Drawing2D;
 using System.Drawing.Printing;
 using System.Globalization;
 using System.Text;
@@ -1250,6 +1251,8 @@ namespace C1.Win.C1FlexGrid
             doc.DocumentName = docName;
             int page = 0;
             List<int> pageStarts = null;
+            // Mono's printer pages (not a preview) place text in points while lines use the page unit
+            _textScale = !doc.PrintController.IsPreview && Type.GetType("Mono.Runtime") != null ? 72f / 100f : 1f;
             PrintPageEventHandler handler = (s, e) =>
             {
                 if (pageStarts == null) pageStarts = Paginate(e, flags, header, footer);
@@ -1259,6 +1262,14 @@ namespace C1.Win.C1FlexGrid
             try { doc.Print(); }
             finally { doc.PrintPage -= handler; }
             return true;
+        }
+
+        private float _textScale = 1f;
+
+        /// <summary>Draws text at a point (libgdiplus prints nothing drawn into a layout rectangle).</summary>
+        private void PrintText(Graphics g, string text, Font font, float x, float y)
+        {
+            g.DrawString(text, font, Brushes.Black, x * _textScale, y * _textScale);
         }
 
         private float PrintScale(Rectangle margins, PrintGridFlags flags)
@@ -1323,7 +1334,12 @@ namespace C1.Win.C1FlexGrid
                     if (check == CheckEnum.Checked || check == CheckEnum.TSChecked) text = "[x] " + text;
                     else if (check != CheckEnum.None) text = "[ ] " + text;
                     using (var font = new Font(Font.FontFamily, Math.Max(4f, Font.Size * scale), Font.Style))
-                        g.DrawString(text, font, Brushes.Black, RectangleF.Inflate(cell, -2, -1));
+                    {
+                        GraphicsState state = g.Save();
+                        g.SetClip(cell);
+                        PrintText(g, text, font, cell.X + 2, cell.Y + 1);
+                        g.Restore(state);
+                    }
                     x += cell.Width;
                 }
                 y += h;
@@ -1331,14 +1347,17 @@ namespace C1.Win.C1FlexGrid
             e.HasMorePages = page + 1 < starts.Count;
         }
 
-        private static void PrintParts(Graphics g, string text, Font font, int page, int pages, RectangleF line)
+        private void PrintParts(Graphics g, string text, Font font, int page, int pages, RectangleF line)
         {
             if (string.IsNullOrEmpty(text)) return;
             string[] parts = string.Format(text, page + 1, pages).Split('\t');
-            StringAlignment[] align = { StringAlignment.Near, StringAlignment.Center, StringAlignment.Far };
             for (int i = 0; i < parts.Length && i < 3; i++)
-                using (var format = new StringFormat { Alignment = align[i] })
-                    g.DrawString(parts[i], font, Brushes.Black, line, format);
+            {
+                // left, centred and right part, each drawn at a point (see PrintPage)
+                float width = g.MeasureString(parts[i], font).Width;
+                float x = i == 0 ? line.Left : i == 1 ? line.Left + (line.Width - width) / 2 : line.Right - width;
+                PrintText(g, parts[i], font, x, line.Top);
+            }
         }
         #endregion
     }
