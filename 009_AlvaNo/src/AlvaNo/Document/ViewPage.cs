@@ -1,4 +1,5 @@
 using System;
+using System.Collections;
 using System.Drawing;
 using System.Windows.Forms;
 
@@ -6,6 +7,7 @@ using C1.Win.C1Command;
 using C1.Win.C1FlexGrid;
 using C1.Win.C1PrintPreview;
 using Zennelia.Printing;
+using AlvaNo.Document.Processor;
 
 namespace AlvaNo.Document
 {
@@ -94,11 +96,22 @@ namespace AlvaNo.Document
 		private C1Command _cmdSaveHeader;
 		private C1Command _cmdPrint;
 		private C1Command _cmdPDF;
+		private C1Command _cmdPrintAll;
+		private C1Command _cmdTitleSheet;
+		private C1Command _cmdIndexSheet;
+		private C1Command _cmdNotesSheet;
+		private C1Command _cmdSectionRTF;
+		private C1Command _cmdSectionHtml;
+		private C1Command _cmdSectionPDF;
+		private C1ContextMenu _menuTree;
+		private SortedList _processorCommands;
+		private int _dragRow = -1;
 
 		public ViewPage()
 		{
 			InitializeComponent();
 			new Controller(this);
+			DocumentController.Commands = _processorCommands;
 		}
 
 		private C1Command NewCommand(string name, string text, ClickEventHandler click)
@@ -108,6 +121,16 @@ namespace AlvaNo.Document
 			command.Text = text;
 			command.Click += click;
 			_commandHolder.Commands.Add(command);
+			return command;
+		}
+
+		/// <summary>
+		/// ein Befehl, den der Prozessor der gewählten Baumzeile ausführt und freigibt (CanCommand)
+		/// </summary>
+		private C1Command NewProcessorCommand(EnumCommand key, string text)
+		{
+			C1Command command = NewCommand("_cmd" + key, text, delegate { DoProcessorCommand(key); });
+			_processorCommands[key] = command;
 			return command;
 		}
 
@@ -135,15 +158,39 @@ namespace AlvaNo.Document
 			_cmdSaveHeader = NewCommand("_cmdSaveHeader", "Kopfzeile speichern...", delegate { DocumentController.CmdSaveHeader(); });
 			_cmdPrint = NewCommand("_cmdPrint", "Drucken...", delegate { DocumentController.CmdPrintSections(); });
 			_cmdPDF = NewCommand("_cmdPDF", "PDF erstellen...", delegate { DocumentController.CmdCreatePDF(); });
+			_cmdPrintAll = NewCommand("_cmdPrintAll", "Alles drucken...", delegate { DocumentController.CmdPrintAll(); });
+			_cmdTitleSheet = NewCommand("_cmdTitleSheet", "Titelblatt einfügen", delegate { DocumentController.CmdInsertSheet(EnumSheet.TitleSheet); });
+			_cmdIndexSheet = NewCommand("_cmdIndexSheet", "Inhaltsverzeichnis einfügen", delegate { DocumentController.CmdInsertSheet(EnumSheet.IndexSheet); });
+			_cmdNotesSheet = NewCommand("_cmdNotesSheet", "Notizen einfügen", delegate { DocumentController.CmdInsertSheet(EnumSheet.NotesSheet); });
+			_cmdSectionRTF = NewCommand("_cmdSectionRTF", "Abschnitt als RTF...", delegate { DocumentController.CmdCreateRTF(SelectedSection, -1); });
+			_cmdSectionHtml = NewCommand("_cmdSectionHtml", "Abschnitt als HTML...", delegate { DocumentController.CmdCreateHtml(SelectedSection, -1); });
+			_cmdSectionPDF = NewCommand("_cmdSectionPDF", "Abschnitt als PDF...", delegate { DocumentController.CmdCreatePDF(SelectedSection, -1); });
 			_cmdSave.Shortcut = Shortcut.CtrlS;
+
+			_processorCommands = new SortedList();
+			_menuTree = new C1ContextMenu();
+			_menuTree.CommandLinks.AddRange(Links(
+				NewProcessorCommand(EnumCommand.Edit, "Bearbeiten"),
+				NewProcessorCommand(EnumCommand.InsertNew, "Neuer Text (RTF)..."),
+				NewProcessorCommand(EnumCommand.InsertFile, "RTF-Datei einfügen..."),
+				NewProcessorCommand(EnumCommand.InsertVacant, "Leerseiten einfügen..."),
+				NewProcessorCommand(EnumCommand.Rename, "Umbenennen..."),
+				NewProcessorCommand(EnumCommand.Delete, "Entfernen"),
+				NewProcessorCommand(EnumCommand.Lock, "Sperren"),
+				NewProcessorCommand(EnumCommand.Visible, "Sichtbar"),
+				NewProcessorCommand(EnumCommand.Print, "Abschnitt drucken..."),
+				NewProcessorCommand(EnumCommand.Property, "Eigenschaften...")));
 
 			_menuRecent = new C1ContextMenu();
 			_menuRecent.Text = "Zuletzt geöffnet";
 
 			_menuFile = new C1ContextMenu();
-			_menuFile.CommandLinks.AddRange(Links(_cmdOpen, _cmdSave, _menuRecent, _cmdPrint, _cmdPDF));
+			_menuFile.CommandLinks.AddRange(Links(_cmdOpen, _cmdSave, _menuRecent, _cmdPrint, _cmdPrintAll, _cmdPDF,
+				_cmdSectionPDF, _cmdSectionRTF, _cmdSectionHtml));
 			_menuEdit = new C1ContextMenu();
-			_menuEdit.CommandLinks.AddRange(Links(_cmdNewChapter, _cmdNewPosition, _cmdRefresh, _cmdFreeze, _cmdLayout, _cmdSaveLayout, _cmdSaveHeader));
+			_menuEdit.CommandLinks.AddRange(Links(_cmdNewChapter, _cmdNewPosition, _cmdTitleSheet, _cmdIndexSheet, _cmdNotesSheet,
+				_cmdRefresh, _cmdFreeze, _cmdLayout, _cmdSaveLayout, _cmdSaveHeader));
+			_menuEdit.CommandLinks.AddRange(Links((C1Command[])new ArrayList(_processorCommands.Values).ToArray(typeof(C1Command))));
 
 			_toolBar = new C1ToolBar();
 			_toolBar.CommandHolder = _commandHolder;
@@ -183,7 +230,18 @@ namespace AlvaNo.Document
 			_treeProject.Tree.Column = 0;
 			_treeProject[0, 0] = "Projekt";
 			_treeProject[0, Sections.Manager.COL_SHEET] = "Seite";
+			_treeProject.Cols[0].AllowEditing = false;
+			_treeProject.Cols[Sections.Manager.COL_SHEET].AllowEditing = false;
 			_treeProject.EndInit();
+			_treeProject.AfterRowColChange += delegate { OnTreeSelect(); };
+			_treeProject.AfterEdit += delegate(object sender, RowColEventArgs e)
+			{
+				if (e.Col == Sections.Manager.COL_CHECK && DocumentController.Project != null)
+					DocumentController.CmdChangeState(e.Row);
+			};
+			_treeProject.MouseDown += new MouseEventHandler(_treeProject_MouseDown);
+			_treeProject.MouseUp += new MouseEventHandler(_treeProject_MouseUp);
+			_commandHolder.SetC1ContextMenu(_treeProject, _menuTree);
 
 			_navigate = new NavigateControl(this, _treeProject);
 			_navigate.Dock = DockStyle.Left;
@@ -291,6 +349,89 @@ namespace AlvaNo.Document
 				};
 				_menuRecent.CommandLinks.Add(new C1CommandLink(command));
 			}
+		}
+
+		/// <summary>
+		/// der Prozessor (Kapitel, Abschnitt oder Inhalt) der gewählten Baumzeile
+		/// </summary>
+		public Processor.Base SelectedProcessor
+		{
+			get
+			{
+				int row = _treeProject.Row;
+				if (DocumentController.Project == null || row < _treeProject.Rows.Fixed || row >= _treeProject.Rows.Count)
+					return null;
+				return _treeProject.Rows[row].UserData as Processor.Base;
+			}
+		}
+
+		/// <summary>
+		/// der Abschnitt der gewählten Baumzeile (bei einem Inhalt der Abschnitt, der ihn hält)
+		/// </summary>
+		public Sections.Section SelectedSection
+		{
+			get { return SelectedProcessor != null ? DocumentController.Project.SectionManager.SelectedSection : null; }
+		}
+
+		private void DoProcessorCommand(EnumCommand key)
+		{
+			Processor.Base processor = SelectedProcessor;
+			if (processor == null)
+				return;
+			switch (key)
+			{
+				case EnumCommand.Edit: processor.Edit(); break;
+				case EnumCommand.InsertNew: processor.Create(EnumCreate.RtfNew, false); break;
+				case EnumCommand.InsertFile: processor.Create(EnumCreate.RtfFile, false); break;
+				case EnumCommand.InsertVacant: processor.Create(EnumCreate.Vacant, false); break;
+				case EnumCommand.Rename: processor.Rename(); break;
+				case EnumCommand.Delete: processor.Delete(); break;
+				case EnumCommand.Lock: processor.Lock(); break;
+				case EnumCommand.Visible: processor.Visible(); break;
+				case EnumCommand.Print: processor.Print(); break;
+				case EnumCommand.Property: processor.Property(); break;
+			}
+			OnTreeSelect();
+		}
+
+		/// <summary>
+		/// gibt die Befehle des gewählten Prozessors frei und zeigt die Seiten seines Abschnitts
+		/// </summary>
+		private void OnTreeSelect()
+		{
+			Processor.Base processor = SelectedProcessor;
+			if (processor == null)
+				return;
+			processor.UpdateUI();
+			Sections.Section section = SelectedSection;
+			if (section != null)
+				DocumentController.Project.SectionManager.ShowPreviewPage(section, _treeProject.Row);
+		}
+
+		private void _treeProject_MouseDown(object sender, MouseEventArgs e)
+		{
+			HitTestInfo hit = _treeProject.HitTest(e.X, e.Y);
+			_dragRow = e.Button == MouseButtons.Left && hit.Row >= _treeProject.Rows.Fixed
+				&& _treeProject.Rows[hit.Row].AllowDragging ? hit.Row : -1;
+		}
+
+		/// <summary>
+		/// eine auf eine andere Zeile gezogene Zeile verschiebt ihren Abschnitt oder Inhalt dorthin
+		/// </summary>
+		private void _treeProject_MouseUp(object sender, MouseEventArgs e)
+		{
+			int source = _dragRow;
+			_dragRow = -1;
+			int dest = _treeProject.HitTest(e.X, e.Y).Row;
+			if (source < 0 || dest < _treeProject.Rows.Fixed || dest == source)
+				return;
+			Processor.Base processor = _treeProject.Rows[source].UserData as Processor.Base;
+			if (processor == null || !processor.IsMoveable())
+				return;
+			if (processor.IsSection())
+				DocumentController.CmdMoveSection(source, dest);
+			else if (processor.IsContent())
+				DocumentController.CmdMoveContent(source, dest);
 		}
 
 		private void OpenProject(Zennelia.DB.Project dbProject)

@@ -57,6 +57,8 @@ namespace Zennelia.Controls
 		protected override void OnLayout(LayoutEventArgs e)
 		{
 			base.OnLayout(e);
+			if (_richTextBox == null)
+				return;
 			int width;
 			using (Graphics g = CreateGraphics())
 				width = (int)(_pageWidth / 2.54f * g.DpiX);

@@ -82,11 +82,13 @@ namespace Zennelia.Printing
 				// Punktlinie zwischen Titel und Seite
 				float dotsFrom = titleX + graphics.MeasureString(title, CymeRa.PageFont(style.Font), PointF.Empty, format).Width + 2f;
 				float dotsTo = pageRight - PageWidth;
-				float dotWidth = graphics.MeasureString(". ", CymeRa.PageFont(style.Font), PointF.Empty, format).Width;
+				StringFormat spaces = (StringFormat)format.Clone();
+				spaces.FormatFlags |= StringFormatFlags.MeasureTrailingSpaces;
+				float dotWidth = graphics.MeasureString(". ", CymeRa.PageFont(style.Font), PointF.Empty, spaces).Width;
 				if (dotWidth > 0 && dotsTo > dotsFrom)
 				{
 					int count = (int)((dotsTo - dotsFrom) / dotWidth);
-					graphics.DrawString(new String('.', count).Replace(".", ". "), style.Font, style._textBrush, dotsFrom, y, format);
+					graphics.DrawString(new String('.', count).Replace(".", ". "), CymeRa.PageFont(style.Font), style._textBrush, dotsFrom, y, format);
 				}
 			}
 			if (_revision != null)
