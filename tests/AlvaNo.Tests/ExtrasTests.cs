@@ -168,5 +168,17 @@ namespace AlvaNo.Tests
             Assert.Single(files.Items);
             Assert.Equal("Balken_3.pos", files.Items[0].Text);
         }
+
+        [Fact]
+        public void ProgramInfo_ShowsTheDatabaseVersionAndNoSSV()
+        {
+            Started();
+            AlvaNo.Common.Dialog.ProgramInfo info = new AlvaNo.Common.Dialog.ProgramInfo();
+            info.Show();
+            ListView properties = Field<ListView>(info, "_listProperty");
+            Assert.Equal("Nein", properties.Items[4].SubItems[1].Text);
+            Assert.Equal("9, 0, 1, 0", properties.Items[6].SubItems[1].Text);
+            info.Close();
+        }
     }
 }
