@@ -46,6 +46,17 @@ namespace AlvaNo.Tests
             Assert.True(list.Delete(project));
             Assert.Null(list.ProjectFromName("Halle Süd"));
 
+            RestoreThroughTheDialog(backup);
+
+            Zennelia.DB.Project back = list.ProjectFromName("Halle Süd");
+            Assert.NotNull(back);
+            Assert.Equal(data, File.ReadAllBytes(back.PathAndFile));
+            list.Delete(back);
+        }
+
+        /// <summary>Wiederherstellen: the file as chosen with "...", the data folder, the restore button</summary>
+        private static void RestoreThroughTheDialog(string backup)
+        {
             AlvaNo.Common.Dialog.Restore restore = new AlvaNo.Common.Dialog.Restore();
             restore.DataPath = Machine.DataPath;
             restore.Show();
@@ -53,10 +64,33 @@ namespace AlvaNo.Tests
                 .Invoke(restore, new object[] { backup });
             Field<ComboBox>(restore, "_comboSelect").Text = backup;
             Field<Button>(restore, "_buttonRestore").PerformClick();
+        }
 
-            Zennelia.DB.Project back = list.ProjectFromName("Halle Süd");
+        [Fact]
+        public void Restore_OfAnOldFormatBackup_ListsItsProjectFile()
+        {
+            Zennelia.DB.ProjectList list = Started();
+            // a backup of the older format: "V0", the name and the folder in its comment, the PRO file in it
+            Assert.True(list.New(Machine.DataPath, "Scheune", "Tester"));
+            Zennelia.DB.Project project = list.ProjectFromName("Scheune");
+            string old = Path.Combine(Machine.Root, "alt0");
+            Directory.CreateDirectory(old);
+            string pro = Path.Combine(old, "PRO00007.PRO");
+            File.Copy(project.PathAndFile, pro);
+            Assert.True(list.Delete(project));
+            string backup = Path.Combine(Machine.Root, "Scheune.FLBAK");
+            C1.C1Zip.C1ZipFile zip = new C1.C1Zip.C1ZipFile();
+            zip.Create(backup);
+            zip.Comment = "V0\nScheune\n" + old;
+            zip.Entries.Add(pro, 0);
+            zip.Close();
+            File.Delete(pro);
+
+            RestoreThroughTheDialog(backup);
+
+            Zennelia.DB.Project back = list.ProjectFromName("Scheune");
             Assert.NotNull(back);
-            Assert.Equal(data, File.ReadAllBytes(back.PathAndFile));
+            Assert.Equal(Path.GetFullPath(pro), Path.GetFullPath(back.PathAndFile));   // back in its own folder
             list.Delete(back);
         }
 
