@@ -172,6 +172,17 @@ Public Class ConfigurationTests
         form.Close()
     End Sub
 
+    <Fact>
+    Public Sub StartWithSlashUOrTheUninstallMarkOpensTheUninstallDialog()
+        Dim main = Assembly.Load("ZenneliaConfig").GetType("ZenneliaConfig.Start").GetMethod("Main")
+        Assert.Contains("frmDeInstall", Installation.CloseWindows(Sub() main.Invoke(Nothing, {New String() {"/u"}})))
+
+        ' UnInstallZennelia starts it without arguments after writing Uninstall=1, which is reset.
+        Registry.LocalMachine.OpenSubKey(Installation.DirectoriesKey, True).SetValue("Uninstall", 1)
+        Assert.Contains("frmDeInstall", Installation.CloseWindows(Sub() main.Invoke(Nothing, {New String() {}})))
+        Assert.Equal(0, Registry.LocalMachine.OpenSubKey(Installation.DirectoriesKey).GetValue("Uninstall"))
+    End Sub
+
     Private Shared Function Zugriff_ActiveInstallation() As String
         Return CStr(Registry.LocalMachine.OpenSubKey("Software\Valsatec + Beldevan GmbH\Globals\Backup").GetValue("activeInstallation"))
     End Function
