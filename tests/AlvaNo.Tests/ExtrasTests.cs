@@ -28,6 +28,18 @@ namespace AlvaNo.Tests
             return MainFrame.ProjectList;
         }
 
+        /// <summary>an old project: the database of a new project <paramref name="name"/> as <paramref name="file"/> in a folder of its own</summary>
+        private static string OldProjectFile(Zennelia.DB.ProjectList list, string name, string folder, string file)
+        {
+            Assert.True(list.New(Machine.DataPath, name, "Tester"));
+            Zennelia.DB.Project project = list.ProjectFromName(name);
+            string old = Path.Combine(Machine.Root, folder, file);
+            Directory.CreateDirectory(Path.GetDirectoryName(old));
+            File.Copy(project.PathAndFile, old);
+            Assert.True(list.Delete(project));
+            return old;
+        }
+
         private static T Field<T>(object owner, string name)
         {
             return (T)owner.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(owner);
@@ -71,13 +83,8 @@ namespace AlvaNo.Tests
         {
             Zennelia.DB.ProjectList list = Started();
             // a backup of the older format: "V0", the name and the folder in its comment, the PRO file in it
-            Assert.True(list.New(Machine.DataPath, "Scheune", "Tester"));
-            Zennelia.DB.Project project = list.ProjectFromName("Scheune");
-            string old = Path.Combine(Machine.Root, "alt0");
-            Directory.CreateDirectory(old);
-            string pro = Path.Combine(old, "PRO00007.PRO");
-            File.Copy(project.PathAndFile, pro);
-            Assert.True(list.Delete(project));
+            string pro = OldProjectFile(list, "Scheune", "alt0", "PRO00007.PRO");
+            string old = Path.GetDirectoryName(pro);
             string backup = Path.Combine(Machine.Root, "Scheune.FLBAK");
             C1.C1Zip.C1ZipFile zip = new C1.C1Zip.C1ZipFile();
             zip.Create(backup);
@@ -137,13 +144,7 @@ namespace AlvaNo.Tests
         public void ConvertWizard_ConvertsAnOldProjectFile()
         {
             Zennelia.DB.ProjectList list = Started();
-            // an old project: its database as PRO?????.PRO in a folder of its own
-            Assert.True(list.New(Machine.DataPath, "Altbau", "Tester"));
-            Zennelia.DB.Project project = list.ProjectFromName("Altbau");
-            string old = Path.Combine(Machine.Root, "alt");
-            Directory.CreateDirectory(old);
-            File.Copy(project.PathAndFile, Path.Combine(old, "PRO00001.PRO"));
-            Assert.True(list.Delete(project));
+            string old = Path.GetDirectoryName(OldProjectFile(list, "Altbau", "alt", "PRO00001.PRO"));
             string target = Path.Combine(Machine.Root, "neu");
 
             AlvaNo.Common.Dialog.ConvertWizard wizard = new AlvaNo.Common.Dialog.ConvertWizard();
