@@ -235,10 +235,10 @@ namespace Crownwood.DotNetMagic.Controls
             foreach (Button b in new[] { _cancel, _finish, _next, _back })
             {
                 b.Size = new Size(96, 26);
-                b.Anchor = AnchorStyles.Right | AnchorStyles.Bottom;
                 _trailer.Controls.Add(b);
             }
-            _trailer.Resize += delegate { PlaceButtons(); };
+            // placed at each layout, so that also a form's scaling keeps them at the right edge
+            _trailer.Layout += delegate { PlaceButtons(); };
             _back.Click += delegate { Step(-1); };
             _next.Click += delegate { Step(1); };
             _finish.Click += delegate { if (FinishClick != null) FinishClick(this, EventArgs.Empty); };
@@ -284,9 +284,11 @@ namespace Crownwood.DotNetMagic.Controls
             set
             {
                 if (value < 0 || value >= _pages.Count || value == _selected) return;
+                // the old page is left with SelectedIndex already at the new one (ConvertWizard's
+                // WizardPageLeave prepares the page it goes to by that index)
                 WizardPage old = _selected >= 0 && _selected < _pages.Count ? _pages[_selected] : null;
-                if (old != null && WizardPageLeave != null) WizardPageLeave(old, this);
                 _selected = value;
+                if (old != null && WizardPageLeave != null) WizardPageLeave(old, this);
                 WizardPage page = _pages[value];
                 foreach (WizardPage p in _pages)
                 {
@@ -324,11 +326,11 @@ namespace Crownwood.DotNetMagic.Controls
 
         private void PlaceButtons()
         {
-            int x = _trailer.ClientSize.Width - 8, y = (_trailer.ClientSize.Height - 26) / 2;
+            int x = _trailer.ClientSize.Width - 8;
             foreach (Button b in new[] { _cancel, _finish, _next, _back })
             {
                 x -= b.Width;
-                b.Location = new Point(x, y);
+                b.Location = new Point(x, (_trailer.ClientSize.Height - b.Height) / 2);
                 x -= b == _next ? 2 : 8;
             }
         }
