@@ -8,27 +8,30 @@ namespace Zennelia.Controls
 	/// </summary>
 	public class TitleBar : UserControl
 	{
-		private Label _label;
-
 		public TitleBar()
 		{
-			_label = new Label();
-			_label.Dock = DockStyle.Fill;
-			_label.TextAlign = ContentAlignment.MiddleLeft;
-			this.Controls.Add(_label);
+			this.SetStyle(ControlStyles.ResizeRedraw | ControlStyles.UserPaint | ControlStyles.AllPaintingInWmPaint, true);
 			this.Size = new Size(300, 24);
 		}
 
 		public override string Text
 		{
-			get { return _label.Text; }
-			set { _label.Text = value; }
+			get { return base.Text; }
+			set { base.Text = value; Invalidate(); }
 		}
 
-		protected override void OnFontChanged(System.EventArgs e)
+		/// <summary>
+		/// der Text links, senkrecht mittig; eine Zeile, die höher ist als die Leiste, wird oben und unten beschnitten
+		/// </summary>
+		protected override void OnPaint(PaintEventArgs e)
 		{
-			base.OnFontChanged(e);
-			_label.Font = this.Font;
+			base.OnPaint(e);
+			using (StringFormat format = new StringFormat(StringFormatFlags.NoWrap | StringFormatFlags.NoClip))
+			using (Brush brush = new SolidBrush(this.ForeColor))
+			{
+				format.LineAlignment = StringAlignment.Center;
+				e.Graphics.DrawString(this.Text, this.Font, brush, this.ClientRectangle, format);
+			}
 		}
 	}
 }
