@@ -215,5 +215,40 @@ namespace AlvaNo.Tests
             Assert.Equal("9, 0, 1, 0", properties.Items[6].SubItems[1].Text);
             info.Close();
         }
+
+        [Fact]
+        public void Repair_RemovesAPositionWithoutName()
+        {
+            Zennelia.DB.ProjectList list = Started();
+            Assert.True(list.New(Machine.DataPath, "Stall", "Tester"));
+            // a position whose name got lost: the demo project's position imported, then renamed to nothing
+            string source = Path.Combine(Machine.Root, "stall.fldb");
+            C1.C1Zip.C1ZipFile zip = new C1.C1Zip.C1ZipFile();
+            zip.Open("FL-Manager Beispiel.FLBAK");
+            zip.Entries.Extract(0, source);
+            zip.Close();
+            Zennelia.API.DB.Structs.EXCHANGE position = new Zennelia.API.DB.Structs.EXCHANGE();
+            position.DataPath = Machine.DataPath;
+            position.ProjectName = "Stall";
+            position.ProgramName = MainFrame.ProgramList[101].Name;
+            position.TmpFile = source;
+            position.PositionName = "Pos. 1";
+            Assert.True(Zennelia.API.DB.Interface.Position.Import(ref position) > 0);
+            Zennelia.API.DB.Structs.EXCHANGE nameless = new Zennelia.API.DB.Structs.EXCHANGE(ref position);
+            nameless.PositionName = "";
+            Assert.True(Zennelia.API.DB.Interface.Position.Rename(ref position, ref nameless) > 0);
+            Zennelia.DB.Project project = list.ProjectFromName("Stall");
+            Zennelia.API.DB.Structs.PositionRecord record = new Zennelia.API.DB.Structs.PositionRecord();
+            Assert.True(Zennelia.API.DB.Interface.Position.GetProperty(ref nameless, ref record) > 0);
+
+            AlvaNo.Common.Dialog.ProjectRepair repair = new AlvaNo.Common.Dialog.ProjectRepair();
+            repair.ProjectList = list;
+            repair.SelectedProject = project;
+            repair.Show();
+            Field<Button>(repair, "_buttonRepair").PerformClick();
+
+            Assert.True(Zennelia.API.DB.Interface.Position.GetProperty(ref nameless, ref record) < 0);
+            list.Delete(project);
+        }
     }
 }
