@@ -24,14 +24,14 @@ namespace AlvaNo.Tests
         public void NewProject_IsListedAtTheNextStart_AndItsNameOnlyOnce()
         {
             Machine.Ready();
-            EXCHANGE north = NewProject("Halle Nord");
+            EXCHANGE north = NewProject("Datenbank Nord");
             try
             {
                 Assert.True(Interface.Project.New(ref north) > 0);
                 Assert.True(Interface.Project.New(ref north) < 0);
 
                 Zennelia.DB.ProjectList again = new Zennelia.DB.ProjectList(null);
-                Zennelia.DB.Project project = again.ProjectFromName("Halle Nord");
+                Zennelia.DB.Project project = again.ProjectFromName("Datenbank Nord");
                 Assert.NotNull(project);
                 Assert.Equal("Tester", project.Author);
                 Assert.True(File.Exists(project.PathAndFile));
@@ -47,7 +47,7 @@ namespace AlvaNo.Tests
         public void Position_ImportedRenamedCopiedAndDeleted()
         {
             Machine.Ready();
-            EXCHANGE newEast = NewProject("Halle Ost"), newWest = NewProject("Halle West");
+            EXCHANGE newEast = NewProject("Datenbank Ost"), newWest = NewProject("Datenbank West");
             Assert.True(Interface.Project.New(ref newEast) > 0);
             Assert.True(Interface.Project.New(ref newWest) > 0);
             Interface.Project.Remove(ref newEast);
@@ -62,7 +62,7 @@ namespace AlvaNo.Tests
 
             EXCHANGE east = new EXCHANGE();
             east.DataPath = Machine.DataPath;
-            east.ProjectName = "Halle Ost";
+            east.ProjectName = "Datenbank Ost";
             east.ProgramName = Zennelia.Common.Shared.ProgramList[101].Name;
             east.TmpFile = source;
             east.PositionName = "Pos. 7";
@@ -74,7 +74,7 @@ namespace AlvaNo.Tests
             Assert.True(Interface.Position.Rename(ref east, ref renamed) >= 0);
 
             EXCHANGE west = new EXCHANGE(ref renamed);
-            west.ProjectName = "Halle West";
+            west.ProjectName = "Datenbank West";
             Assert.True(Interface.Position.Copy(ref renamed, ref west) > 0);
 
             PositionRecord record = new PositionRecord();

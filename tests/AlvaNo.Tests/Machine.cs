@@ -35,8 +35,14 @@ namespace AlvaNo.Tests
         {
             System.Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(Root, "registry"));
             System.Environment.SetEnvironmentVariable("HOME", Path.Combine(Root, "home"));
+            // Mono took HKCU's folder from HOME at its start (~/.mono/registry, shared with the other test
+            // assemblies CI runs at the same time, some of which delete the Valsatec keys): point it to ours
+            System.Reflection.FieldInfo userStore = typeof(RegistryKey).Assembly.GetType("Microsoft.Win32.KeyHandler")
+                ?.GetField("user_store", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Static);
+            if (userStore != null)
+                userStore.SetValue(null, Path.Combine(Root, "home", ".mono", "registry"));
             File.WriteAllText(Path.Combine(ExePath, "FLKeys.INI"),
-                "[GRP1]\nGruppe=1\nName=Holzbau\n[PRG1]\nDBKey=101\nPrg=Balken\nName=Holzbalken\nExeName=Balken\nGruppe=1\nVersion=9.1\n");
+                "[GRP1]\nGruppe=1\nName=Holzbau\n[PRG1]\nDBKey=101\nPrg=BALKEN\nName=Holzbalken\nExeName=Balken\nGruppe=1\nVersion=9.1\n");
             // the engine's files the start checks, the demo backup the first start restores
             foreach (string file in new string[] { "FLDB900.dll", "FLDB901.dll" })
                 if (File.Exists(file))

@@ -24,6 +24,10 @@ namespace AlvaNo.Tests
         [Fact]
         public void FirstRunInDemo_RestoresTheDemoProject()
         {
+            // a first run: no settings yet and an empty project list
+            Machine.Ready();
+            File.Delete(FileNames.SettingsFile);
+            File.Delete(Path.Combine(Zennelia.Environment.BasePath, FileNames.ProjectListFileName));
             MainFrame frame = Open();
             try
             {
