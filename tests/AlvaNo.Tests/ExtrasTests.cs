@@ -63,7 +63,7 @@ namespace AlvaNo.Tests
             Zennelia.DB.Project back = list.ProjectFromName("Halle Süd");
             Assert.NotNull(back);
             Assert.Equal(data, File.ReadAllBytes(back.PathAndFile));
-            list.Delete(back);
+            Assert.True(list.Delete(back));
         }
 
         /// <summary>Wiederherstellen: the file as chosen with "...", the data folder, the restore button</summary>
@@ -82,23 +82,34 @@ namespace AlvaNo.Tests
         public void Restore_OfAnOldFormatBackup_ListsItsProjectFile()
         {
             Zennelia.DB.ProjectList list = Started();
-            // a backup of the older format: "V0", the name and the folder in its comment, the PRO file in it
-            string pro = OldProjectFile(list, "Scheune", "alt0", "PRO00007.PRO");
-            string old = Path.GetDirectoryName(pro);
-            string backup = Path.Combine(Machine.Root, "Scheune.FLBAK");
-            C1.C1Zip.C1ZipFile zip = new C1.C1Zip.C1ZipFile();
-            zip.Create(backup);
-            zip.Comment = "V0\nScheune\n" + old;
-            zip.Entries.Add(pro, 0);
-            zip.Close();
-            File.Delete(pro);
+            // the project list as it was: an old-format project is no FLProjekt_ folder that the list can delete
+            string listFile = Path.Combine(Zennelia.Environment.BasePath, FileNames.ProjectListFileName);
+            byte[] before = File.Exists(listFile) ? File.ReadAllBytes(listFile) : null;
+            try
+            {
+                // a backup of the older format: "V0", the name and the folder in its comment, the PRO file in it
+                string pro = OldProjectFile(list, "Scheune", "alt0", "PRO00007.PRO");
+                C1.C1Zip.C1ZipFile zip = new C1.C1Zip.C1ZipFile();
+                zip.Create(Path.Combine(Machine.Root, "Scheune.FLBAK"));
+                zip.Comment = "V0\nScheune\n" + Path.GetDirectoryName(pro);
+                zip.Entries.Add(pro, 0);
+                zip.Close();
+                File.Delete(pro);
 
-            RestoreThroughTheDialog(backup);
+                RestoreThroughTheDialog(Path.Combine(Machine.Root, "Scheune.FLBAK"));
 
-            Zennelia.DB.Project back = list.ProjectFromName("Scheune");
-            Assert.NotNull(back);
-            Assert.Equal(Path.GetFullPath(pro), Path.GetFullPath(back.PathAndFile));   // back in its own folder
-            list.Delete(back);
+                Zennelia.DB.Project back = list.ProjectFromName("Scheune");
+                Assert.NotNull(back);
+                Assert.Equal(Path.GetFullPath(pro), Path.GetFullPath(back.PathAndFile));   // back in its own folder
+            }
+            finally
+            {
+                if (before != null)
+                    File.WriteAllBytes(listFile, before);
+                else
+                    File.Delete(listFile);
+                list.Refresh(false);
+            }
         }
 
         [Fact]
@@ -166,7 +177,7 @@ namespace AlvaNo.Tests
             Zennelia.DB.Project converted = list.ProjectFromName("Altbau");
             Assert.NotNull(converted);
             Assert.StartsWith(Path.GetFullPath(target), Path.GetFullPath(converted.PathAndFile));
-            list.Delete(converted);
+            Assert.True(list.Delete(converted));
         }
 
         [Fact]
@@ -248,7 +259,7 @@ namespace AlvaNo.Tests
             Field<Button>(repair, "_buttonRepair").PerformClick();
 
             Assert.True(Zennelia.API.DB.Interface.Position.GetProperty(ref nameless, ref record) < 0);
-            list.Delete(project);
+            Assert.True(list.Delete(project));
         }
     }
 }
