@@ -76,6 +76,7 @@ namespace AlvaNo.Tests
                 .Invoke(restore, new object[] { backup });
             Field<ComboBox>(restore, "_comboSelect").Text = backup;
             Field<Button>(restore, "_buttonRestore").PerformClick();
+            restore.Close();
         }
 
         [Fact]
@@ -122,6 +123,7 @@ namespace AlvaNo.Tests
 
             select.Text = Path.Combine(Machine.Root, "fehlt.FLBAK");
             Assert.False(Field<Button>(restore, "_buttonRestore").Enabled);
+            restore.Close();
         }
 
         [Fact]

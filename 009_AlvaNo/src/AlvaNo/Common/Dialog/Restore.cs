@@ -454,7 +454,7 @@ namespace AlvaNo.Common.Dialog
                     }
                     else if (fields[0] == "V1") {
                         _version     = 1;
-                        int pos      = path.LastIndexOf("FLPROJEKT_");
+                        int pos      = path.ToUpper().LastIndexOf("FLPROJEKT_");
 
                         if (pos > 0) {
                             path = path.Substring(0, pos);
