@@ -164,6 +164,10 @@ static void event_file(char *path, size_t size, const char *name)
     snprintf(path, size, "%s/fldb900.%s", tmp && *tmp ? tmp : "/tmp", name);
 }
 
+/* A window that is gone (its program closed it, or its display now belongs to another server)
+ * makes the X server answer BadWindow; Xlib's default handler would end this process for it. */
+static int ignore_x_error(void *display, void *error) { return 0; }
+
 static void post(const char *display, unsigned long window, unsigned long wparam)
 {
     static void *x11;
@@ -172,6 +176,8 @@ static void post(const char *display, unsigned long window, unsigned long wparam
     unsigned long (*internAtom)(void *, const char *, int) = dlsym(x11, "XInternAtom");
     int (*sendEvent)(void *, unsigned long, int, long, xevent_t *) = dlsym(x11, "XSendEvent");
     int (*closeDisplay)(void *) = dlsym(x11, "XCloseDisplay");
+    int (*sync)(void *, int) = dlsym(x11, "XSync");
+    void *(*setErrorHandler)(void *) = dlsym(x11, "XSetErrorHandler");
     void *dpy = openDisplay ? openDisplay(display) : NULL;
     if (!dpy) return;
     xevent_t ev;
@@ -181,8 +187,11 @@ static void post(const char *display, unsigned long window, unsigned long wparam
     ev.xclient.message_type = internAtom(dpy, "_SWF_PostMessageAtom", 0);
     ev.xclient.format = 32;
     ev.xclient.l[0] = (long)window; ev.xclient.l[1] = EVENT_MESSAGE; ev.xclient.l[2] = (long)wparam;
+    void *handler = setErrorHandler((void *)ignore_x_error);
     sendEvent(dpy, window, 0, 0, &ev);
-    closeDisplay(dpy);   /* flushes */
+    sync(dpy, 0);        /* the answer to the send comes now, to ignore_x_error */
+    setErrorHandler(handler);
+    closeDisplay(dpy);
 }
 
 /* the window a process registered, 0 if none */
