@@ -203,6 +203,7 @@ namespace Zennelia.DB
 				// Beschreibt die neu entstehende Datei im Projekt
                 Zennelia.API.DB.Structs.EXCHANGE exTo = positionFrom.Exchange();
 				exTo.ProjectName = this.Name;
+				exTo.PositionName = positionNameTo;
 				exTo.DataPath = this.DataPath;
 
 				// Verschiebt erst die Dateien...

@@ -1,0 +1,316 @@
+using System;
+using System.Collections;
+using System.IO;
+using System.Reflection;
+using System.Threading;
+using System.Windows.Forms;
+using AlvaNo.Common.Dialog;
+using Xunit;
+
+namespace AlvaNo.Tests
+{
+    /// <summary>
+    /// The projects page (projects and positions) and the programs page: positions made and changed by
+    /// the FL program stand-in, copy and move between projects, rename, lock, filters, program groups.
+    /// </summary>
+    public class ProjectsTests : IDisposable
+    {
+        private static Zennelia.Common.ProgramList _programs;
+        private readonly ArrayList _made = new ArrayList();
+
+        /// <summary>the projects a test made leave the project list (the first start finds it empty)</summary>
+        public void Dispose()
+        {
+            foreach (string name in _made)
+            {
+                Zennelia.API.DB.Structs.EXCHANGE exchange = new Zennelia.API.DB.Structs.EXCHANGE();
+                exchange.DataPath = Machine.DataPath;
+                exchange.ProjectName = name;
+                Zennelia.API.DB.Interface.Project.Remove(ref exchange);
+            }
+        }
+
+        /// <summary>
+        /// the FL program stand-in as the catalogue's Holzbalken (ExePath/Balken.exe, silent runs allowed)
+        /// with the engine beside it; the program list read from that catalogue
+        /// </summary>
+        private static Zennelia.Common.ProgramList Programs()
+        {
+            Machine.Ready();
+            if (_programs == null)
+            {
+                string here = AppDomain.CurrentDomain.BaseDirectory, root = here;
+                while (!File.Exists(Path.Combine(root, "Zennelia.sln")))
+                    root = Path.GetDirectoryName(root.TrimEnd('/'));
+                File.Copy(Path.Combine(root, "bin", "FLProgram.exe"), Path.Combine(Machine.ExePath, "Balken.exe"), true);
+                foreach (string file in new string[] { "Zennelia.dll", "Zennelia.dll.config", "libfldb900.so", "libFLDBBase.so" })
+                    File.Copy(Path.Combine(here, file), Path.Combine(Machine.ExePath, file), true);
+                File.AppendAllText(Path.Combine(Machine.ExePath, "FLKeys.INI"), "Silent=1\n");
+                _programs = new Zennelia.Common.ProgramList(true);
+                // the start's checks as far as they go here (the demo licence is said once)
+                using (new Answers<Form>(null, "OK"))
+                    System.Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(typeof(MainFrame).TypeHandle);
+            }
+            MainFrame._programList = _programs;
+            return _programs;
+        }
+
+        /// <summary>the pages of a main window closed before (the program has one a process) hear no more database events</summary>
+        private static void Quiet()
+        {
+            foreach (string name in new string[] { "OnPositionEvent", "OnProjectEvent" })
+                typeof(Zennelia.DB.Notify).GetField(name, BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, null);
+        }
+
+        private Zennelia.DB.Project NewProject(Zennelia.DB.ProjectList list, string name)
+        {
+            _made.Add(name);
+            Assert.True(list.New(Machine.DataPath, name, "Tester"));
+            return list.ProjectFromName(name);
+        }
+
+        /// <summary>a new project in a project list of its own, with the position "Position 1" the program saved</summary>
+        private Zennelia.DB.Project WithPosition(string name)
+        {
+            Quiet();
+            Zennelia.DB.Project project = NewProject(new Zennelia.DB.ProjectList(Programs()), name);
+            Assert.NotNull(Calculate(project, null, "Position 1"));
+            return project;
+        }
+
+        /// <summary>the program of the position runs silently on it (empty name: a new position), then the project reads its positions again</summary>
+        private static Zennelia.DB.Position Calculate(Zennelia.DB.Project project, string positionName, string newName)
+        {
+            Assert.True(project.ProgramList[101].Execute(project.DataPath, project.Name, positionName, true, true));
+            project.Refresh(false);
+            return project.Position(newName, 101);
+        }
+
+        private static T Field<T>(object owner, string name)
+        {
+            return (T)owner.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(owner);
+        }
+
+        /// <summary>
+        /// until disposed: presses in each message box that opens the button with one of the texts and
+        /// notes the box's text; runs the dialog action once on the first open form of type T
+        /// </summary>
+        private sealed class Answers<T> : IDisposable where T : Form
+        {
+            public readonly ArrayList Texts = ArrayList.Synchronized(new ArrayList());
+            private volatile bool _stop;
+
+            public Answers(Action<T> dialog, params string[] buttons)
+            {
+                Thread thread = new Thread(delegate ()
+                {
+                    bool done = dialog == null;
+                    while (!_stop)
+                    {
+                        Thread.Sleep(100);
+                        ArrayList forms = new ArrayList();
+                        foreach (Form open in Application.OpenForms)
+                            forms.Add(open);
+                        foreach (Form form in forms)
+                        {
+                            FieldInfo text = form.GetType().GetField("msgbox_text", BindingFlags.NonPublic | BindingFlags.Instance);
+                            if (text != null && form.Visible)
+                            {
+                                foreach (Control control in form.Controls)
+                                    if (control is Button && Array.IndexOf(buttons, control.Text) >= 0)
+                                    {
+                                        Texts.Add(text.GetValue(form));
+                                        Button button = (Button)control;
+                                        form.BeginInvoke((MethodInvoker)delegate { button.PerformClick(); });
+                                        Thread.Sleep(300);
+                                        break;
+                                    }
+                            }
+                            else if (!done && form is T && form.Visible)
+                            {
+                                done = true;
+                                T found = (T)form;
+                                form.BeginInvoke((MethodInvoker)delegate { dialog(found); });
+                            }
+                        }
+                    }
+                });
+                thread.IsBackground = true;
+                thread.Start();
+            }
+
+            public void Dispose() { _stop = true; Thread.Sleep(200); }
+        }
+
+        [Fact]
+        public void ProgramStandIn_SavesANewPosition_AndTheOpenPageHearsOfIt()
+        {
+            Zennelia.Common.ProgramList programs = Programs();
+            Answers<Form> answers = new Answers<Form>(null, "OK", "Yes");
+            Zennelia.DB.ProjectList started = MainFrame._projectList;
+            MainFrame._projectList = new Zennelia.DB.ProjectList(programs);
+            MainFrame frame = new MainFrame();
+            frame.Show();
+            Application.DoEvents();
+            try
+            {
+                Zennelia.DB.Project project = NewProject(MainFrame.ProjectList, "Halle Ereignis");
+                Assert.Equal(0, project.Positions.Count);
+
+                // as "Position berechnen" runs it: the program writes the record through the engine
+                Assert.True(programs[101].Execute(project.DataPath, project.Name, null, true, true));
+                for (int i = 0; i < 50 && project.Positions.Count == 0; i++)
+                {
+                    Thread.Sleep(100);
+                    Application.DoEvents();
+                }
+                Zennelia.DB.Position position = project.Position("Position 1", 101);
+                Assert.NotNull(position);
+                Assert.True(File.Exists(project.FilePath + position.FileIdent + ".XML"));
+                Assert.True(File.Exists(project.FilePath + position.FileIdent + "_img1.png"));
+            }
+            finally
+            {
+                frame.Close();
+                answers.Dispose();
+                Quiet();
+                MainFrame._projectList = started;
+            }
+        }
+
+        [Fact]
+        public void Position_CopiedAndMoved_TakesItsFiles_AndATakenNameIsAskedFor()
+        {
+            Quiet();
+            Zennelia.DB.ProjectList list = new Zennelia.DB.ProjectList(Programs());
+            Zennelia.DB.Project west = NewProject(list, "Halle West"), east = NewProject(list, "Halle Ost");
+            Zennelia.DB.Position first = Calculate(west, null, "Position 1");
+            Assert.NotNull(first);
+
+            AlvaNo.Common.Processor.Position processor = new AlvaNo.Common.Processor.Position(first);
+            processor.Selected = new ArrayList { first };
+            Assert.True(processor.DoCopy(east));
+            Zennelia.DB.Position copy = east.Position("Position 1", 101);
+            Assert.NotNull(copy);
+            Assert.True(File.Exists(east.FilePath + copy.FileIdent + ".XML"));
+
+            // the name is taken in the target: the confirmation takes the position under a new name
+            processor.Selected = new ArrayList { first };
+            using (new Answers<PositionConfirm>(delegate (PositionConfirm confirm) { confirm.DialogResult = DialogResult.OK; }))
+                Assert.True(processor.DoMove(east));
+            Assert.Null(west.Position("Position 1", 101));
+            Assert.Equal(2, east.Positions.Count);
+            Zennelia.DB.Position moved = FindOther(east, copy);
+            Assert.True(File.Exists(east.FilePath + moved.FileIdent + "_img1.png"));
+        }
+
+        private static Zennelia.DB.Position FindOther(Zennelia.DB.Project project, Zennelia.DB.Position known)
+        {
+            foreach (Zennelia.DB.Position position in project.Positions.Values)
+                if (position != known)
+                    return position;
+            return null;
+        }
+
+        [Fact]
+        public void Rename_RefusesAnEmptyOrTakenName_AndTakesAFreeOne()
+        {
+            Zennelia.DB.Project project = WithPosition("Halle Nord");
+            Zennelia.DB.Position first = project.Position("Position 1", 101);
+            Assert.NotNull(Calculate(project, null, "Position 2"));
+
+            // the check the rename dialog asks before it closes with OK
+            AlvaNo.Common.Processor.Position processor = new AlvaNo.Common.Processor.Position(first);
+            MethodInfo check = processor.GetType().GetMethod("positionRename_ValidateName", BindingFlags.NonPublic | BindingFlags.Instance);
+            ArrayList valid = new ArrayList();
+            using (Answers<Form> answers = new Answers<Form>(null, "OK"))
+                foreach (string name in new string[] { "  ", "Position 2", "Pfette P1" })
+                {
+                    ValidateEventArgs e = new ValidateEventArgs(name);
+                    check.Invoke(processor, new object[] { null, e });
+                    valid.Add(e.Valid);
+                }
+            Assert.Equal(new object[] { false, false, true }, valid.ToArray());
+
+            Assert.False(first.Rename("Position 2", true));
+            Assert.True(first.Rename("Pfette P1", true));
+            Assert.NotNull(new Zennelia.DB.ProjectList(Programs()).ProjectFromName("Halle Nord").Position("Pfette P1", 101));
+        }
+
+        [Fact]
+        public void LockedPosition_IsNotDeleted_UntilUnlocked()
+        {
+            Zennelia.DB.Project project = WithPosition("Halle Sperre");
+            Zennelia.DB.Position position = project.Position("Position 1", 101);
+            AlvaNo.Common.Processor.Position processor = new AlvaNo.Common.Processor.Position(position);
+            Assert.True(processor.Lock(true));
+            Assert.True(new Zennelia.DB.ProjectList(Programs()).ProjectFromName("Halle Sperre").Position("Position 1", 101).Lock);
+
+            using (new Answers<Form>(null, "Yes", "OK"))
+                processor.Delete();   // asked, answered Yes
+            Assert.NotNull(project.Position("Position 1", 101));
+
+            processor = new AlvaNo.Common.Processor.Position(position);
+            processor.Lock(false);
+            using (new Answers<Form>(null, "Yes"))
+                processor.Delete();
+            Assert.Null(project.Position("Position 1", 101));
+            Assert.False(File.Exists(project.FilePath + "Balken_1.XML"));
+        }
+
+        [Fact]
+        public void Filter_ShowsAllOrTheDocumentsOrTheArchivesPositions()
+        {
+            Zennelia.DB.Project project = WithPosition("Halle Filter");
+            Calculate(project, null, "Position 2").Archiv = false;   // in the document
+
+            AlvaNo.Projects.Controls.PanelPositions panel = new AlvaNo.Projects.Controls.PanelPositions();
+            panel.DBProject = project;
+            int[] rows = new int[3];
+            foreach (AlvaNo.Projects.Controls.PanelPositions.EnumFilter filter in new[] {
+                AlvaNo.Projects.Controls.PanelPositions.EnumFilter.ShowAll,
+                AlvaNo.Projects.Controls.PanelPositions.EnumFilter.InDocument,
+                AlvaNo.Projects.Controls.PanelPositions.EnumFilter.InArchiv })
+            {
+                panel.Filter = filter;
+                rows[(int)filter] = panel.Grid.Rows.Count - 1;
+            }
+            Assert.Equal(new int[] { 1, 1, 2 }, rows);   // InArchiv, InDocument, ShowAll
+        }
+
+        [Fact]
+        public void NewProject_RefusesAnEmptyOrTakenName()
+        {
+            Quiet();
+            Zennelia.DB.ProjectList list = new Zennelia.DB.ProjectList(Programs());
+            NewProject(list, "Halle Alt");
+            ProjectNew dialog = new ProjectNew();
+            dialog.ProjectList = list;
+            dialog.ProjectName = " ";
+            Assert.NotNull(dialog.CheckName());
+            dialog.ProjectName = "halle alt";
+            Assert.NotNull(dialog.CheckName());
+            dialog.ProjectName = "Halle Neu";
+            Assert.Null(dialog.CheckName());
+        }
+
+        [Fact]
+        public void ProgramGroups_SavedAndRead_KeepTheirPrograms()
+        {
+            Zennelia.Common.ProgramList programs = Programs();
+            string file = Path.Combine(Machine.Root, "groups.xml");
+            TreeView tree = new TreeView();
+            AlvaNo.Programmes.GroupList groups = new AlvaNo.Programmes.GroupList(tree.Nodes);
+            AlvaNo.Programmes.Group roof = groups.CreateGroup("Dach", 0, false);
+            roof.Add(programs[101]);
+            groups.Write(file);
+
+            TreeView again = new TreeView();
+            AlvaNo.Programmes.GroupList read = new AlvaNo.Programmes.GroupList(again.Nodes);
+            read.Read(file);
+            AlvaNo.Programmes.Group found = read.FindGroup("Dach");
+            Assert.NotNull(found);
+            Assert.NotNull(found.FindProgram(programs[101].Name));
+        }
+    }
+}
