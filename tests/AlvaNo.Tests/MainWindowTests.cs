@@ -11,10 +11,18 @@ namespace AlvaNo.Tests
     /// </summary>
     public class MainWindowTests
     {
-        private static MainFrame Open()
+        private static MainFrame Open(bool firstRun = false)
         {
             Machine.Ready();
             Machine.Answer(30, "OK", "Ja");
+            if (firstRun)
+            {
+                // no settings yet and an empty project list; the program reads the list once a process
+                // (MainFrame's static constructor, which says "demo") and other tests ran before
+                File.Delete(FileNames.SettingsFile);
+                File.Delete(Path.Combine(Zennelia.Environment.BasePath, FileNames.ProjectListFileName));
+                MainFrame._projectList = new Zennelia.DB.ProjectList(MainFrame.ProgramList);
+            }
             MainFrame frame = new MainFrame();
             frame.Show();
             Application.DoEvents();
@@ -24,11 +32,7 @@ namespace AlvaNo.Tests
         [Fact]
         public void FirstRunInDemo_RestoresTheDemoProject()
         {
-            // a first run: no settings yet and an empty project list
-            Machine.Ready();
-            File.Delete(FileNames.SettingsFile);
-            File.Delete(Path.Combine(Zennelia.Environment.BasePath, FileNames.ProjectListFileName));
-            MainFrame frame = Open();
+            MainFrame frame = Open(true);
             try
             {
                 Assert.True(MainFrame.IsDemo);
