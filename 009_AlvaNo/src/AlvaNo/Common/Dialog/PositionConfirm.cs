@@ -1,4 +1,4 @@
-using System.Drawing;
+using System.ComponentModel;
 using System.Windows.Forms;
 
 namespace AlvaNo.Common.Dialog
@@ -13,30 +13,34 @@ namespace AlvaNo.Common.Dialog
 
 		public PositionConfirm()
 		{
-			this.Text = "Position existiert";
+			ComponentResourceManager resources = new ComponentResourceManager(typeof(PositionConfirm));
 			this.FormBorderStyle = FormBorderStyle.FixedDialog;
 			this.StartPosition = FormStartPosition.CenterParent;
 			this.MaximizeBox = false;
 			this.MinimizeBox = false;
-			this.ClientSize = new Size(440, 120);
 
 			_labelInfo = new Label();
-			_labelInfo.SetBounds(12, 12, 416, 56);
-
-			Button ok = NewButton("Übernehmen", DialogResult.OK, 148);
-			Button skip = NewButton("Überspringen", DialogResult.Ignore, 244);
-			Button abort = NewButton("Abbrechen", DialogResult.Abort, 340);
+			Place(resources, _labelInfo, "_labelInfo");
+			Button ok = NewButton(resources, "_buttonOK", DialogResult.OK);
+			NewButton(resources, "_buttonSkip", DialogResult.Ignore);
+			Button abort = NewButton(resources, "_buttonAbort", DialogResult.Abort);
 			this.AcceptButton = ok;
 			this.CancelButton = abort;
-			this.Controls.AddRange(new Control[] { _labelInfo, ok, skip, abort });
+			resources.ApplyResources(this, "$this");
 		}
 
-		private Button NewButton(string text, DialogResult result, int left)
+		private void Place(ComponentResourceManager resources, Control control, string name)
+		{
+			control.Name = name;
+			resources.ApplyResources(control, name);
+			this.Controls.Add(control);
+		}
+
+		private Button NewButton(ComponentResourceManager resources, string name, DialogResult result)
 		{
 			Button button = new Button();
-			button.Text = text;
 			button.DialogResult = result;
-			button.SetBounds(left, 84, 88, 26);
+			Place(resources, button, name);
 			return button;
 		}
 

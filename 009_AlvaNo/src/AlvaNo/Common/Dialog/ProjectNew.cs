@@ -1,5 +1,5 @@
 using System;
-using System.Drawing;
+using System.ComponentModel;
 using System.IO;
 using System.Windows.Forms;
 
@@ -18,42 +18,46 @@ namespace AlvaNo.Common.Dialog
 
 		public ProjectNew()
 		{
-			this.Text = "Neues Projekt";
+			ComponentResourceManager resources = new ComponentResourceManager(typeof(ProjectNew));
 			this.FormBorderStyle = FormBorderStyle.FixedDialog;
 			this.StartPosition = FormStartPosition.CenterParent;
 			this.MaximizeBox = false;
 			this.MinimizeBox = false;
-			this.ClientSize = new Size(460, 150);
 
 			_textName = new TextBox();
-			AddRow("Projektname:", _textName, 12);
+			AddRow(resources, "_labelName", _textName, "_textName");
 			_selectPath = new Zennelia.Controls.PathSelect();
-			AddRow("Verzeichnis:", _selectPath, 42);
+			AddRow(resources, "_labelPath", _selectPath, "_selectPath");
 			_textAutor = new TextBox();
-			AddRow("Autor:", _textAutor, 72);
+			AddRow(resources, "_labelAutor", _textAutor, "_textAutor");
 
-			Button ok = new Button();
-			ok.Text = "OK";
-			ok.SetBounds(264, 112, 88, 26);
+			Button ok = NewControl<Button>(resources, "_buttonOK");
 			ok.Click += new EventHandler(_buttonOK_Click);
-			Button cancel = new Button();
-			cancel.Text = "Abbrechen";
+			Button cancel = NewControl<Button>(resources, "_buttonESC");
 			cancel.DialogResult = DialogResult.Cancel;
-			cancel.SetBounds(360, 112, 88, 26);
 			this.AcceptButton = ok;
 			this.CancelButton = cancel;
-			this.Controls.Add(ok);
-			this.Controls.Add(cancel);
+			resources.ApplyResources(this, "$this");
 		}
 
-		private void AddRow(string label, Control control, int top)
+		private T NewControl<T>(ComponentResourceManager resources, string name) where T : Control, new()
 		{
-			Label name = new Label();
-			name.Text = label;
-			name.SetBounds(12, top + 3, 100, 18);
-			control.SetBounds(116, top, 332, 24);
-			this.Controls.Add(name);
+			T control = new T();
+			return (T)Place(resources, control, name);
+		}
+
+		private Control Place(ComponentResourceManager resources, Control control, string name)
+		{
+			control.Name = name;
+			resources.ApplyResources(control, name);
 			this.Controls.Add(control);
+			return control;
+		}
+
+		private void AddRow(ComponentResourceManager resources, string label, Control control, string name)
+		{
+			NewControl<Label>(resources, label);
+			Place(resources, control, name);
 		}
 
 		public Zennelia.DB.ProjectList ProjectList

@@ -1,5 +1,5 @@
 using System;
-using System.Drawing;
+using System.ComponentModel;
 using System.Windows.Forms;
 
 namespace AlvaNo.Programmes.Dialog
@@ -19,30 +19,34 @@ namespace AlvaNo.Programmes.Dialog
 
 		public Rename(EnumDialog type)
 		{
-			this.Text = type == EnumDialog.GroupName ? "Gruppenname" : "Programmname";
+			ComponentResourceManager resources = new ComponentResourceManager(typeof(Rename));
 			this.FormBorderStyle = FormBorderStyle.FixedDialog;
 			this.StartPosition = FormStartPosition.CenterParent;
 			this.MaximizeBox = false;
 			this.MinimizeBox = false;
-			this.ClientSize = new Size(340, 96);
 
 			Label label = new Label();
+			Place(resources, label, "_labelName");
 			label.Text = type == EnumDialog.GroupName ? "Name der Gruppe:" : "Name des Programms:";
-			label.SetBounds(12, 10, 316, 18);
 			_textName = new TextBox();
-			_textName.SetBounds(12, 30, 316, 22);
-
+			Place(resources, _textName, "_textName");
 			Button ok = new Button();
-			ok.Text = "OK";
 			ok.DialogResult = DialogResult.OK;
-			ok.SetBounds(144, 62, 88, 26);
+			Place(resources, ok, "_buttonOK");
 			Button cancel = new Button();
-			cancel.Text = "Abbrechen";
 			cancel.DialogResult = DialogResult.Cancel;
-			cancel.SetBounds(240, 62, 88, 26);
+			Place(resources, cancel, "_buttonESC");
 			this.AcceptButton = ok;
 			this.CancelButton = cancel;
-			this.Controls.AddRange(new Control[] { label, _textName, ok, cancel });
+			resources.ApplyResources(this, "$this");
+			this.Text = type == EnumDialog.GroupName ? "Gruppenname" : "Programmname";
+		}
+
+		private void Place(ComponentResourceManager resources, Control control, string name)
+		{
+			control.Name = name;
+			resources.ApplyResources(control, name);
+			this.Controls.Add(control);
 		}
 
 		/// <summary>der eingegebene Name (ohne Leerzeichen am Rand)</summary>
