@@ -1,5 +1,5 @@
 using System;
-using System.Drawing;
+using System.ComponentModel;
 using System.IO;
 using System.Windows.Forms;
 
@@ -18,22 +18,21 @@ namespace AlvaNo.Common.Dialog
 
 		public SendMail()
 		{
-			this.Text = "Als E-Mail senden";
+			ComponentResourceManager resources = new ComponentResourceManager(typeof(SendMail));
 			this.FormBorderStyle = FormBorderStyle.FixedDialog;
 			this.StartPosition = FormStartPosition.CenterParent;
 			this.MaximizeBox = false;
 			this.MinimizeBox = false;
-			this.ClientSize = new Size(460, 250);
 
-			_textTo = NewRow("An:", 12);
-			_textSubject = NewRow("Betreff:", 40);
+			Place(resources, new Label(), "_labelTo");
+			_textTo = (TextBox)Place(resources, new TextBox(), "_textTo");
+			Place(resources, new Label(), "_labelSubject");
+			_textSubject = (TextBox)Place(resources, new TextBox(), "_textSubject");
 			_textBody = new TextBox();
 			_textBody.Multiline = true;
-			_textBody.SetBounds(12, 70, 436, 130);
+			Place(resources, _textBody, "_textBody");
 
-			Button ok = new Button();
-			ok.Text = "Senden";
-			ok.SetBounds(264, 212, 88, 26);
+			Button ok = (Button)Place(resources, new Button(), "_buttonSend");
 			ok.Click += delegate
 			{
 				if (_textTo.Text.Trim().Length == 0)
@@ -41,24 +40,18 @@ namespace AlvaNo.Common.Dialog
 				else
 					DialogResult = DialogResult.OK;
 			};
-			Button cancel = new Button();
-			cancel.Text = "Abbrechen";
+			Button cancel = (Button)Place(resources, new Button(), "_buttonESC");
 			cancel.DialogResult = DialogResult.Cancel;
-			cancel.SetBounds(360, 212, 88, 26);
 			this.CancelButton = cancel;
-			this.Controls.AddRange(new Control[] { _textBody, ok, cancel });
+			resources.ApplyResources(this, "$this");
 		}
 
-		private TextBox NewRow(string label, int top)
+		private Control Place(ComponentResourceManager resources, Control control, string name)
 		{
-			Label name = new Label();
-			name.Text = label;
-			name.SetBounds(12, top + 3, 70, 18);
-			TextBox text = new TextBox();
-			text.SetBounds(88, top, 360, 22);
-			this.Controls.Add(name);
-			this.Controls.Add(text);
-			return text;
+			control.Name = name;
+			resources.ApplyResources(control, name);
+			this.Controls.Add(control);
+			return control;
 		}
 
 		public Zennelia.DB.Project DBProject
