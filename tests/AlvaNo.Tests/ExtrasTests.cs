@@ -12,11 +12,15 @@ namespace AlvaNo.Tests
     /// </summary>
     public class ExtrasTests
     {
+        private static bool _started;
+
         /// <summary>the start as far as the program gets here (demo licence), then the project list the main window keeps</summary>
         private static Zennelia.DB.ProjectList Started()
         {
             Machine.Ready();
-            Machine.Answer(5, "OK");
+            if (!_started)   // the start's licence message, once a process
+                Machine.Answer(5, "OK");
+            _started = true;
             Assert.NotNull(MainFrame.ProjectList);
             // pages of a main window that another test closed still listen: the program has one window a process
             foreach (string name in new string[] { "OnProjectEvent", "OnPositionEvent" })
@@ -172,7 +176,7 @@ namespace AlvaNo.Tests
                 Field<Zennelia.Controls.PathSelect>(wizard, "_pathDestination").SelectedLocation = target;
                 Field<Crownwood.DotNetMagic.Controls.WizardControl>(wizard, "_wizardControl").FinishButton.PerformClick();
             };
-            Machine.Answer(10, "OK", "Ja", "Yes");
+            Machine.Answer(5, "OK", "Ja", "Yes");
             wizard.ShowDialog();
 
             Assert.Equal(1, found);
