@@ -1599,6 +1599,10 @@ namespace AlvaNo
                 {
                     Help.ShowHelp(this, path);
                 }
+                else
+                {
+                    Zennelia.Common.Facilities.MessageBoxOK("Die Hilfe ist nicht installiert:\n" + System.IO.Path.Combine(basePath, "AlvaNo.PDF"));
+                }
             }
         }
 
