@@ -1,0 +1,284 @@
+using System;
+using System.Collections;
+using System.IO;
+using System.Reflection;
+using System.Text.RegularExpressions;
+using System.Threading;
+using System.Windows.Forms;
+using AlvaNo.Document;
+using Xunit;
+
+namespace AlvaNo.Tests
+{
+    /// <summary>
+    /// The document page with the demo project: a position and its page, chapters and an RTF note,
+    /// the index's page numbers, moves, the PDF/RTF export (behind the licence check) and the header wizard.
+    /// </summary>
+    public class DocumentTests
+    {
+        private const int ColSheet = AlvaNo.Document.Sections.Manager.COL_SHEET;
+
+        private static Controller OpenDemoDocument(out MainFrame frame)
+        {
+            Machine.Ready();
+            Machine.Answer(30, "OK", "Ja", "Yes");
+            // each test starts from a new document of the demo project (the file of an earlier test goes)
+            Zennelia.DB.Project demo = MainFrame.ProjectList.ProjectFromName("FL-Manager Beispiel");
+            if (demo != null)
+                File.Delete(Path.Combine(demo.FilePath, Project.FileName));
+            frame = new MainFrame();
+            frame.Show();
+            Application.DoEvents();
+            Assert.True(frame.ViewManager.SelectPage(typeof(AlvaNo.Document.ViewPage)));
+            Controller controller = ((AlvaNo.Document.ViewPage)frame.ViewManager.SelectedPage).DocumentController;
+            Assert.True(controller.OpenProject(MainFrame.ProjectList.ProjectFromName("FL-Manager Beispiel")));
+            return controller;
+        }
+
+        /// <summary>
+        /// closes the main window once the document's task thread is idle (closing waits for that
+        /// thread, which may wait for the window)
+        /// </summary>
+        private static void CloseWhenIdle(MainFrame frame, Controller controller)
+        {
+            object tasks = controller.Project.TaskManager;
+            object status = Field(frame, "_statusMessage");
+            int quiet = 0;
+            WaitFor(delegate
+            {
+                bool idle = ((ArrayList)Field(tasks, "_pendingCommands")).Count == 0 && !(bool)Field(tasks, "_reflow")
+                    && (string)status.GetType().GetProperty("Text").GetValue(status, null) == "";
+                quiet = idle ? quiet + 1 : 0;
+                return quiet > 25;
+            });
+            frame.Close();
+        }
+
+        private static void WaitFor(Func<bool> done)
+        {
+            for (DateTime end = DateTime.Now.AddSeconds(20); !done() && DateTime.Now < end; Thread.Sleep(20))
+                Application.DoEvents();
+            Assert.True(done());
+        }
+
+        /// <summary>runs the action once on the first form of type T (with the title, if one is given) that opens within 20 seconds</summary>
+        private static void OnDialog<T>(Action<T> action, string title = null) where T : Form
+        {
+            Thread thread = new Thread(delegate ()
+            {
+                for (int i = 0; i < 200; i++, Thread.Sleep(100))
+                    foreach (Form form in new ArrayList(Application.OpenForms))
+                        if (form is T && form.Visible && (title == null || form.Text == title))
+                        {
+                            form.BeginInvoke((MethodInvoker)delegate { action((T)form); });
+                            return;
+                        }
+            });
+            thread.IsBackground = true;
+            thread.Start();
+        }
+
+        /// <summary>presses the button with the text somewhere in the control (the file dialog's "Save")</summary>
+        private static bool Press(Control control, string text)
+        {
+            foreach (Control child in control.Controls)
+                if (child is Button && child.Text.Replace("&", "") == text)
+                {
+                    ((Button)child).PerformClick();
+                    return true;
+                }
+                else if (Press(child, text))
+                    return true;
+            return false;
+        }
+
+        private static object Field(object owner, string name)
+        {
+            return owner.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(owner);
+        }
+
+        /// <summary>the output the FL program writes beside the project for the demo project's position</summary>
+        private static Zennelia.DB.Position DemoPositionWithOutput(Controller controller)
+        {
+            Zennelia.DB.Position position = null;
+            foreach (Zennelia.DB.Position dbPosition in controller.Project.DBProject.Positions.Values)
+                position = dbPosition;
+            File.WriteAllText(Path.Combine(controller.Project.DBProject.FilePath, position.FileIdent + ".XML"),
+                "<position><info><program>Holzbalken 9.1</program><name>" + position.Name + "</name></info>"
+                + "<session Id=\"1\"><content Id=\"1\" Name=\"Eingabe\"><line>Spannweite 4,50 m</line></content></session></position>");
+            return position;
+        }
+
+        private static string RowText(Controller controller, AlvaNo.Document.Sections.Section section, int col)
+        {
+            C1.Win.C1FlexGrid.C1FlexGrid tree = controller.Project.SectionManager.TreeControl;
+            object text = tree[controller.Project.SectionManager.RowFromSection(section), col];
+            return text == null ? null : text.ToString();
+        }
+
+        /// <summary>a new chapter through its dialog (an empty name is refused, the dialog stays), an RTF note written in the editor into it</summary>
+        private static AlvaNo.Document.Sections.Section ChapterWithNote(Controller controller, AlvaNo.Document.ViewPage page)
+        {
+            bool refused = false;
+            OnDialog<AlvaNo.Document.Dialog.ChapterEdit>(delegate (AlvaNo.Document.Dialog.ChapterEdit dialog)
+            {
+                dialog.ChapterName = "";
+                ((Button)Field(dialog, "_buttonOK")).PerformClick();
+                refused = dialog.Visible;
+                dialog.ChapterName = "Statik";
+                ((Button)Field(dialog, "_buttonOK")).PerformClick();
+            });
+            controller.CmdNewChapter();
+            Assert.True(refused);
+            int chapterRow = controller.Project.SectionManager.TreeControl.Row;
+            Assert.Equal("Statik", controller.Project.SectionManager.TreeControl[chapterRow, 0]);
+
+            OnDialog<Zennelia.Controls.RTFEditor>(delegate (Zennelia.Controls.RTFEditor editor)
+            {
+                ((RichTextBox)Field(editor, "_richTextBox")).Text = "Nutzungsklasse 1";
+                ((C1.Win.C1Command.C1Command)Field(editor, "_cmdSaveAndExit")).PerformClick();
+            });
+            page.NavigateCtrl.Tree.Row = chapterRow;
+            ArrayList before = new ArrayList(controller.Project.Sections.Values);
+            page.SelectedProcessor.Create(AlvaNo.Document.Processor.EnumCreate.RtfNew, false);
+            foreach (AlvaNo.Document.Sections.Section section in controller.Project.Sections.Values)
+                if (!before.Contains(section))
+                    return section;
+            return null;
+        }
+
+        [Fact]
+        public void Position_AppearsWithItsPage_AndTheIndexNumbersItAfterItself()
+        {
+            MainFrame frame;
+            Controller controller = OpenDemoDocument(out frame);
+            try
+            {
+                Zennelia.DB.Position dbPosition = DemoPositionWithOutput(controller);
+                Assert.True(controller.CreatePosition(dbPosition, false));
+                AlvaNo.Document.Sections.Section position = controller.Project[dbPosition.FileIdent];
+                Assert.NotNull(position);
+                WaitFor(delegate { return position.PageCount == 1 && RowText(controller, position, ColSheet) == "2"; });
+                Assert.Equal("1", RowText(controller, controller.Project.Index, ColSheet));
+
+                // choosing its row shows its page in the preview
+                AlvaNo.Document.ViewPage page = (AlvaNo.Document.ViewPage)frame.ViewManager.SelectedPage;
+                page.NavigateCtrl.Tree.Row = controller.Project.SectionManager.RowFromSection(position);
+                WaitFor(delegate { return page.PrintPreview.Pages.Count == 1; });
+
+                controller.SaveProject();
+                string saved = File.ReadAllText(Path.Combine(controller.Project.DBProject.FilePath, Project.FileName));
+                Assert.Contains("ID=\"" + dbPosition.FileIdent + "\"", saved);
+            }
+            finally
+            {
+                CloseWhenIdle(frame, controller);
+            }
+        }
+    
+        [Fact]
+        public void NewChapter_RefusesAnEmptyName_AndTheRtfNoteWrittenIntoItGetsAPage()
+        {
+            MainFrame frame;
+            Controller controller = OpenDemoDocument(out frame);
+            try
+            {
+                AlvaNo.Document.Sections.Section note = ChapterWithNote(controller, (AlvaNo.Document.ViewPage)frame.ViewManager.SelectedPage);
+                Assert.NotNull(note);
+                WaitFor(delegate { return note.PageCount == 1; });
+                using (RichTextBox text = new RichTextBox())
+                {
+                    text.Rtf = File.ReadAllText(((AlvaNo.Document.Sections.Content.RTF)note.Contents.Default).PathAndFile());
+                    Assert.Equal("Nutzungsklasse 1", text.Text.Trim());
+                }
+            }
+            finally
+            {
+                CloseWhenIdle(frame, controller);
+            }
+        }
+
+        [Fact]
+        public void MovedSection_TakesTheOtherPlace_AndThePagesAreNumberedAnew()
+        {
+            MainFrame frame;
+            Controller controller = OpenDemoDocument(out frame);
+            try
+            {
+                Zennelia.DB.Position dbPosition = DemoPositionWithOutput(controller);
+                controller.CreatePosition(dbPosition, false);
+                AlvaNo.Document.Sections.Section position = controller.Project[dbPosition.FileIdent];
+                AlvaNo.Document.Sections.Section note = ChapterWithNote(controller, (AlvaNo.Document.ViewPage)frame.ViewManager.SelectedPage);
+                WaitFor(delegate { return RowText(controller, position, ColSheet) == "2" && RowText(controller, note, ColSheet) == "3"; });
+
+                AlvaNo.Document.Sections.Manager manager = controller.Project.SectionManager;
+                controller.CmdMoveSection(manager.RowFromSection(note), manager.RowFromSection(position));
+                Assert.True(manager.RowFromSection(note) < manager.RowFromSection(position));
+                WaitFor(delegate { return RowText(controller, note, ColSheet) == "2" && RowText(controller, position, ColSheet) == "3"; });
+            }
+            finally
+            {
+                CloseWhenIdle(frame, controller);
+            }
+        }
+
+        [Fact]
+        public void PdfExport_IsRefusedInDemo_AndBehindTheLicenceCheckWritesEveryPage()
+        {
+            MainFrame frame;
+            Controller controller = OpenDemoDocument(out frame);
+            string pdf = Path.Combine(Machine.DataPath, "FL-Manager Beispiel.pdf");
+            FieldInfo demo = typeof(AlvaNo.Common.Configuration).GetField("_isDemo", BindingFlags.NonPublic | BindingFlags.Instance);
+            try
+            {
+                controller.CreatePosition(DemoPositionWithOutput(controller), false);
+                controller.CmdCreatePDF();
+                Assert.False(File.Exists(pdf));
+
+                demo.SetValue(MainFrame._config, false);
+                WaitFor(delegate { return controller.Project.Index.PageCount == 1; });
+                OnDialog<Form>(delegate (Form dialog) { Press(dialog, "Save"); }, "Ausgabe als PDF-Datei speichern");
+                controller.CmdCreatePDF();
+                Assert.True(File.Exists(pdf));
+                Assert.Equal(2, Regex.Matches(File.ReadAllText(pdf), @"/Type\s*/Page\b").Count);
+            }
+            finally
+            {
+                demo.SetValue(MainFrame._config, true);
+                CloseWhenIdle(frame, controller);
+            }
+        }
+    
+        [Fact]
+        public void SavedHeader_IsKeptUnderItsName_AndItsMacrosAreFilledInOnThePage()
+        {
+            MainFrame frame;
+            Controller controller = OpenDemoDocument(out frame);
+            try
+            {
+                OnDialog<AlvaNo.Document.Dialog.HeaderSave>(delegate (AlvaNo.Document.Dialog.HeaderSave dialog)
+                {
+                    dialog.HeaderName = "Kopf Nord";
+                    Press(dialog, "Speichern");
+                });
+                controller.CmdSaveHeader();
+                Assert.NotNull(frame.ViewManager.HeaderCollection["Kopf Nord"]);
+                Assert.Contains("Kopf Nord", File.ReadAllText(FileNames.HeaderFile));
+
+                // "<PR>" on a page of the project: the project's name in the macro's mask
+                AlvaNo.Document.Page.Header header = (AlvaNo.Document.Page.Header)controller.Project.HeaderStandard.Clone();
+                AlvaNo.Document.Page.HeaderEntity.TextItem item = header.AddText(new System.Drawing.Rectangle(0, 0, 60, 6));
+                item.Text = "<PR>";
+                AlvaNo.Document.Sections.Render.Base builder = new AlvaNo.Document.Sections.Render.Base(header, controller.Project.Layout.PageSettings);
+                header.DocumentBuilder = builder;
+                builder.ProjectName = "FL-Manager Beispiel";
+                Assert.Equal("Projekt: FL-Manager Beispiel", typeof(AlvaNo.Document.Page.HeaderEntity.TextItem)
+                    .GetMethod("Format", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(item, new object[] { item.Text }));
+            }
+            finally
+            {
+                CloseWhenIdle(frame, controller);
+            }
+        }
+    }
+}
