@@ -156,7 +156,14 @@ namespace AlvaNo.Document
 			_cmdLayout = NewCommand("_cmdLayout", "Seite einrichten...", delegate { DocumentController.CmdLayoutSettings(); });
 			_cmdSaveLayout = NewCommand("_cmdSaveLayout", "Layout speichern...", delegate { DocumentController.CmdSaveLayout(); });
 			_cmdSaveHeader = NewCommand("_cmdSaveHeader", "Kopfzeile speichern...", delegate { DocumentController.CmdSaveHeader(); });
-			_cmdPrint = NewCommand("_cmdPrint", "Drucken...", delegate { DocumentController.CmdPrintSections(); });
+			// printing is blocked in demo mode, like the controller's other print commands
+			_cmdPrint = NewCommand("_cmdPrint", "Drucken...", delegate
+			{
+				if (MainFrame.IsDemo)
+					MainFrame.ShowDemoMessage();
+				else
+					DocumentController.CmdPrintSections();
+			});
 			_cmdPDF = NewCommand("_cmdPDF", "PDF erstellen...", delegate { DocumentController.CmdCreatePDF(); });
 			_cmdPrintAll = NewCommand("_cmdPrintAll", "Alles drucken...", delegate { DocumentController.CmdPrintAll(); });
 			_cmdTitleSheet = NewCommand("_cmdTitleSheet", "Titelblatt einfügen", delegate { DocumentController.CmdInsertSheet(EnumSheet.TitleSheet); });
