@@ -214,16 +214,30 @@ namespace C1.Win.C1FlexGrid
             return data == null ? "" : Convert.ToString(data, CultureInfo.CurrentCulture);
         }
 
+        /// <summary>The cell's check box; in a true/false cell or column it is the value.</summary>
         public CheckEnum GetCellCheck(int row, int col)
         {
             Cell cell = CellAt(row, col, false);
-            return cell == null ? CheckEnum.None : cell.Check;
+            if (cell != null && cell.Check != CheckEnum.None) return cell.Check;
+            if (!IsBoolCell(cell, row, col)) return CheckEnum.None;
+            return cell != null && cell.Data is bool && (bool)cell.Data ? CheckEnum.Checked : CheckEnum.Unchecked;
         }
 
         public void SetCellCheck(int row, int col, CheckEnum check)
         {
-            CellAt(row, col, true).Check = check;
+            Cell cell = CellAt(row, col, true);
+            if (cell.Check == CheckEnum.None && IsBoolCell(cell, row, col) && (check == CheckEnum.Checked || check == CheckEnum.Unchecked))
+                cell.Data = check == CheckEnum.Checked;
+            else
+                cell.Check = check;
             Invalidate();
+        }
+
+        /// <summary>A cell holding true/false, or an empty scrolling cell of a true/false column.</summary>
+        private bool IsBoolCell(Cell cell, int row, int col)
+        {
+            if (cell != null && cell.Data is bool) return true;
+            return (cell == null || cell.Data == null) && row >= _rows.Fixed && col >= 0 && col < _cols.Count && _cols[col].DataType == typeof(bool);
         }
 
         internal Image GetCellImage(int row, int col)
@@ -657,7 +671,7 @@ namespace C1.Win.C1FlexGrid
                     && Math.Abs(pt.X - (ColLeft(col) + ColWidth(col))) <= 3 ? HitTestTypeEnum.ColumnResize : HitTestTypeEnum.ColumnHeader;
             else if (col < _cols.Fixed) type = HitTestTypeEnum.RowHeader;
             else if (col == _tree.Column && _rows[row].IsNode && TreeButtonRect(row).Contains(pt)) type = HitTestTypeEnum.TreeButton;
-            else if (ShownCheck(row, col) != CheckEnum.None && CheckRect(row, col).Contains(pt)) type = HitTestTypeEnum.Checkbox;
+            else if (GetCellCheck(row, col) != CheckEnum.None && CheckRect(row, col).Contains(pt)) type = HitTestTypeEnum.Checkbox;
             else type = HitTestTypeEnum.Cell;
             return new HitTestInfo(row, col, type);
         }
@@ -778,7 +792,7 @@ namespace C1.Win.C1FlexGrid
         {
             if (!AllowEditing || row < _rows.Fixed || col < _cols.Fixed || row >= _rows.Count || col >= _cols.Count) return false;
             if (!_rows[row].AllowEditing || !_cols[col].AllowEditing) return false;
-            if (ShownCheck(row, col) != CheckEnum.None)
+            if (GetCellCheck(row, col) != CheckEnum.None)
             {
                 ToggleCheck(row, col);
                 return false;
@@ -836,24 +850,9 @@ namespace C1.Win.C1FlexGrid
         }
 
         /// <summary>The check box a cell shows: its own, or one for a true/false value.</summary>
-        private CheckEnum ShownCheck(int row, int col)
-        {
-            Cell cell = CellAt(row, col, false);
-            if (cell == null) return CheckEnum.None;
-            if (cell.Check != CheckEnum.None || !(cell.Data is bool)) return cell.Check;
-            return (bool)cell.Data ? CheckEnum.Checked : CheckEnum.Unchecked;
-        }
-
         private void ToggleCheck(int row, int col)
         {
-            Cell cell = CellAt(row, col, true);
-            if (cell.Check == CheckEnum.None && cell.Data is bool)
-            {
-                SetData(row, col, !(bool)cell.Data);
-                if (AfterEdit != null) AfterEdit(this, new RowColEventArgs(row, col));
-                return;
-            }
-            CheckEnum c = cell.Check;
+            CheckEnum c = GetCellCheck(row, col);
             CheckEnum next;
             switch (c)
             {
@@ -1010,7 +1009,7 @@ namespace C1.Win.C1FlexGrid
                 case Keys.End: row = NextShownRow(_rows.Count, -1); break;
                 case Keys.F2: StartEditing(); return;
                 case Keys.Space:
-                    if (row >= _rows.Fixed && col >= 0 && ShownCheck(row, col) != CheckEnum.None && AllowEditing) ToggleCheck(row, col);
+                    if (row >= _rows.Fixed && col >= 0 && GetCellCheck(row, col) != CheckEnum.None && AllowEditing) ToggleCheck(row, col);
                     return;
                 case Keys.Enter: MoveAfterKey(KeyActionEnter); return;
                 case Keys.C:
@@ -1177,7 +1176,7 @@ namespace C1.Win.C1FlexGrid
                 inner.X += indent;
                 inner.Width -= indent;
             }
-            CheckEnum check = row < _rows.Count && col < _cols.Count ? ShownCheck(row, col) : CheckEnum.None;
+            CheckEnum check = row < _rows.Count && col < _cols.Count ? GetCellCheck(row, col) : CheckEnum.None;
             if (check != CheckEnum.None)
             {
                 if (GetData(row, col) is bool) text = null;
@@ -1329,7 +1328,7 @@ namespace C1.Win.C1FlexGrid
                     g.DrawRectangle(Pens.Gray, cell.X, cell.Y, cell.Width, cell.Height);
                     string text = GetDataDisplay(r, c);
                     if (c == _tree.Column && _rows[r].IsNode) text = new string(' ', _rows[r].Level * 2) + text;
-                    CheckEnum check = ShownCheck(r, c);
+                    CheckEnum check = GetCellCheck(r, c);
                     if (GetData(r, c) is bool) text = "";
                     if (check == CheckEnum.Checked || check == CheckEnum.TSChecked) text = "[x] " + text;
                     else if (check != CheckEnum.None) text = "[ ] " + text;
