@@ -1,5 +1,5 @@
 using System;
-using System.Drawing;
+using System.ComponentModel;
 using System.Windows.Forms;
 
 namespace AlvaNo.Common.Dialog
@@ -25,22 +25,22 @@ namespace AlvaNo.Common.Dialog
 			this.ControlBox = false;
 			this.ShowInTaskbar = false;
 			this.StartPosition = FormStartPosition.CenterParent;
-			this.ClientSize = new Size(420, 150);
+			ComponentResourceManager resources = new ComponentResourceManager(typeof(ProgressDual));
 
-			_labelPart = new Label();
-			_labelPart.SetBounds(12, 10, 396, 18);
-			_progressPart = new ProgressBar();
-			_progressPart.SetBounds(12, 30, 396, 18);
-			_labelTotal = new Label();
-			_labelTotal.SetBounds(12, 58, 396, 18);
-			_progressTotal = new ProgressBar();
-			_progressTotal.SetBounds(12, 78, 396, 18);
-			_buttonCancel = new Button();
-			_buttonCancel.Text = "Abbrechen";
-			_buttonCancel.SetBounds(320, 112, 88, 26);
+			Place(resources, _labelPart = new Label(), "_labelPart");
+			Place(resources, _progressPart = new ProgressBar(), "_progressPart");
+			Place(resources, _labelTotal = new Label(), "_labelTotal");
+			Place(resources, _progressTotal = new ProgressBar(), "_progressTotal");
+			Place(resources, _buttonCancel = new Button(), "_buttonCancel");
 			_buttonCancel.Click += delegate { _aborting = true; _buttonCancel.Enabled = false; };
+			resources.ApplyResources(this, "$this");
+		}
 
-			this.Controls.AddRange(new Control[] { _labelPart, _progressPart, _labelTotal, _progressTotal, _buttonCancel });
+		private void Place(ComponentResourceManager resources, Control control, string name)
+		{
+			control.Name = name;
+			resources.ApplyResources(control, name);
+			this.Controls.Add(control);
 		}
 
 		protected override void OnShown(EventArgs e)

@@ -1,5 +1,5 @@
 using System;
-using System.Drawing;
+using System.ComponentModel;
 using System.Windows.Forms;
 
 namespace AlvaNo.Common.Dialog
@@ -27,20 +27,21 @@ namespace AlvaNo.Common.Dialog
 			this.ControlBox = false;
 			this.ShowInTaskbar = false;
 			this.StartPosition = FormStartPosition.CenterParent;
-			this.ClientSize = new Size(420, 140);
+			ComponentResourceManager resources = new ComponentResourceManager(typeof(ProgressSingle));
 
-			_labelInfo = new Label();
-			_labelInfo.SetBounds(12, 10, 396, 36);
-			_labelAction = new Label();
-			_labelAction.SetBounds(12, 50, 396, 18);
-			_progressBar = new ProgressBar();
-			_progressBar.SetBounds(12, 72, 396, 20);
-			_buttonCancel = new Button();
-			_buttonCancel.Text = "Abbrechen";
-			_buttonCancel.SetBounds(320, 104, 88, 26);
+			Place(resources, _labelInfo = new Label(), "_labelInfo");
+			Place(resources, _labelAction = new Label(), "_labelAction");
+			Place(resources, _progressBar = new ProgressBar(), "_progressBar");
+			Place(resources, _buttonCancel = new Button(), "_buttonCancel");
 			_buttonCancel.Click += new EventHandler(_buttonCancel_Click);
+			resources.ApplyResources(this, "$this");
+		}
 
-			this.Controls.AddRange(new Control[] { _labelInfo, _labelAction, _progressBar, _buttonCancel });
+		private void Place(ComponentResourceManager resources, Control control, string name)
+		{
+			control.Name = name;
+			resources.ApplyResources(control, name);
+			this.Controls.Add(control);
 		}
 
 		protected override void OnShown(EventArgs e)
