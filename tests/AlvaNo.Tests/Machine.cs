@@ -62,14 +62,22 @@ namespace AlvaNo.Tests
 
         internal static void Ready() { }
 
+        private sealed class Stopper : IDisposable
+        {
+            internal volatile bool Stopped;
+            public void Dispose() { Stopped = true; }
+        }
+
         /// <summary>
         /// for the next <paramref name="seconds"/> presses the button with one of the texts in every message box that opens
+        /// (Mono's message boxes say "Yes"/"No"); disposing the result stops it sooner
         /// </summary>
-        internal static void Answer(int seconds, params string[] texts)
+        internal static IDisposable Answer(int seconds, params string[] texts)
         {
+            Stopper stopper = new Stopper();
             Thread thread = new Thread(delegate ()
             {
-                for (int i = 0; i < seconds * 10; i++)
+                for (int i = 0; i < seconds * 10 && !stopper.Stopped; i++)
                 {
                     Thread.Sleep(100);
                     System.Collections.ArrayList forms = new System.Collections.ArrayList();
@@ -89,6 +97,7 @@ namespace AlvaNo.Tests
             });
             thread.IsBackground = true;
             thread.Start();
+            return stopper;
         }
     }
 }

@@ -14,19 +14,22 @@ namespace AlvaNo.Tests
         private static MainFrame Open(bool firstRun = false)
         {
             Machine.Ready();
-            Machine.Answer(30, "OK", "Ja");
-            if (firstRun)
+            // the demo message, the restore of the demo project (its folder may be there already)
+            using (Machine.Answer(30, "OK", "Ja", "Yes"))
             {
-                // no settings yet and an empty project list; the program reads the list once a process
-                // (MainFrame's static constructor, which says "demo") and other tests ran before
-                File.Delete(FileNames.SettingsFile);
-                File.Delete(Path.Combine(Zennelia.Environment.BasePath, FileNames.ProjectListFileName));
-                MainFrame._projectList = new Zennelia.DB.ProjectList(MainFrame.ProgramList);
+                if (firstRun)
+                {
+                    // no settings yet and an empty project list; the program reads the list once a process
+                    // (MainFrame's static constructor, which says "demo") and other tests ran before
+                    File.Delete(FileNames.SettingsFile);
+                    File.Delete(Path.Combine(Zennelia.Environment.BasePath, FileNames.ProjectListFileName));
+                    MainFrame._projectList = new Zennelia.DB.ProjectList(MainFrame.ProgramList);
+                }
+                MainFrame frame = new MainFrame();
+                frame.Show();
+                Application.DoEvents();
+                return frame;
             }
-            MainFrame frame = new MainFrame();
-            frame.Show();
-            Application.DoEvents();
-            return frame;
         }
 
         [Fact]
@@ -62,6 +65,45 @@ namespace AlvaNo.Tests
             finally
             {
                 frame.Close();
+            }
+        }
+
+        private static C1.Win.C1Command.C1Command Command(MainFrame frame, string name)
+        {
+            return (C1.Win.C1Command.C1Command)typeof(MainFrame)
+                .GetField(name, System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).GetValue(frame);
+        }
+
+        [Fact]
+        public void PageCommands_FollowTheSelectedPage_AndSaveAndExitCloses()
+        {
+            MainFrame frame = Open();
+            bool closed = false;
+            frame.FormClosed += delegate { closed = true; };
+            try
+            {
+                // the view menu's page commands; File > Save only where the page saves (the document)
+                Command(frame, "_cmdDocumentPage").PerformClick();
+                Application.DoEvents();
+                Assert.IsType<AlvaNo.Document.ViewPage>(frame.ViewManager.SelectedPage);
+                Assert.True(Command(frame, "_cmdFileSave").Enabled);
+                Command(frame, "_cmdProgramPage").PerformClick();
+                Application.DoEvents();
+                Assert.IsType<AlvaNo.Programmes.ViewPage>(frame.ViewManager.SelectedPage);
+                Assert.False(Command(frame, "_cmdFileSave").Enabled);
+                Command(frame, "_cmdProjectPage").PerformClick();
+                Application.DoEvents();
+                Assert.IsType<AlvaNo.Projects.ViewPage>(frame.ViewManager.SelectedPage);
+
+                Command(frame, "_cmdSaveAndExit").PerformClick();
+                Application.DoEvents();
+                Assert.True(closed);
+                Assert.True(File.Exists(FileNames.SettingsFile));
+            }
+            finally
+            {
+                if (!closed)
+                    frame.Close();
             }
         }
 
