@@ -22,6 +22,7 @@ namespace AlvaNo.Document.Dialog.Layout
 
 		public PanelHeader()
 		{
+			this.Size = new System.Drawing.Size(402, 304);
 			_labelHeaders = new Label();
 			_labelHeaders.Text = "Kopfzeile:";
 			_labelHeaders.SetBounds(8, 8, 200, 18);
