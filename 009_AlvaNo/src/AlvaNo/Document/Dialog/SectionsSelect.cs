@@ -20,6 +20,12 @@ namespace AlvaNo.Document.Dialog
 		public SectionsSelect()
 		{
 			InitializeComponent();
+			// "Alle" checks or clears every section
+			_chkBoxAll.CheckedChanged += delegate
+			{
+				for (int row = 1; row < _gridSelected.Rows.Count; row++)
+					_gridSelected.SetCellCheck(row, 0, _chkBoxAll.Checked ? CheckEnum.Checked : CheckEnum.Unchecked);
+			};
 		}
 
 		public void SetSections(ArrayList sections)
