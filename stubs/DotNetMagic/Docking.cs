@@ -21,6 +21,8 @@ namespace Crownwood.DotNetMagic.Docking
         private readonly Label _caption = new Label();
         private readonly Button _close = new Button();
         internal DockingManager Manager;
+        /// <summary>Whether the content is to be shown (Frame.Visible is false too while a parent is hidden).</summary>
+        internal bool Shown;
 
         internal Content(Control control, string title)
         {
@@ -78,7 +80,7 @@ namespace Crownwood.DotNetMagic.Docking
         internal void Arrange()
         {
             Controls.Clear();
-            var shown = Contents.FindAll(c => c.Frame.Visible);
+            var shown = Contents.FindAll(c => c.Shown);
             for (int i = shown.Count - 1; i >= 0; i--)
             {
                 Content c = shown[i];
@@ -144,7 +146,7 @@ namespace Crownwood.DotNetMagic.Docking
         {
             zone.Contents.Insert(Math.Min(index, zone.Contents.Count), content);
             content.ParentWindowContent = new WindowContent(zone);
-            content.Frame.Visible = true;
+            content.Shown = content.Frame.Visible = true;
             zone.Arrange();
             return content.ParentWindowContent;
         }
@@ -154,7 +156,7 @@ namespace Crownwood.DotNetMagic.Docking
 
         private void SetShown(Content content, bool shown)
         {
-            content.Frame.Visible = shown;
+            content.Shown = content.Frame.Visible = shown;
             if (content.ParentWindowContent != null) content.ParentWindowContent.ParentZone.Arrange();
         }
 
@@ -165,7 +167,7 @@ namespace Crownwood.DotNetMagic.Docking
             foreach (Content c in _contents)
             {
                 Zone zone = c.ParentWindowContent != null ? c.ParentWindowContent.ParentZone : null;
-                text.AppendFormat("{0}\t{1}\t{2}\n", c.Title, c.Frame.Visible ? 1 : 0, zone != null ? zone.Width : 0);
+                text.AppendFormat("{0}\t{1}\t{2}\n", c.Title, c.Shown ? 1 : 0, zone != null ? zone.Width : 0);
             }
             byte[] bytes = encoding.GetBytes(text.ToString());
             stream.Write(bytes, 0, bytes.Length);
