@@ -1098,11 +1098,14 @@ namespace AlvaNo
         private static FileStream _instanceLock;
 
         // ein benannter Mutex gilt unter Mono nur im eigenen Prozess: die gesperrte Datei hält die Einzelinstanz
+        // (je Benutzer wie der Mutex je Sitzung unter Windows)
         private static bool LockInstance()
         {
             try
             {
-                _instanceLock = new FileStream(Path.Combine(Path.GetTempPath(), "AlvaNo.lock"), FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite);
+                string folder = System.Environment.GetFolderPath(System.Environment.SpecialFolder.LocalApplicationData);
+                Directory.CreateDirectory(folder);
+                _instanceLock = new FileStream(Path.Combine(folder, "AlvaNo.lock"), FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite);
                 _instanceLock.Lock(0, 1);
                 return true;
             }
