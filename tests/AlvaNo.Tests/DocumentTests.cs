@@ -23,9 +23,14 @@ namespace AlvaNo.Tests
             Machine.Ready();
             Machine.Answer(30, "OK", "Ja", "Yes");
             // each test starts from a new document of the demo project (the file of an earlier test goes)
+            // (and the demo project back from its backup, as the first start restores it, if a test before removed it)
             Zennelia.DB.Project demo = MainFrame.ProjectList.ProjectFromName("FL-Manager Beispiel");
-            if (demo != null)
-                File.Delete(Path.Combine(demo.FilePath, Project.FileName));
+            if (demo == null)
+            {
+                Assert.True(AlvaNo.Common.Configuration.CreateDemoProject());
+                demo = MainFrame.ProjectList.ProjectFromName("FL-Manager Beispiel");
+            }
+            File.Delete(Path.Combine(demo.FilePath, Project.FileName));
             frame = new MainFrame();
             frame.Show();
             Application.DoEvents();
