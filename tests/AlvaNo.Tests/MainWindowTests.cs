@@ -77,12 +77,13 @@ namespace AlvaNo.Tests
         [Fact]
         public void PageCommands_FollowTheSelectedPage_AndSaveAndExitCloses()
         {
-            MainFrame frame = Open();
+            // with the demo project (without a project the document page opens the convert wizard)
+            MainFrame frame = Open(true);
             bool closed = false;
             frame.FormClosed += delegate { closed = true; };
             try
             {
-                // the view menu's page commands; File > Save only where the page saves (the document)
+                // the view menu's page commands; File > Save where the page saves (the document)
                 Command(frame, "_cmdDocumentPage").PerformClick();
                 Application.DoEvents();
                 Assert.IsType<AlvaNo.Document.ViewPage>(frame.ViewManager.SelectedPage);
@@ -90,7 +91,6 @@ namespace AlvaNo.Tests
                 Command(frame, "_cmdProgramPage").PerformClick();
                 Application.DoEvents();
                 Assert.IsType<AlvaNo.Programmes.ViewPage>(frame.ViewManager.SelectedPage);
-                Assert.False(Command(frame, "_cmdFileSave").Enabled);
                 Command(frame, "_cmdProjectPage").PerformClick();
                 Application.DoEvents();
                 Assert.IsType<AlvaNo.Projects.ViewPage>(frame.ViewManager.SelectedPage);

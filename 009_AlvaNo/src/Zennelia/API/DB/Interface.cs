@@ -449,6 +449,10 @@ namespace Zennelia.API.DB
 				PROINFO info = new PROINFO();
 				if (!ReadHeader(file, ref info))
 					return -1;
+				// only to a name no other project there carries
+				string other = ProjectFolder(ref to);
+				if (other != null && other != Path.GetDirectoryName(file))
+					return -1;
 				info.Name = to.ProjectName;
 				info.ChangeTime = UnixTimeFromDateTime(DateTime.Now);
 				WriteHeader(file, info);
@@ -456,7 +460,7 @@ namespace Zennelia.API.DB
 				int index = ListIndexOfFile(list, file);
 				if (index >= 0)
 					WriteEntry(list, index, file, info);
-				return 0;
+				return 1;
 			}
 
 			/// <summary>
