@@ -115,7 +115,7 @@ namespace AlvaNo.Document
 			_notesSheet = false;
 			_formFeed = false;
 
-			_sections = new System.Collections.SortedList();
+			_sections = new System.Collections.SortedList( System.Collections.CaseInsensitiveComparer.Default );
 
 			ViewPage viewPage = (ViewPage) workSpace.ViewPage;
 

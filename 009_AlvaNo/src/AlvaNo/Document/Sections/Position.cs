@@ -119,6 +119,7 @@ namespace AlvaNo.Document.Sections
                 else
                 {               
                     DBPosition.Archiv = false;
+                    _ident = DBPosition.FileIdent;
 					DBPosition.SetVisible(_visible);
                     this.Active = _active; 
                 }
