@@ -159,6 +159,7 @@ namespace AlvaNo.Projects
 			AlvaNo.Document.Controller documentController  = ViewManager.DocumentController;
 
 			DBEvents.Enabled = false;
+			dialogBusy.Begin();
 
 			string count = positionList.Count.ToString();
 			Zennelia.Common.IniFile iniFile = new Zennelia.Common.IniFile();

@@ -307,7 +307,7 @@ namespace Zennelia.DB
 
             try
             {
-                result = API.DB.Interface.Project.Convert(pathAndFile.ToUpper(), destination, ref proInfoNew);
+                result = API.DB.Interface.Project.Convert(pathAndFile, destination, ref proInfoNew);
             }
             catch (System.Exception)
             {

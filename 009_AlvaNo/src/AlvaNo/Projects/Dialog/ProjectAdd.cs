@@ -378,11 +378,11 @@ namespace AlvaNo.Projects.Dialog
 					return;
 
 				string directory = dirList[i];
-				int pos		= directory.LastIndexOf('\\');
+				int pos		= directory.LastIndexOf(Path.DirectorySeparatorChar);
 
 				if (String.Compare (directory, pos+1, "FLProjekt_", 0, 10, true) == 0)	// it is a Project directory
 				{
-					string path_ProjektData	= Path.Combine(directory, "ProjectData.FLdb");
+					string path_ProjektData	= Path.Combine(directory, Zennelia.DB.Project.NewFileName);
 					if (File.Exists(path_ProjektData))
 					{
 						if (pos < 99)		// if path for MCI sdl0 is to long

@@ -146,6 +146,12 @@ namespace Zennelia.API.DB
 
 		private static string ProjectFile(ref EXCHANGE exchange)
 		{
+			// a project of the older version (PRO?????.PRO) stands in the list with DataPath as its folder
+			IniFile list = ListFile();
+			for (int i = ListCount(list) - 1; i >= 0 && exchange.DataPath != null; i--)
+				if (string.Compare(list.ReadValue(string.Format(SECTION, i + 1), "Name", ""), exchange.ProjectName, true) == 0
+					&& list.ReadValue(string.Format(SECTION, i + 1), "Path", "").TrimEnd('/', '\\') == exchange.DataPath.TrimEnd('/', '\\'))
+					return list.ReadValue(string.Format(SECTION, i + 1), "File", "");
 			string folder = ProjectFolder(ref exchange);
 			return folder != null ? Path.Combine(folder, ProjectFileName) : "";
 		}
@@ -269,9 +275,7 @@ namespace Zennelia.API.DB
 			record.Changed = list.ReadValue(section, "Changed", "");
 			record.CreateTime = UnixTimeFromDateTime(ReadDate(record.Created, DateTime.Today));
 			record.ChangeTime = UnixTimeFromDateTime(ReadDate(record.Changed, DateTime.Today));
-			short number;
-			short.TryParse(list.ReadValue(section, "Number Positions", "0"), out number);
-			record.NumberOfPositions = number;
+			record.NumberOfPositions = CountPositions(record.Path);
 			ushort ctrl;
 			ushort.TryParse(list.ReadValue(section, "Ctrl", "0"), out ctrl);
 			record.Ctrl = ctrl;
