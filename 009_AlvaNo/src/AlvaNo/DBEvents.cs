@@ -231,7 +231,7 @@ namespace AlvaNo
 			if (!_execute && _messageList.Count > 0)
 			{
 				DBMessage msg = (DBMessage)_messageList.Dequeue();
-				FireEvent(msg);
+				_invokeCtrl.Invoke(new FireEventDelegate(FireEvent), new object[] { msg });
 			}
 		}
 	}
