@@ -103,7 +103,8 @@ namespace AlvaNo.Document.Task
                 _project.SectionManager.Terminated = true;
                 _terminated = true;
                 _pendingCmdEvent.Set();
-                _commandStatus.AsyncWaitHandle.WaitOne();
+                while (!_commandStatus.AsyncWaitHandle.WaitOne(50))
+                    Application.DoEvents();
                 if (_pendingCommands.Count > 0)
                     _commandStatus.AsyncWaitHandle.Close(); 
                 else 
