@@ -19,7 +19,7 @@ namespace Crownwood.DotNetMagic.Docking
     {
         internal readonly Panel Frame = new Panel();
         private readonly Label _caption = new Label();
-        private readonly Button _close = new Button();
+        private readonly Label _close = new Label();
         internal DockingManager Manager;
         /// <summary>Whether the content is to be shown (Frame.Visible is false too while a parent is hidden).</summary>
         internal bool Shown;
@@ -35,6 +35,7 @@ namespace Crownwood.DotNetMagic.Docking
             _caption.ForeColor = SystemColors.ActiveCaptionText;
             _caption.TextAlign = ContentAlignment.MiddleLeft;
             _close.Text = "×";
+            _close.TextAlign = ContentAlignment.MiddleCenter;
             _close.FlatStyle = FlatStyle.Flat;
             _close.Size = new Size(20, 18);
             _close.Dock = DockStyle.Right;
