@@ -232,7 +232,7 @@ namespace AlvaNo.Programmes
                     _listProgram.BeginUpdate();
                     AddProgram( dialog.ProgramName, 
                                 dialog.Arguments, dialog.Description,
-                                dialog.ProductVersion,
+                                dialog.Version,
                                 dialog.FileName, dialog.Directory, groupSelected );
                     _listProgram.EndUpdate();
                 }

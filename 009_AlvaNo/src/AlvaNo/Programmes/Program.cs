@@ -65,6 +65,7 @@ namespace AlvaNo.Programmes
 		public override void Read (XmlSection prgSection)
 		{
 			base.Read (prgSection);
+			_purchased	= true;		// an own program, as when it was added
 
 			string path	= Path.GetDirectoryName(_fileName);		// default
 			_directory	= prgSection.ChildString("Directory", path);

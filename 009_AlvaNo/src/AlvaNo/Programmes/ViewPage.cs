@@ -653,6 +653,7 @@ namespace AlvaNo.Programmes
 			this._listProgram.AccessibleName = resources.GetString("_listProgram.AccessibleName");
 			this._listProgram.Alignment = ((System.Windows.Forms.ListViewAlignment)(resources.GetObject("_listProgram.Alignment")));
 			this._listProgram.AllowDrop = true;
+			this._commandHolder.SetC1ContextMenu(this._listProgram, this._contextProgram);
 			this._listProgram.AllwaysHighlight = true;
 			this._listProgram.Anchor = ((System.Windows.Forms.AnchorStyles)(resources.GetObject("_listProgram.Anchor")));
 			this._listProgram.BackgroundImage = ((System.Drawing.Image)(resources.GetObject("_listProgram.BackgroundImage")));
@@ -926,6 +927,9 @@ namespace AlvaNo.Programmes
 			base.ViewMenu = this._submenView;
 			this.PageClose += new System.EventHandler(this.ViewPage_PageClose);
 			this.PageInit += new System.EventHandler(this.ViewPage_PageInit);
+			this.EditCut += new C1.Win.C1Command.ClickEventHandler(this._cmdProgramCut_Click);
+			this.EditCopy += new C1.Win.C1Command.ClickEventHandler(this._cmdProgramCopy_Click);
+			this.EditPaste += new C1.Win.C1Command.ClickEventHandler(this._cmdProgramPaste_Click);
 			this._panelLeft.ResumeLayout(false);
 			((System.ComponentModel.ISupportInitialize)(this._commandHolder)).EndInit();
 			this._panelRight.ResumeLayout(false);
@@ -1354,6 +1358,7 @@ namespace AlvaNo.Programmes
 				if(dlg.ShowDialog(this)==DialogResult.OK)
 				{
 					program.Name=dlg.ProgramName;
+					program.ShortName=dlg.ProgramName;
 					program.Description=dlg.Description;
 					program.Arguments=dlg.Argument;
 					if(!program.IsZennelia)
@@ -1432,6 +1437,7 @@ namespace AlvaNo.Programmes
 				if(result==DialogResult.OK && name.Length >0)
 				{
 					program.Name=name;
+					program.ShortName=name;
 					group.ShowGroup(this._listProgram,this._cmdShowAll.Checked);
 				}
 			}
