@@ -184,6 +184,7 @@ namespace AlvaNo.Document.Task
 					// Jetzt komplette Aufbereitung der Seiten
 					if( _reflow == true )
 					{
+						_reflow = false;
 						try
 						{ lock( _project )
 							{
@@ -193,7 +194,6 @@ namespace AlvaNo.Document.Task
 						} // lock
 						catch( System.Exception )
 						{ _pendingCmdEvent.Set(); }
-						_reflow = false;
 					}
 					if( _refreshPositions == true )
 					{
