@@ -231,6 +231,7 @@ namespace AlvaNo.Document
 			_treeProject.Cols.Count = 3;
 			_treeProject.Rows.Count = 1;
 			_treeProject.Rows.Fixed = 1;
+			_treeProject.Cols.Fixed = 0;
 			_treeProject.Cols[0].Width = 220;
 			_treeProject.Cols[Sections.Manager.COL_SHEET].Width = 50;
 			_treeProject.Cols[Sections.Manager.COL_CHECK].Width = 24;
@@ -418,8 +419,7 @@ namespace AlvaNo.Document
 		private void _treeProject_MouseDown(object sender, MouseEventArgs e)
 		{
 			HitTestInfo hit = _treeProject.HitTest(e.X, e.Y);
-			_dragRow = e.Button == MouseButtons.Left && hit.Row >= _treeProject.Rows.Fixed
-				&& _treeProject.Rows[hit.Row].AllowDragging ? hit.Row : -1;
+			_dragRow = e.Button == MouseButtons.Left && hit.Row >= _treeProject.Rows.Fixed ? hit.Row : -1;
 		}
 
 		/// <summary>
@@ -437,7 +437,7 @@ namespace AlvaNo.Document
 				return;
 			if (processor.IsSection())
 				DocumentController.CmdMoveSection(source, dest);
-			else if (processor.IsContent())
+			else if (processor.IsContent() && _treeProject.Rows[dest].UserData is Processor.ContentFL)
 				DocumentController.CmdMoveContent(source, dest);
 		}
 
