@@ -184,13 +184,13 @@ namespace C1.Win.C1Command
 
         public int Id { get; set; }
 
-        /// <summary>As high as its highest tool bar.</summary>
+        /// <summary>As high as its highest tool bar; no height when all its bars are moved out.</summary>
         protected override void OnLayout(LayoutEventArgs e)
         {
             base.OnLayout(e);
             int h = 0;
             foreach (Control c in Controls) if (c.Visible) h = Math.Max(h, c.Bottom);
-            if (h > 0 && (Dock == DockStyle.Top || Dock == DockStyle.Bottom) && Height != h) Height = h;
+            if ((h > 0 || Controls.Count == 0) && (Dock == DockStyle.Top || Dock == DockStyle.Bottom) && Height != h) Height = h;
         }
 
         void ISupportInitialize.BeginInit() { }
