@@ -49,9 +49,29 @@ namespace AlvaNo.Document.Processor
 			return SectionData != null && SectionData.Movable;
 		}
 
+		/// <summary>
+		/// Sperren, Sichtbar und Importieren wie jede Zeile; die übrigen Befehle, solange der Abschnitt nicht gesperrt ist
+		/// </summary>
+		public override bool CanCommand(C1Command command, object commandKey)
+		{
+			switch ((EnumCommand)commandKey)
+			{
+				case EnumCommand.Lock:
+				case EnumCommand.Visible:
+				case EnumCommand.Import:
+					return base.CanCommand(command, commandKey);
+			}
+			return SectionData != null && !SectionData.Locked;
+		}
+
 		public override void Edit()
 		{
 			Property();
+		}
+
+		public override void Print()
+		{
+			Print(_controller, SectionData);
 		}
 
 		public override void Rename()
