@@ -85,7 +85,7 @@ namespace C1.Win.C1Command
         private void OnOwnerKeyDown(object sender, KeyEventArgs e)
         {
             C1Command cmd = FindCommand((Shortcut)e.KeyData);
-            if (cmd == null || !cmd.Enabled || !cmd.Visible) return;
+            if (cmd == null || !cmd.Enabled) return;
             cmd.Invoke(null, ClickSourceEnum.Shortcut);
             e.Handled = true;
             e.SuppressKeyPress = true;
