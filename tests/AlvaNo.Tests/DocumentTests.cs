@@ -21,30 +21,36 @@ namespace AlvaNo.Tests
         private static Controller OpenDemoDocument(out MainFrame frame)
         {
             Machine.Ready();
-            Machine.Answer(30, "OK", "Ja", "Yes");
-            // each test starts from a new document of the demo project (the file of an earlier test goes)
-            // (and the demo project back from its backup, as the first start restores it, if a test before removed it)
-            Zennelia.DB.Project demo = MainFrame.ProjectList.ProjectFromName("FL-Manager Beispiel");
-            if (demo == null)
+            // the demo message; the restore's question (the demo folder may be there)
+            using (Machine.Answer(30, "OK", "Ja", "Yes"))
             {
-                Assert.True(AlvaNo.Common.Configuration.CreateDemoProject());
-                demo = MainFrame.ProjectList.ProjectFromName("FL-Manager Beispiel");
+                // each test starts from a new document of the demo project (the file of an earlier test goes), the project
+                // list as its file has it (a test before may have restored the demo project into a list of its own)
+                // and the demo project back from its backup, as the first start restores it, if a test before removed it
+                MainFrame.ProjectList.Refresh(false);
+                Zennelia.DB.Project demo = MainFrame.ProjectList.ProjectFromName("FL-Manager Beispiel");
+                if (demo == null)
+                {
+                    Assert.True(AlvaNo.Common.Configuration.CreateDemoProject());
+                    demo = MainFrame.ProjectList.ProjectFromName("FL-Manager Beispiel");
+                }
+                File.Delete(Path.Combine(demo.FilePath, Project.FileName));
+                frame = new MainFrame();
+                frame.Show();
+                Application.DoEvents();
+                Assert.True(frame.ViewManager.SelectPage(typeof(AlvaNo.Document.ViewPage)));
+                Controller controller = ((AlvaNo.Document.ViewPage)frame.ViewManager.SelectedPage).DocumentController;
+                Assert.True(controller.OpenProject(MainFrame.ProjectList.ProjectFromName("FL-Manager Beispiel")));
+                WaitForIdle(frame, controller);
+                return controller;
             }
-            File.Delete(Path.Combine(demo.FilePath, Project.FileName));
-            frame = new MainFrame();
-            frame.Show();
-            Application.DoEvents();
-            Assert.True(frame.ViewManager.SelectPage(typeof(AlvaNo.Document.ViewPage)));
-            Controller controller = ((AlvaNo.Document.ViewPage)frame.ViewManager.SelectedPage).DocumentController;
-            Assert.True(controller.OpenProject(MainFrame.ProjectList.ProjectFromName("FL-Manager Beispiel")));
-            return controller;
         }
 
         /// <summary>
-        /// closes the main window once the document's task thread is idle (closing waits for that
-        /// thread, which may wait for the window)
+        /// waits until the document's task thread has been idle for a while (it renders the sections and numbers the
+        /// pages; closing waits for it, which may wait for the window)
         /// </summary>
-        private static void CloseWhenIdle(MainFrame frame, Controller controller)
+        private static void WaitForIdle(MainFrame frame, Controller controller)
         {
             object tasks = controller.Project.TaskManager;
             object status = Field(frame, "_statusMessage");
@@ -56,6 +62,11 @@ namespace AlvaNo.Tests
                 quiet = idle ? quiet + 1 : 0;
                 return quiet > 25;
             });
+        }
+
+        private static void CloseWhenIdle(MainFrame frame, Controller controller)
+        {
+            WaitForIdle(frame, controller);
             frame.Close();
         }
 
@@ -152,7 +163,7 @@ namespace AlvaNo.Tests
             return null;
         }
 
-        [Fact(Skip = "Depends on the order of the test classes (static program state of MainFrame); to be made independent")]
+        [Fact]
         public void Position_AppearsWithItsPage_AndTheIndexNumbersItAfterItself()
         {
             MainFrame frame;
@@ -181,7 +192,7 @@ namespace AlvaNo.Tests
             }
         }
     
-        [Fact(Skip = "Depends on the order of the test classes (static program state of MainFrame); to be made independent")]
+        [Fact]
         public void NewChapter_RefusesAnEmptyName_AndTheRtfNoteWrittenIntoItGetsAPage()
         {
             MainFrame frame;
@@ -203,7 +214,7 @@ namespace AlvaNo.Tests
             }
         }
 
-        [Fact(Skip = "Depends on the order of the test classes (static program state of MainFrame); to be made independent")]
+        [Fact]
         public void MovedSection_TakesTheOtherPlace_AndThePagesAreNumberedAnew()
         {
             MainFrame frame;
@@ -227,7 +238,7 @@ namespace AlvaNo.Tests
             }
         }
 
-        [Fact(Skip = "Depends on the order of the test classes (static program state of MainFrame); to be made independent")]
+        [Fact]
         public void PdfExport_IsRefusedInDemo_AndBehindTheLicenceCheckWritesEveryPage()
         {
             MainFrame frame;
@@ -237,11 +248,12 @@ namespace AlvaNo.Tests
             try
             {
                 controller.CreatePosition(DemoPositionWithOutput(controller), false);
-                controller.CmdCreatePDF();
+                using (Machine.Answer(10, "OK"))   // the demo message
+                    controller.CmdCreatePDF();
                 Assert.False(File.Exists(pdf));
 
                 demo.SetValue(MainFrame._config, false);
-                WaitFor(delegate { return controller.Project.Index.PageCount == 1; });
+                WaitForIdle(frame, controller);   // the position's page and the index rendered
                 OnDialog<Form>(delegate (Form dialog) { Press(dialog, "Save"); }, "Ausgabe als PDF-Datei speichern");
                 controller.CmdCreatePDF();
                 Assert.True(File.Exists(pdf));
@@ -254,7 +266,7 @@ namespace AlvaNo.Tests
             }
         }
     
-        [Fact(Skip = "Depends on the order of the test classes (static program state of MainFrame); to be made independent")]
+        [Fact]
         public void SavedHeader_IsKeptUnderItsName_AndItsMacrosAreFilledInOnThePage()
         {
             MainFrame frame;

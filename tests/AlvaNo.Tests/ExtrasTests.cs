@@ -12,20 +12,12 @@ namespace AlvaNo.Tests
     /// </summary>
     public class ExtrasTests
     {
-        private static bool _started;
-
         /// <summary>the start as far as the program gets here (demo licence), then the project list the main window keeps</summary>
         private static Zennelia.DB.ProjectList Started()
         {
             Machine.Ready();
-            if (!_started)   // the start's licence message, once a process
-                Machine.Answer(5, "OK");
-            _started = true;
-            Assert.NotNull(MainFrame.ProjectList);
-            // pages of a main window that another test closed still listen: the program has one window a process
-            foreach (string name in new string[] { "OnProjectEvent", "OnPositionEvent" })
-                typeof(Zennelia.DB.Notify).GetField(name, BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, null);
-            typeof(AlvaNo.Common.Dialog.ConvertWizard).GetField("ar", BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, null);
+            using (Machine.Answer(5, "OK"))   // the start's licence message, once a process
+                Assert.NotNull(MainFrame.ProjectList);
             if (MainFrame.Profile == null)   // the main window makes it
                 typeof(MainFrame).GetField("_profile", BindingFlags.NonPublic | BindingFlags.Static)
                     .SetValue(null, new Zennelia.Common.Profile(FileNames.SettingsFile, "1.0"));
@@ -176,8 +168,8 @@ namespace AlvaNo.Tests
                 Field<Zennelia.Controls.PathSelect>(wizard, "_pathDestination").SelectedLocation = target;
                 Field<Crownwood.DotNetMagic.Controls.WizardControl>(wizard, "_wizardControl").FinishButton.PerformClick();
             };
-            Machine.Answer(5, "OK", "Ja", "Yes");
-            wizard.ShowDialog();
+            using (Machine.Answer(5, "OK", "Ja", "Yes"))
+                wizard.ShowDialog();
 
             Assert.Equal(1, found);
             Zennelia.DB.Project converted = list.ProjectFromName("Altbau");

@@ -1,5 +1,6 @@
 using System;
 using System.IO;
+using System.Reflection;
 using System.Threading;
 using System.Windows.Forms;
 using Microsoft.Win32;
@@ -37,8 +38,8 @@ namespace AlvaNo.Tests
             System.Environment.SetEnvironmentVariable("HOME", Path.Combine(Root, "home"));
             // Mono took HKCU's folder from HOME at its start (~/.mono/registry, shared with the other test
             // assemblies CI runs at the same time, some of which delete the Valsatec keys): point it to ours
-            System.Reflection.FieldInfo userStore = typeof(RegistryKey).Assembly.GetType("Microsoft.Win32.KeyHandler")
-                ?.GetField("user_store", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Static);
+            FieldInfo userStore = typeof(RegistryKey).Assembly.GetType("Microsoft.Win32.KeyHandler")
+                ?.GetField("user_store", BindingFlags.NonPublic | BindingFlags.Static);
             if (userStore != null)
                 userStore.SetValue(null, Path.Combine(Root, "home", ".mono", "registry"));
             File.WriteAllText(Path.Combine(ExePath, "FLKeys.INI"),
@@ -60,7 +61,17 @@ namespace AlvaNo.Tests
                 key.SetValue("BasePath", UserBasePath);
         }
 
-        internal static void Ready() { }
+        /// <summary>
+        /// before each test: the program has one main window a process, so the pages of the windows that tests
+        /// closed before still listen to the static events (database, sections, conversion); they go
+        /// </summary>
+        internal static void Ready()
+        {
+            foreach (Type type in new Type[] { typeof(Zennelia.DB.Notify), typeof(AlvaNo.Document.Sections.Section), typeof(AlvaNo.Common.Dialog.ConvertWizard) })
+                foreach (FieldInfo field in type.GetFields(BindingFlags.NonPublic | BindingFlags.Static))
+                    if (typeof(Delegate).IsAssignableFrom(field.FieldType))
+                        field.SetValue(null, null);
+        }
 
         private sealed class Stopper : IDisposable
         {
@@ -80,10 +91,7 @@ namespace AlvaNo.Tests
                 for (int i = 0; i < seconds * 10 && !stopper.Stopped; i++)
                 {
                     Thread.Sleep(100);
-                    System.Collections.ArrayList forms = new System.Collections.ArrayList();
-                    foreach (Form open in Application.OpenForms)
-                        forms.Add(open);
-                    foreach (Form form in forms)
+                    foreach (Form form in new System.Collections.ArrayList(Application.OpenForms))
                         foreach (Control control in form.Controls)
                         {
                             Button button = control as Button;

@@ -74,11 +74,12 @@ namespace AlvaNo.Tests
                 .GetField(name, System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).GetValue(frame);
         }
 
-        [Fact(Skip = "Depends on the order of the test classes (static program state of MainFrame); to be made independent")]
+        [Fact]
         public void PageCommands_FollowTheSelectedPage_AndSaveAndExitCloses()
         {
-            // with the demo project (without a project the document page opens the convert wizard)
+            // with the demo project (without a project the document page opens the convert wizard, which waits for the user)
             MainFrame frame = Open(true);
+            Assert.NotEqual(0, MainFrame.ProjectList.Count);
             bool closed = false;
             frame.FormClosed += delegate { closed = true; };
             try

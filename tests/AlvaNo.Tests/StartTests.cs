@@ -16,9 +16,8 @@ namespace AlvaNo.Tests
         {
             Machine.Ready();
             Configuration config = new Configuration();
-            Machine.Answer(10, "OK");
-
-            Assert.True(config.CheckLicense(MainFrame.ProgramKey));
+            using (Machine.Answer(10, "OK"))
+                Assert.True(config.CheckLicense(MainFrame.ProgramKey));
             Assert.True(config.IsDemo);
         }
 
@@ -32,8 +31,8 @@ namespace AlvaNo.Tests
                 key.SetValue("TmpPath", missing);
             try
             {
-                Machine.Answer(10, "Ja", "Yes");
-                Assert.True(new Configuration().CheckPath());
+                using (Machine.Answer(10, "Ja", "Yes"))
+                    Assert.True(new Configuration().CheckPath());
                 Assert.True(Directory.Exists(missing));
             }
             finally
