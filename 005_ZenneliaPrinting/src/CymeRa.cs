@@ -536,7 +536,7 @@ namespace Zennelia.Printing
 			format.SetMeasurableCharacterRanges(ranges);
 
 			regions = _measure.MeasureCharacterRanges(text, PageFont(font), layoutRect, format);
-			RectangleF rect = regions[0].GetBounds(_printer);
+			RectangleF rect = regions[0].GetBounds(_measure);
 
 			return rect.Width;
 		}
