@@ -11,7 +11,8 @@ namespace AlvaNo.Tests
 {
     /// <summary>
     /// The projects page (projects and positions) and the programs page: positions made and changed by
-    /// the FL program stand-in, copy and move between projects, rename, lock, filters, program groups.
+    /// the FL program stand-in, copy and move between projects, rename, lock, filters, the list's position count,
+    /// converting an older project, Nexus export; program groups, new programs, shortcuts, copy and paste.
     /// </summary>
     public class ProjectsTests : IDisposable
     {
@@ -255,7 +256,7 @@ namespace AlvaNo.Tests
             using (new Answers<Form>(null, "Yes"))
                 processor.Delete();
             Assert.Null(project.Position("Position 1", 101));
-            Assert.False(File.Exists(project.FilePath + "Balken_1.XML"));
+            Assert.False(File.Exists(project.FilePath + position.FileIdent + ".XML"));
         }
 
         [Fact]
@@ -311,6 +312,191 @@ namespace AlvaNo.Tests
             AlvaNo.Programmes.Group found = read.FindGroup("Dach");
             Assert.NotNull(found);
             Assert.NotNull(found.FindProgram(programs[101].Name));
+        }
+
+        [Fact]
+        public void ProjectList_CountsThePositions_TheProgramSavedAfterTheListWasWritten()
+        {
+            WithPosition("Halle Zahl");
+            Assert.Equal(1, new Zennelia.DB.ProjectList(Programs()).ProjectFromName("Halle Zahl").CountPositions);
+        }
+
+        [Fact]
+        public void ProjectFilePutBack_WithoutIdent_KeepsTheIdentOfItsListEntry()
+        {
+            Zennelia.DB.Project project = WithPosition("Halle Rueck");
+            using (Zennelia.API.FLDB db = new Zennelia.API.FLDB())
+            {
+                // as a backup's project file: no ident in its header
+                Assert.True(db.Open(project.PathAndFile, false));
+                db.Key1 = Zennelia.API.FLDB.K_PROINFO;
+                db.Key2 = 0;
+                Zennelia.API.DB.Structs.PROINFO info = (Zennelia.API.DB.Structs.PROINFO)db.Read(0, typeof(Zennelia.API.DB.Structs.PROINFO));
+                info.Ident = 0;
+                db.Write(0, info);
+                db.Close();
+            }
+            Assert.Equal(int.Parse(project.Ident), Zennelia.API.DB.Interface.Project.ToActiv(project.PathAndFile));
+            Assert.NotNull(new Zennelia.DB.ProjectList(Programs()).ProjectFromName("Halle Rueck"));
+        }
+
+        [Fact]
+        public void OlderProject_ConvertedFromTheList_BecomesAProjectFolderWithItsPositions()
+        {
+            Zennelia.DB.Project made = WithPosition("Halle Vorlage");
+            string folder = Path.Combine(Machine.Root, "scheune-alt") + "/";
+            Directory.CreateDirectory(folder);
+            File.Copy(made.PathAndFile, folder + "PRO00002.PRO", true);
+            // listed as the search for older projects or a restore of an old backup lists it
+            Assert.True(Zennelia.API.DB.Interface.Project.ToActiv(folder + "PRO00002.PRO", "Scheune Alt") > 0);
+            Zennelia.DB.ProjectList list = new Zennelia.DB.ProjectList(Programs());
+            Zennelia.DB.Project older = list.ProjectFromName("Scheune Alt");
+            Assert.Equal(0u, older.Version);
+
+            Assert.True(list.Convert(older, older.DataPath));
+            Zennelia.DB.Project converted = new Zennelia.DB.ProjectList(Programs()).ProjectFromName("Scheune Alt");
+            Assert.Equal(1u, converted.Version);
+            Assert.StartsWith(folder + "FLProjekt_", converted.PathAndFile);
+            Assert.Equal(1, converted.Positions.Count);
+            Zennelia.API.DB.Structs.EXCHANGE exchange = converted.Exchange();
+            Zennelia.API.DB.Interface.Project.Remove(ref exchange);
+        }
+
+        [Fact]
+        public void NexusExport_WritesTheProgramsOutput_AndListsAPositionWhoseProgramCannotRunSilently()
+        {
+            Zennelia.DB.Project project = WithPosition("Halle Nexus");
+            Zennelia.Common.ProgramList programs = Programs();
+            Zennelia.DB.ProjectList started = MainFrame._projectList;
+            MainFrame._projectList = new Zennelia.DB.ProjectList(programs);
+            MainFrame frame = new MainFrame();
+            frame.Show();
+            Application.DoEvents();
+            FieldInfo control = typeof(Zennelia.Common.FLProgram).GetField("_ctrl", BindingFlags.NonPublic | BindingFlags.Instance);
+            try
+            {
+                Assert.True(frame.ViewManager.SelectPage(typeof(AlvaNo.Projects.ViewPage)));
+                AlvaNo.Projects.Controller controller = Field<AlvaNo.Projects.Controller>(frame.ViewManager.SelectedPage, "_controller");
+                ArrayList positions = new ArrayList { project.Position("Position 1", 101) };
+                string output = Path.Combine(Machine.ExePath, "NEXUS", "Position 1.txt");
+                controller.ExportPositions(positions, "NEXUS");
+                Assert.Contains("Position: Position 1", File.ReadAllText(output));
+
+                // a program that cannot run silently: nothing is written, the position is listed (the work ends before its window is up)
+                File.Delete(output);
+                control.SetValue(programs[101], 0u);
+                ListBox failed = null;
+                using (new Answers<AlvaNo.Projects.Dialog.ProjectList>(delegate (AlvaNo.Projects.Dialog.ProjectList dialog) { failed = dialog.ListBox; dialog.Close(); }))
+                    controller.ExportPositions(positions, "NEXUS");
+                Assert.False(File.Exists(output));
+                Assert.Equal(1, failed.Items.Count);
+            }
+            finally
+            {
+                control.SetValue(programs[101], 1u);
+                frame.Close();
+                Quiet();
+                MainFrame._projectList = started;
+            }
+        }
+
+        private AlvaNo.Programmes.ViewPage _page;
+        private AlvaNo.Programmes.Group _tools;
+        private string _exe;
+
+        /// <summary>the programs page with its groups read and a new group of its own selected; the suite's GalnoRio.exe</summary>
+        private AlvaNo.Programmes.Controller ProgramsPage(string group)
+        {
+            Programs();
+            string root = AppDomain.CurrentDomain.BaseDirectory;
+            while (!File.Exists(Path.Combine(root, "Zennelia.sln")))
+                root = Path.GetDirectoryName(root.TrimEnd('/'));
+            _exe = Path.Combine(root, "bin", "GalnoRio.exe");
+            _page = new AlvaNo.Programmes.ViewPage();
+            AlvaNo.Programmes.Controller controller = Field<AlvaNo.Programmes.Controller>(_page, "_controller");
+            controller.Open();
+            _tools = controller.UserGroups.CreateGroup(group, 0, false);
+            TreeView tree = Field<TreeView>(_page, "_treeGroup");
+            foreach (TreeNode node in tree.Nodes[tree.Nodes.Count - 1].Nodes)
+                if (node.Tag == _tools)
+                    tree.SelectedNode = node;
+            Field<ListView>(_page, "_listProgram").Tag = _tools;
+            return controller;
+        }
+
+        [Fact]
+        public void NewProgram_TakesTheVersionOfTheFileChosenInItsDialog()
+        {
+            AlvaNo.Programmes.Controller controller = ProgramsPage("Werkzeuge Neu");
+            string exe = _exe;
+            using (new Answers<AlvaNo.Programmes.Dialog.Program>(delegate (AlvaNo.Programmes.Dialog.Program dialog)
+            {
+                // the file is chosen in the file dialog as the user does it
+                OpenFileDialog open = Field<OpenFileDialog>(dialog, "openFileDialog");
+                Form chooser = (Form)typeof(FileDialog).GetField("form", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(open);
+                Thread choose = new Thread(delegate ()
+                {
+                    while (!chooser.Visible)
+                        Thread.Sleep(100);
+                    chooser.BeginInvoke((MethodInvoker)delegate
+                    {
+                        ((ComboBox)typeof(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(open)).Text = exe;
+                        ((Button)typeof(FileDialog).GetField("openSaveButton", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(open)).PerformClick();
+                    });
+                });
+                choose.IsBackground = true;
+                choose.Start();
+                dialog.GetType().GetMethod("_buttonFileSelect_Click", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(dialog, new object[] { null, EventArgs.Empty });
+                Field<Button>(dialog, "_buttonOK").PerformClick();
+            }))
+                controller.CreateProgram();
+            Assert.Equal(System.Diagnostics.FileVersionInfo.GetVersionInfo(exe).ProductVersion, _tools.FindProgram("GalnoRio").Version);
+        }
+
+        [Fact]
+        public void Shortcut_DroppedOnAGroup_AddsItsProgram_WhichTheGroupKeepsWhenReadAgain()
+        {
+            AlvaNo.Programmes.Controller controller = ProgramsPage("Werkzeuge Verknuepfung");
+            string link = Path.Combine(Machine.Root, "Starter.lnk");
+            Zennelia.Common.ShellShortcut shortcut = new Zennelia.Common.ShellShortcut(link);
+            shortcut.Path = _exe;
+            shortcut.Arguments = "/Deu";
+            shortcut.Description = "Starter";
+            shortcut.Save();
+            controller.AddProgramms(new string[] { link }, _tools);
+            Zennelia.Common.FLProgram program = _tools.FindProgram("GalnoRio");
+            Assert.Equal("/Deu", program.Arguments);
+            Assert.Equal(System.Diagnostics.FileVersionInfo.GetVersionInfo(_exe).ProductVersion, program.Version);
+
+            // the page's next start reads the groups: its own program is listed again
+            string file = Path.Combine(Machine.Root, "own-groups.xml");
+            controller.UserGroups.Write(file);
+            AlvaNo.Programmes.GroupList read = new AlvaNo.Programmes.GroupList(new TreeView().Nodes);
+            read.Read(file);
+            ListView list = new ListView();
+            read.FindGroup("Werkzeuge Verknuepfung").ShowGroup(list, false);
+            Assert.Equal(1, list.Items.Count);
+        }
+
+        [Fact]
+        public void ProgramsPage_CopyAndPasteOfTheMainMenu_PutTheSelectedProgramIntoAnotherGroup()
+        {
+            AlvaNo.Programmes.Controller controller = ProgramsPage("Werkzeuge Kopie");
+            controller.AddProgram("GalnoRio", "", "Starter", "1", _exe, Machine.Root, _tools);
+            AlvaNo.Programmes.Group roof = controller.UserGroups.CreateGroup("Dach Kopie", 0, false);
+            Form window = new Form();
+            window.Controls.Add(_page);
+            window.Show();
+            Field<ListView>(_page, "_listProgram").Items[0].Selected = true;
+
+            MethodInfo copy = typeof(AlvaNo.Common.ViewPage).GetMethod("OnEditCopy", BindingFlags.NonPublic | BindingFlags.Instance);
+            MethodInfo paste = typeof(AlvaNo.Common.ViewPage).GetMethod("OnEditPaste", BindingFlags.NonPublic | BindingFlags.Instance);
+            copy.Invoke(_page, new object[] { null });
+            Field<ListView>(_page, "_listProgram").Tag = roof;   // the other group chosen in the tree
+            paste.Invoke(_page, new object[] { null });
+            Assert.NotNull(roof.FindProgram("GalnoRio"));
+            Assert.NotNull(_tools.FindProgram("GalnoRio"));
+            window.Close();
         }
     }
 }

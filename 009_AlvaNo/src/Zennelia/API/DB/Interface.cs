@@ -368,6 +368,8 @@ namespace Zennelia.API.DB
 					info.Ident = NewIdent(list);
 					WriteHeader(file, info);
 				}
+				else if (info.Ident == 0 && uint.TryParse(list.ReadValue(string.Format(SECTION, index + 1), "Ident", ""), out info.Ident))
+					WriteHeader(file, info);	// a file put back over its listed project keeps the project's ident
 				WriteEntry(list, index, file, info);
 				return (int)info.Ident;
 			}
