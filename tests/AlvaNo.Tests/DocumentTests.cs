@@ -193,6 +193,33 @@ namespace AlvaNo.Tests
         }
     
         [Fact]
+        public void Position_OfAProgramWithAMixedCaseShortName_IsKeptOnReopen_WithItsOutput()
+        {
+            MainFrame frame;
+            Controller controller = OpenDemoDocument(out frame);
+            Zennelia.Common.FLProgram program = MainFrame.ProgramList[101];
+            string shortName = program.Name;
+            try
+            {
+                // the section's ID is read back upper-cased; the catalogue spells the program "Balken"
+                program.Name = "Balken";
+                Zennelia.DB.Position dbPosition = DemoPositionWithOutput(controller);
+                Assert.True(controller.CreatePosition(dbPosition, false));
+                controller.SaveProject();
+                controller.CloseProject();
+                Assert.True(controller.OpenProject(MainFrame.ProjectList.ProjectFromName("FL-Manager Beispiel")));
+                AlvaNo.Document.Sections.Position position = (AlvaNo.Document.Sections.Position)controller.Project[dbPosition.FileIdent];
+                Assert.NotNull(position);
+                Assert.True(File.Exists(position.XmlFileName));
+            }
+            finally
+            {
+                program.Name = shortName;
+                CloseWhenIdle(frame, controller);
+            }
+        }
+
+        [Fact]
         public void NewChapter_RefusesAnEmptyName_AndTheRtfNoteWrittenIntoItGetsAPage()
         {
             MainFrame frame;
