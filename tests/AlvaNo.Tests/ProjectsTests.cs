@@ -322,6 +322,34 @@ namespace AlvaNo.Tests
         }
 
         [Fact]
+        public void ProjectRemovedFromTheList_IsFoundInItsDataFolder_AndAddedAgain()
+        {
+            Zennelia.DB.Project project = WithPosition("Halle Suche");
+            Zennelia.API.DB.Structs.EXCHANGE exchange = project.Exchange();
+            Zennelia.API.DB.Interface.Project.Remove(ref exchange);   // "Projekt entfernen": the folder stays
+            Zennelia.DB.ProjectList started = MainFrame._projectList;
+            MainFrame._projectList = new Zennelia.DB.ProjectList(Programs());
+            try
+            {
+                // the search of "Projekt hinzufügen" in the data folder
+                AlvaNo.Projects.Dialog.ProjectAdd dialog = new AlvaNo.Projects.Dialog.ProjectAdd();
+                dialog.GetType().GetMethod("FindProjectsNew", BindingFlags.NonPublic | BindingFlags.Instance)
+                    .Invoke(dialog, new object[] { Machine.DataPath, new ProgessBusy() });
+                string found = null;
+                foreach (Zennelia.API.DB.Structs.ProjectRecord record in Field<ArrayList>(dialog, "_pathList"))
+                    if (record.Name == "Halle Suche")
+                        found = record.Path;
+                Assert.Equal(project.PathAndFile, found);
+                Assert.True(MainFrame.ProjectList.AddExisting(found, null));
+                Assert.Equal(1, MainFrame.ProjectList.ProjectFromName("Halle Suche").Positions.Count);
+            }
+            finally
+            {
+                MainFrame._projectList = started;
+            }
+        }
+
+        [Fact]
         public void ProjectFilePutBack_WithoutIdent_KeepsTheIdentOfItsListEntry()
         {
             Zennelia.DB.Project project = WithPosition("Halle Rueck");
