@@ -56,13 +56,6 @@ namespace AlvaNo.Tests
             return _programs;
         }
 
-        /// <summary>the pages of a main window closed before (the program has one a process) hear no more database events</summary>
-        private static void Quiet()
-        {
-            foreach (string name in new string[] { "OnPositionEvent", "OnProjectEvent" })
-                typeof(Zennelia.DB.Notify).GetField(name, BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, null);
-        }
-
         private Zennelia.DB.Project NewProject(Zennelia.DB.ProjectList list, string name)
         {
             _made.Add(name);
@@ -73,7 +66,6 @@ namespace AlvaNo.Tests
         /// <summary>a new project in a project list of its own, with the position "Position 1" the program saved</summary>
         private Zennelia.DB.Project WithPosition(string name)
         {
-            Quiet();
             Zennelia.DB.Project project = NewProject(new Zennelia.DB.ProjectList(Programs()), name);
             Assert.NotNull(Calculate(project, null, "Position 1"));
             return project;
@@ -174,7 +166,6 @@ namespace AlvaNo.Tests
             {
                 frame.Close();
                 answers.Dispose();
-                Quiet();
                 MainFrame._projectList = started;
             }
         }
@@ -182,7 +173,6 @@ namespace AlvaNo.Tests
         [Fact]
         public void Position_CopiedAndMoved_TakesItsFiles_AndATakenNameIsAskedFor()
         {
-            Quiet();
             Zennelia.DB.ProjectList list = new Zennelia.DB.ProjectList(Programs());
             Zennelia.DB.Project west = NewProject(list, "Halle West"), east = NewProject(list, "Halle Ost");
             Zennelia.DB.Position first = Calculate(west, null, "Position 1");
@@ -282,7 +272,6 @@ namespace AlvaNo.Tests
         [Fact]
         public void NewProject_RefusesAnEmptyOrTakenName()
         {
-            Quiet();
             Zennelia.DB.ProjectList list = new Zennelia.DB.ProjectList(Programs());
             NewProject(list, "Halle Alt");
             ProjectNew dialog = new ProjectNew();
@@ -423,7 +412,6 @@ namespace AlvaNo.Tests
             {
                 control.SetValue(programs[101], 1u);
                 frame.Close();
-                Quiet();
                 MainFrame._projectList = started;
             }
         }
