@@ -837,7 +837,7 @@ namespace AlvaNo.Document.Sections
 			}
 
 			int nextPage = _page.NavigateCtrl.FormatPageNumbers();
-			bool pageChanged = false;
+			bool pageChanged = nextPage != _project.PageNext;
 			if (pageChanged && _project.Index != null)
 			{
 				_project.Index.Dirty = true;
