@@ -495,23 +495,27 @@ namespace AlvaNo.Tests
         }
 
         [Fact]
-        public void ProgramsPage_CopyAndPasteOfTheMainMenu_PutTheSelectedProgramIntoAnotherGroup()
+        public void ProgramsPage_CutAndPasteOfTheMainMenu_PutTheSelectedProgramsIntoAnotherGroup()
         {
             AlvaNo.Programmes.Controller controller = ProgramsPage("Werkzeuge Kopie");
             controller.AddProgram("GalnoRio", "", "Starter", "1", _exe, Machine.Root, _tools);
+            controller.AddProgram("ZallaVo", "", "Starter", "1", Path.Combine(Path.GetDirectoryName(_exe), "ZallaVo.exe"), Machine.Root, _tools);
             AlvaNo.Programmes.Group roof = controller.UserGroups.CreateGroup("Dach Kopie", 0, false);
             Form window = new Form();
             window.Controls.Add(_page);
             window.Show();
-            Field<ListView>(_page, "_listProgram").Items[0].Selected = true;
+            ListView list = Field<ListView>(_page, "_listProgram");
+            foreach (ListViewItem item in list.Items)
+                item.Selected = true;
 
-            MethodInfo copy = typeof(AlvaNo.Common.ViewPage).GetMethod("OnEditCopy", BindingFlags.NonPublic | BindingFlags.Instance);
+            MethodInfo cut = typeof(AlvaNo.Common.ViewPage).GetMethod("OnEditCut", BindingFlags.NonPublic | BindingFlags.Instance);
             MethodInfo paste = typeof(AlvaNo.Common.ViewPage).GetMethod("OnEditPaste", BindingFlags.NonPublic | BindingFlags.Instance);
-            copy.Invoke(_page, new object[] { null });
-            Field<ListView>(_page, "_listProgram").Tag = roof;   // the other group chosen in the tree
+            cut.Invoke(_page, new object[] { null });
+            Assert.Empty(list.Items);
+            list.Tag = roof;   // the other group chosen in the tree
             paste.Invoke(_page, new object[] { null });
             Assert.NotNull(roof.FindProgram("GalnoRio"));
-            Assert.NotNull(_tools.FindProgram("GalnoRio"));
+            Assert.NotNull(roof.FindProgram("ZallaVo"));
             window.Close();
         }
     }

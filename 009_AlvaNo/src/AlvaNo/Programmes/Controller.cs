@@ -97,8 +97,8 @@ namespace AlvaNo.Programmes
                 if (remove == true)
                 {
                     count = 0;
-                    for (; count < selectedItems.Count; count++)
-                        selectedItems[count].Remove();
+                    for (; selectedItems.Count > 0; count++)
+                        selectedItems[0].Remove();
                 }
             }
             return count;
