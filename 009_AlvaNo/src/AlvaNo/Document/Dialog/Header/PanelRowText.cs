@@ -105,10 +105,10 @@ namespace AlvaNo.Document.Dialog.Header
 			_printPreview.SetBounds(0, _grid.Bottom + 4, 698, 312 - _grid.Bottom - 4);
 			_printPreview.Anchor = AnchorStyles.Left | AnchorStyles.Top | AnchorStyles.Right | AnchorStyles.Bottom;
 
+			this.Size = new Size(698, 312);
 			this.Controls.Add(_grid);
 			this.Controls.Add(_buttonFont);
 			this.Controls.Add(_printPreview);
-			this.Size = new Size(698, 312);
 			PlaceColumns();
 		}
 
