@@ -144,6 +144,7 @@ static int16_t next_num(db_t *d, int16_t k1, int16_t k2)
 #define PROINFO_IDENT 46            /* offset of Ident in the project header PROINFO (pack 2) */
 #define POSITION_SAVE 26
 #define POSITION_DELETE 22
+#define POSITION_WRITEXML 40
 
 #pragma pack(push, 2)
 typedef struct {
@@ -227,6 +228,8 @@ static void notify(db_t *d, int16_t k2, int16_t num, uint32_t action)
     while (fscanf(f, "%d %255s %lu", &p, display, &w) == 3)
         if (kill(p, 0) == 0) post(display, w, msg.handle);
     fclose(f);
+    /* a program without a registered window (an FL program) writes the position's output before it saves it */
+    if (action == POSITION_SAVE && !msg.handle) notify(d, k2, num, POSITION_WRITEXML);
 }
 
 int64_t FL_RegisterEvent_NET(void *window, int ctrl)
