@@ -64,10 +64,20 @@ namespace AlvaNo.Tests
             });
         }
 
-        private static void CloseWhenIdle(MainFrame frame, Controller controller)
+        /// <summary>runs the test on a new document of the demo project in a main window that closes once idle</summary>
+        private static void WithDemoDocument(Action<MainFrame, Controller> test)
         {
-            WaitForIdle(frame, controller);
-            frame.Close();
+            MainFrame frame;
+            Controller controller = OpenDemoDocument(out frame);
+            try
+            {
+                test(frame, controller);
+            }
+            finally
+            {
+                WaitForIdle(frame, controller);
+                frame.Close();
+            }
         }
 
         private static void WaitFor(Func<bool> done)
@@ -113,8 +123,8 @@ namespace AlvaNo.Tests
             return owner.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(owner);
         }
 
-        /// <summary>the output the FL program writes beside the project for the demo project's position</summary>
-        private static Zennelia.DB.Position DemoPositionWithOutput(Controller controller)
+        /// <summary>the demo project's position with the output the FL program writes beside the project, taken into the document</summary>
+        private static Zennelia.DB.Position DemoPositionInTheDocument(Controller controller)
         {
             Zennelia.DB.Position position = null;
             foreach (Zennelia.DB.Position dbPosition in controller.Project.DBProject.Positions.Values)
@@ -122,6 +132,7 @@ namespace AlvaNo.Tests
             File.WriteAllText(Path.Combine(controller.Project.DBProject.FilePath, position.FileIdent + ".XML"),
                 "<position><info><program>Holzbalken 9.1</program><name>" + position.Name + "</name></info>"
                 + "<session Id=\"1\"><content Id=\"1\" Name=\"Eingabe\"><line>Spannweite 4,50 m</line></content></session></position>");
+            Assert.True(controller.CreatePosition(position, false));
             return position;
         }
 
@@ -166,12 +177,9 @@ namespace AlvaNo.Tests
         [Fact]
         public void Position_AppearsWithItsPage_AndTheIndexNumbersItAfterItself()
         {
-            MainFrame frame;
-            Controller controller = OpenDemoDocument(out frame);
-            try
+            WithDemoDocument(delegate (MainFrame frame, Controller controller)
             {
-                Zennelia.DB.Position dbPosition = DemoPositionWithOutput(controller);
-                Assert.True(controller.CreatePosition(dbPosition, false));
+                Zennelia.DB.Position dbPosition = DemoPositionInTheDocument(controller);
                 AlvaNo.Document.Sections.Section position = controller.Project[dbPosition.FileIdent];
                 Assert.NotNull(position);
                 WaitFor(delegate { return position.PageCount == 1 && RowText(controller, position, ColSheet) == "2"; });
@@ -185,46 +193,82 @@ namespace AlvaNo.Tests
                 controller.SaveProject();
                 string saved = File.ReadAllText(Path.Combine(controller.Project.DBProject.FilePath, Project.FileName));
                 Assert.Contains("ID=\"" + dbPosition.FileIdent + "\"", saved);
-            }
-            finally
-            {
-                CloseWhenIdle(frame, controller);
-            }
+            });
         }
     
         [Fact]
         public void Position_OfAProgramWithAMixedCaseShortName_IsKeptOnReopen_WithItsOutput()
         {
-            MainFrame frame;
-            Controller controller = OpenDemoDocument(out frame);
-            Zennelia.Common.FLProgram program = MainFrame.ProgramList[101];
-            string shortName = program.Name;
-            try
+            WithDemoDocument(delegate (MainFrame frame, Controller controller)
             {
-                // the section's ID is read back upper-cased; the catalogue spells the program "Balken"
-                program.Name = "Balken";
-                Zennelia.DB.Position dbPosition = DemoPositionWithOutput(controller);
-                Assert.True(controller.CreatePosition(dbPosition, false));
-                controller.SaveProject();
-                controller.CloseProject();
-                Assert.True(controller.OpenProject(MainFrame.ProjectList.ProjectFromName("FL-Manager Beispiel")));
-                AlvaNo.Document.Sections.Position position = (AlvaNo.Document.Sections.Position)controller.Project[dbPosition.FileIdent];
-                Assert.NotNull(position);
-                Assert.True(File.Exists(position.XmlFileName));
-            }
-            finally
+                Zennelia.Common.FLProgram program = MainFrame.ProgramList[101];
+                string shortName = program.Name;
+                try
+                {
+                    // the section's ID is read back upper-cased; the catalogue spells the program "Balken"
+                    program.Name = "Balken";
+                    Zennelia.DB.Position dbPosition = DemoPositionInTheDocument(controller);
+                    controller.SaveProject();
+                    controller.CloseProject();
+                    Assert.True(controller.OpenProject(MainFrame.ProjectList.ProjectFromName("FL-Manager Beispiel")));
+                    AlvaNo.Document.Sections.Position position = (AlvaNo.Document.Sections.Position)controller.Project[dbPosition.FileIdent];
+                    Assert.NotNull(position);
+                    Assert.True(File.Exists(position.XmlFileName));
+                }
+                finally
+                {
+                    program.Name = shortName;
+                }
+            });
+        }
+
+        [Fact]
+        public void FrozenDocument_AsksForTheRevisionLevel_WhenAPositionIsWrittenAnew()
+        {
+            WithDemoDocument(delegate (MainFrame frame, Controller controller)
             {
-                program.Name = shortName;
-                CloseWhenIdle(frame, controller);
-            }
+                Zennelia.DB.Position dbPosition = DemoPositionInTheDocument(controller);
+                AlvaNo.Document.Sections.Section position = controller.Project[dbPosition.FileIdent];
+                OnDialog<AlvaNo.Document.Dialog.ProjectFreeze>(delegate (AlvaNo.Document.Dialog.ProjectFreeze dialog)
+                {
+                    dialog.Freeze = true;
+                    ((Button)Field(dialog, "_buttonOK")).PerformClick();
+                });
+                controller.CmdFreeze();
+                Assert.True(controller.Project.Freeze);
+                OnDialog<AlvaNo.Document.Dialog.RevisionLevel>(delegate (AlvaNo.Document.Dialog.RevisionLevel dialog)
+                {
+                    dialog.Revision = "b";
+                    ((Button)Field(dialog, "_buttonOK")).PerformClick();
+                });
+                // the FL program has written the position's output anew
+                Zennelia.DB.Notify.EventPosition(dbPosition, Zennelia.DB.Action.PositionWriteXML);
+                WaitFor(delegate { return position.Revision == "b"; });
+                Assert.Equal("b", controller.Project.Revision);
+            });
+        }
+
+        [Fact]
+        public void SectionCommands_AreOfferedWhileTheSectionIsNotLocked()
+        {
+            WithDemoDocument(delegate (MainFrame frame, Controller controller)
+            {
+                Zennelia.DB.Position dbPosition = DemoPositionInTheDocument(controller);
+                AlvaNo.Document.Sections.Section position = controller.Project[dbPosition.FileIdent];
+                AlvaNo.Document.Processor.Base processor = (AlvaNo.Document.Processor.Base)controller.Project.SectionManager
+                    .TreeControl.Rows[controller.Project.SectionManager.RowFromSection(position)].UserData;
+                C1.Win.C1Command.C1Command command = new C1.Win.C1Command.C1Command();
+                Assert.True(processor.CanCommand(command, AlvaNo.Document.Processor.EnumCommand.Rename));
+                position.Locked = true;
+                Assert.False(processor.CanCommand(command, AlvaNo.Document.Processor.EnumCommand.Rename));
+                Assert.True(processor.CanCommand(command, AlvaNo.Document.Processor.EnumCommand.Lock));
+            });
         }
 
         [Fact]
         public void NewChapter_RefusesAnEmptyName_AndTheRtfNoteWrittenIntoItGetsAPage()
         {
-            MainFrame frame;
-            Controller controller = OpenDemoDocument(out frame);
-            try
+            WithDemoDocument(delegate (MainFrame frame, Controller controller)
             {
                 AlvaNo.Document.Sections.Section note = ChapterWithNote(controller, (AlvaNo.Document.ViewPage)frame.ViewManager.SelectedPage);
                 Assert.NotNull(note);
@@ -234,22 +278,15 @@ namespace AlvaNo.Tests
                     text.Rtf = File.ReadAllText(((AlvaNo.Document.Sections.Content.RTF)note.Contents.Default).PathAndFile());
                     Assert.Equal("Nutzungsklasse 1", text.Text.Trim());
                 }
-            }
-            finally
-            {
-                CloseWhenIdle(frame, controller);
-            }
+            });
         }
 
         [Fact]
         public void MovedSection_TakesTheOtherPlace_AndThePagesAreNumberedAnew()
         {
-            MainFrame frame;
-            Controller controller = OpenDemoDocument(out frame);
-            try
+            WithDemoDocument(delegate (MainFrame frame, Controller controller)
             {
-                Zennelia.DB.Position dbPosition = DemoPositionWithOutput(controller);
-                controller.CreatePosition(dbPosition, false);
+                Zennelia.DB.Position dbPosition = DemoPositionInTheDocument(controller);
                 AlvaNo.Document.Sections.Section position = controller.Project[dbPosition.FileIdent];
                 AlvaNo.Document.Sections.Section note = ChapterWithNote(controller, (AlvaNo.Document.ViewPage)frame.ViewManager.SelectedPage);
                 WaitFor(delegate { return RowText(controller, position, ColSheet) == "2" && RowText(controller, note, ColSheet) == "3"; });
@@ -258,47 +295,41 @@ namespace AlvaNo.Tests
                 controller.CmdMoveSection(manager.RowFromSection(note), manager.RowFromSection(position));
                 Assert.True(manager.RowFromSection(note) < manager.RowFromSection(position));
                 WaitFor(delegate { return RowText(controller, note, ColSheet) == "2" && RowText(controller, position, ColSheet) == "3"; });
-            }
-            finally
-            {
-                CloseWhenIdle(frame, controller);
-            }
+            });
         }
 
         [Fact]
         public void PdfExport_IsRefusedInDemo_AndBehindTheLicenceCheckWritesEveryPage()
         {
-            MainFrame frame;
-            Controller controller = OpenDemoDocument(out frame);
             string pdf = Path.Combine(Machine.DataPath, "FL-Manager Beispiel.pdf");
             FieldInfo demo = typeof(AlvaNo.Common.Configuration).GetField("_isDemo", BindingFlags.NonPublic | BindingFlags.Instance);
-            try
+            WithDemoDocument(delegate (MainFrame frame, Controller controller)
             {
-                controller.CreatePosition(DemoPositionWithOutput(controller), false);
-                using (Machine.Answer(10, "OK"))   // the demo message
-                    controller.CmdCreatePDF();
-                Assert.False(File.Exists(pdf));
+                try
+                {
+                    DemoPositionInTheDocument(controller);
+                    using (Machine.Answer(10, "OK"))   // the demo message
+                        controller.CmdCreatePDF();
+                    Assert.False(File.Exists(pdf));
 
-                demo.SetValue(MainFrame._config, false);
-                WaitForIdle(frame, controller);   // the position's page and the index rendered
-                OnDialog<Form>(delegate (Form dialog) { Press(dialog, "Save"); }, "Ausgabe als PDF-Datei speichern");
-                controller.CmdCreatePDF();
-                Assert.True(File.Exists(pdf));
-                Assert.Equal(2, Regex.Matches(File.ReadAllText(pdf), @"/Type\s*/Page\b").Count);
-            }
-            finally
-            {
-                demo.SetValue(MainFrame._config, true);
-                CloseWhenIdle(frame, controller);
-            }
+                    demo.SetValue(MainFrame._config, false);
+                    WaitForIdle(frame, controller);   // the position's page and the index rendered
+                    OnDialog<Form>(delegate (Form dialog) { Press(dialog, "Save"); }, "Ausgabe als PDF-Datei speichern");
+                    controller.CmdCreatePDF();
+                    Assert.True(File.Exists(pdf));
+                    Assert.Equal(2, Regex.Matches(File.ReadAllText(pdf), @"/Type\s*/Page\b").Count);
+                }
+                finally
+                {
+                    demo.SetValue(MainFrame._config, true);
+                }
+            });
         }
     
         [Fact]
         public void SavedHeader_IsKeptUnderItsName_AndItsMacrosAreFilledInOnThePage()
         {
-            MainFrame frame;
-            Controller controller = OpenDemoDocument(out frame);
-            try
+            WithDemoDocument(delegate (MainFrame frame, Controller controller)
             {
                 OnDialog<AlvaNo.Document.Dialog.HeaderSave>(delegate (AlvaNo.Document.Dialog.HeaderSave dialog)
                 {
@@ -318,11 +349,7 @@ namespace AlvaNo.Tests
                 builder.ProjectName = "FL-Manager Beispiel";
                 Assert.Equal("Projekt: FL-Manager Beispiel", typeof(AlvaNo.Document.Page.HeaderEntity.TextItem)
                     .GetMethod("Format", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(item, new object[] { item.Text }));
-            }
-            finally
-            {
-                CloseWhenIdle(frame, controller);
-            }
+            });
         }
     }
 }

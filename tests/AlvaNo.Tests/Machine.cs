@@ -76,21 +76,24 @@ namespace AlvaNo.Tests
         private sealed class Stopper : IDisposable
         {
             internal volatile bool Stopped;
-            public void Dispose() { Stopped = true; }
+            internal Thread Presser;
+            public void Dispose() { Stopped = true; Presser.Join(); }
         }
 
         /// <summary>
         /// for the next <paramref name="seconds"/> presses the button with one of the texts in every message box that opens
-        /// (Mono's message boxes say "Yes"/"No"); disposing the result stops it sooner
+        /// (Mono's message boxes say "Yes"/"No"); disposing the result stops it sooner (when Dispose returns)
         /// </summary>
         internal static IDisposable Answer(int seconds, params string[] texts)
         {
             Stopper stopper = new Stopper();
-            Thread thread = new Thread(delegate ()
+            stopper.Presser = new Thread(delegate ()
             {
-                for (int i = 0; i < seconds * 10 && !stopper.Stopped; i++)
+                for (int i = 0; i < seconds * 10; i++)
                 {
                     Thread.Sleep(100);
+                    if (stopper.Stopped)
+                        return;
                     foreach (Form form in new System.Collections.ArrayList(Application.OpenForms))
                         foreach (Control control in form.Controls)
                         {
@@ -103,8 +106,8 @@ namespace AlvaNo.Tests
                         }
                 }
             });
-            thread.IsBackground = true;
-            thread.Start();
+            stopper.Presser.IsBackground = true;
+            stopper.Presser.Start();
             return stopper;
         }
     }
