@@ -175,11 +175,23 @@ namespace AlvaNo.Tests
         }
 
         [Fact]
-        public void Position_AppearsWithItsPage_AndTheIndexNumbersItAfterItself()
+        public void PositionSavedByTheProgram_AppearsWithItsPage_AndTheIndexNumbersItAfterItself()
         {
+            // the FL program stand-in as the projects tests install it (before the window: it clears the events)
+            Zennelia.Common.ProgramList programs = (Zennelia.Common.ProgramList)typeof(ProjectsTests)
+                .GetMethod("Programs", BindingFlags.NonPublic | BindingFlags.Static).Invoke(null, null);
             WithDemoDocument(delegate (MainFrame frame, Controller controller)
             {
-                Zennelia.DB.Position dbPosition = DemoPositionInTheDocument(controller);
+                // "Neue Position": the FL program saves a new position, the page waiting for it takes it in on the engine's message
+                Zennelia.DB.Project demo = controller.Project.DBProject;
+                ArrayList known = new ArrayList(demo.Positions.Values);
+                controller.WaitForPosition = true;
+                Assert.True(programs[101].Execute(demo.DataPath, demo.Name, null, true, true));
+                WaitFor(delegate { return !controller.WaitForPosition; });
+                Zennelia.DB.Position dbPosition = null;
+                foreach (Zennelia.DB.Position made in demo.Positions.Values)
+                    if (!known.Contains(made))
+                        dbPosition = made;
                 AlvaNo.Document.Sections.Section position = controller.Project[dbPosition.FileIdent];
                 Assert.NotNull(position);
                 WaitFor(delegate { return position.PageCount == 1 && RowText(controller, position, ColSheet) == "2"; });
