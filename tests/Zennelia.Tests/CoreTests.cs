@@ -59,7 +59,8 @@ namespace Zennelia.Tests
                 "[GRP2]", "Gruppe=9", "Name=Service", "HasData=False",
                 "[PRG1]", "DBKey=101", "Prg=FLHolz", "Name=Holzbalken", "Name_1031=Holzbalken DE", "ExeName=FLHolz",
                 "TitelShort=Balken", "Gruppe=2", "Version=\"2.1\"", "Silent=1",
-                "[PRG2]", "DBKey=102", "Prg=FLStuetze", "Name=Stütze", "ExeName=FLStuetze", "Gruppe=2" });
+                "[PRG2]", "DBKey=102", "Prg=FLStuetze", "Name=Stütze", "ExeName=FLStuetze", "Gruppe=2" },
+                System.Text.Encoding.GetEncoding(1252));   // as the profile functions on Windows write it
             ProgramList list = new ProgramList(false);
             list.CreateFromIni(ini);
 
@@ -72,6 +73,7 @@ namespace Zennelia.Tests
             Assert.Equal("Holzbalken DE", program.Description);
             Assert.Equal("2.1", program.Version);
             Assert.Equal(Machine.ExePath + "FLHolz.exe", program.FileName);
+            Assert.Equal("Stütze", list[102].Description);
             Assert.Equal(1u, program.Control);
             Assert.False(program.Licensed);
             Assert.Same(program, list.FromName("flholz"));
@@ -119,6 +121,7 @@ namespace Zennelia.Tests
             ini.DeleteSection("Other");
             Assert.Equal("gone", ini.ReadValue("Other", "Name", "gone"));
             Assert.Equal(new[] { "[Options]", "Client=Classic", "Count=7" }, File.ReadAllLines(path));
+            Assert.Equal((byte)'[', File.ReadAllBytes(path)[0]);   // no byte-order mark
         }
 
         [Fact]

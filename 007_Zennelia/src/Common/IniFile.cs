@@ -13,11 +13,11 @@ namespace Zennelia.Common
 
         // ** Dateizugriffe **
         #region Dateizugriffe
-        // Die Profil-Funktionen des Kernels in verwaltetem Code: Sektionen und Schlüssel
+        // Die Profil-Funktionen des Kernels in verwaltetem Code (ANSI-Codepage 1252, ohne BOM): Sektionen und Schlüssel
         // ohne Beachtung der Groß-/Kleinschreibung; key == null löscht die Sektion, val == null den Schlüssel.
         private static long WritePrivateProfileString(string section, string key, string val, string filePath)
         {
-            List<string> lines = File.Exists(filePath) ? new List<string>(File.ReadAllLines(filePath, Encoding.Default)) : new List<string>();
+            List<string> lines = File.Exists(filePath) ? new List<string>(File.ReadAllLines(filePath, Encoding.GetEncoding(1252))) : new List<string>();
             int start = FindSection(lines, section), end = start < 0 ? -1 : SectionEnd(lines, start);
             if (key == null)
             {
@@ -44,7 +44,7 @@ namespace Zennelia.Common
             }
             string folder = Path.GetDirectoryName(Path.GetFullPath(filePath));
             Directory.CreateDirectory(folder);
-            File.WriteAllLines(filePath, lines.ToArray(), Encoding.Default);
+            File.WriteAllLines(filePath, lines.ToArray(), Encoding.GetEncoding(1252));
             return 1;
         }
 
@@ -53,7 +53,7 @@ namespace Zennelia.Common
             string value = def ?? "";
             if (File.Exists(filePath))
             {
-                string[] lines = File.ReadAllLines(filePath, Encoding.Default);
+                string[] lines = File.ReadAllLines(filePath, Encoding.GetEncoding(1252));
                 int start = FindSection(new List<string>(lines), section);
                 int line = start < 0 ? -1 : FindKey(new List<string>(lines), start, SectionEnd(new List<string>(lines), start), key);
                 if (line >= 0)
