@@ -291,15 +291,21 @@ namespace GalnoRio.Tests
             MainFrame frame = Open(101);
             Click(Field<RibbonToggleButton>(frame, "_toggleBtnSymbol"));
             View chosen = Programs(frame).ViewMode;
+            Select(frame, "Holzbalken");
             frame.Close();
             frame = Open(101);
             View restored = Programs(frame).ViewMode;
+            FlexGridEx grid = Field<PanelGroups>(frame, "_panelGroups").GroupCtrl;
+            string group = ((PrgGroup)grid.Rows[grid.Row].UserData).Name;
+            bool[] highlighted = grid.Rows.Cast<C1.Win.C1FlexGrid.Row>().Select(r => r.Selected).ToArray();
             Menu(frame, "_menuItemViewDetail").PerformClick();
             View byMenu = Programs(frame).ViewMode;
             frame.Close();
 
             Assert.Equal(View.LargeIcon, chosen);
             Assert.Equal(View.LargeIcon, restored);
+            Assert.Equal("Holzbau", group);
+            Assert.Equal(new[] { false, true }, highlighted);   // the restored group row is the one selected
             Assert.Equal(View.Details, byMenu);
         }
 

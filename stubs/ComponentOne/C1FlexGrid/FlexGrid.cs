@@ -409,7 +409,20 @@ namespace C1.Win.C1FlexGrid
         #endregion
 
         #region Selection
-        public int Row { get { return _row; } set { Select(value, _col < 0 ? _cols.Fixed : _col); } }
+        public int Row
+        {
+            get { return _row; }
+            set
+            {
+                // in ListBox mode the row moved to from code is selected, as a click selects it
+                if (_selectionMode == SelectionModeEnum.ListBox && value >= _rows.Fixed && value < _rows.Count)
+                {
+                    foreach (Row r in _rows) r.Selected = false;
+                    _rows[value].Selected = true;
+                }
+                Select(value, _col < 0 ? _cols.Fixed : _col);
+            }
+        }
         public int Col { get { return _col; } set { Select(_row < 0 ? _rows.Fixed : _row, value); } }
         public int RowSel { get { return _rowSel; } set { SetSelection(_row, _col, value, _colSel); } }
         public int ColSel { get { return _colSel; } set { SetSelection(_row, _col, _rowSel, value); } }
