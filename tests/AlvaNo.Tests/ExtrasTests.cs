@@ -150,6 +150,30 @@ namespace AlvaNo.Tests
         }
 
         [Fact]
+        public void BackupFolderOfTheSettings_IsProposedByDatensicherungAfterARestart()
+        {
+            Started();
+            string folder = Path.Combine(Machine.Root, "sicherung");
+            Directory.CreateDirectory(folder);
+            MainFrame frame = MainWindowTests.Open();
+            using (new ProjectsTests.Answers<AlvaNo.Common.Dialog.Settings.Settings>(delegate (AlvaNo.Common.Dialog.Settings.Settings settings)
+            {
+                AlvaNo.Common.Dialog.Settings.PanelDirectories directories = Field<AlvaNo.Common.Dialog.Settings.PanelDirectories>(settings, "_panelDirectories");
+                Field<Zennelia.Controls.PathSelect>(directories, "_ctrlBackup").SelectedLocation = folder;
+                Field<Button>(settings, "_buttonOK").PerformClick();
+            }))
+                MainWindowTests.Command(frame, "_cmdSettings").PerformClick();
+            frame.Close();
+
+            frame = MainWindowTests.Open();
+            string proposed = null;
+            using (new ProjectsTests.Answers<AlvaNo.Common.Dialog.Backup>(delegate (AlvaNo.Common.Dialog.Backup backup) { proposed = backup.BackupPath; backup.Close(); }))
+                MainWindowTests.Command(frame, "_cmdBackup").PerformClick();
+            frame.Close();
+            Assert.Equal(folder, proposed);
+        }
+
+        [Fact]
         public void ConvertWizard_ConvertsAnOldProjectFile()
         {
             Zennelia.DB.ProjectList list = Started();

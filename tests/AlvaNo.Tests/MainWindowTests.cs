@@ -11,7 +11,7 @@ namespace AlvaNo.Tests
     /// </summary>
     public class MainWindowTests
     {
-        private static MainFrame Open(bool firstRun = false)
+        internal static MainFrame Open(bool firstRun = false)
         {
             Machine.Ready();
             // the demo message, the restore of the demo project (its folder may be there already)
@@ -68,7 +68,7 @@ namespace AlvaNo.Tests
             }
         }
 
-        private static C1.Win.C1Command.C1Command Command(MainFrame frame, string name)
+        internal static C1.Win.C1Command.C1Command Command(MainFrame frame, string name)
         {
             return (C1.Win.C1Command.C1Command)typeof(MainFrame)
                 .GetField(name, System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).GetValue(frame);

@@ -88,7 +88,7 @@ namespace AlvaNo.Tests
         /// until disposed: presses in each message box that opens the button with one of the texts and
         /// notes the box's text; runs the dialog action once on the first open form of type T
         /// </summary>
-        private sealed class Answers<T> : IDisposable where T : Form
+        internal sealed class Answers<T> : IDisposable where T : Form
         {
             public readonly ArrayList Texts = ArrayList.Synchronized(new ArrayList());
             private volatile bool _stop;
@@ -516,6 +516,8 @@ namespace AlvaNo.Tests
             paste.Invoke(_page, new object[] { null });
             Assert.NotNull(roof.FindProgram("GalnoRio"));
             Assert.NotNull(roof.FindProgram("ZallaVo"));
+            Assert.Null(_tools.FindProgram("GalnoRio"));   // moved: the first group has them no more
+            Assert.Null(_tools.FindProgram("ZallaVo"));
             window.Close();
         }
     }

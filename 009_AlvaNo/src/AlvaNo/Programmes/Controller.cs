@@ -96,6 +96,10 @@ namespace AlvaNo.Programmes
                 }
                 if (remove == true)
                 {
+                    Group group = _listProgram.Tag as Group;
+                    if (group != null && !group.Protected)
+                        foreach (FLProgram program in _selectedProgramms)
+                            group.Remove(program);
                     count = 0;
                     for (; selectedItems.Count > 0; count++)
                         selectedItems[0].Remove();

@@ -204,7 +204,7 @@ namespace AlvaNo.Common.Dialog.Settings
             _ctrlExe.SelectedLocation = Zennelia.API.FLDisk.ExePath;
             _ctrlTmp.SelectedLocation = Zennelia.API.FLDisk.TmpPath;
             _ctrlIniPath.SelectedLocation = Zennelia.API.FLDisk.UserPath;
-            _ctrlBackup.SelectedLocation = MainFrame.Profile.Load("Config", "Backup", Zennelia.Environment.DataPath);
+            _ctrlBackup.SelectedLocation = MainFrame.Profile.Load("Path", "Backup", Zennelia.Environment.DataPath);
             Modified = true;
         }
         public void Save()
@@ -219,7 +219,7 @@ namespace AlvaNo.Common.Dialog.Settings
                 {
                     Zennelia.API.FLDisk.TmpPath = _ctrlTmp.SelectedLocation;
                 }
-                MainFrame.Profile.Save("Config", "Backup", _ctrlBackup.SelectedLocation, false);
+                MainFrame.Profile.Save("Path", "Backup", _ctrlBackup.SelectedLocation, false);
             }
         }
 
