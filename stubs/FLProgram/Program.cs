@@ -72,7 +72,7 @@ namespace FLProgramStandIn
 					return 1;
 				}
 				string output = ini.ReadValue("OUTPUT", "FileName", "");
-				if (silent && position.Save(position.PositionName, ini.ReadValue("OUTPUT", "Format", ""), output) == null)
+				if (silent && position.Save(position.PositionName, ini.ReadValue("OUTPUT", "Format", ""), output) != null)
 					return 1;
 			}
 			if (!silent)
