@@ -655,13 +655,14 @@ namespace Zennelia.MWLib
 
 		/// <summary>
 		/// Schnittgrößen der Wand als Kragarm-freier Einfeldträger der Höhe h0: Normalkraft aus den
-		/// vertikalen Wand- und Deckenlasten am Kopf, Moment und Querkraft aus den Horizontallasten,
+		/// vertikalen Wand- und Deckenlasten am Kopf und dem Eigengewicht der Wände (Flächenlast über
+		/// ihre Höhe l und die Wandlänge l0), Moment und Querkraft aus den Horizontallasten,
 		/// Scheibenquerkraft aus den Schublasten; an Kopf, Mitte und Fuß.
 		/// </summary>
 		private static void SetIntForces(CMWLoadCase lc, CMWWall w)
 		{
 			double n = 0.0, q = 0.0, h = 0.0;
-			foreach (CMWLoad l in lc.WallLoads) n += l.Gl + l.Ql;
+			foreach (CMWLoad l in lc.WallLoads) n += (l.Gl + l.Ql) * (l.Typ == eMWLoadType.TangentialLoad ? l.l * w.l0 : 1.0);
 			foreach (CMWLoad l in lc.CeilingLoads) n += l.Gl + l.Ql + l.Gr + l.Qr;
 			foreach (CMWLoad l in lc.HorzLoads) q += l.Gl + l.Ql;
 			foreach (CMWLoad l in lc.ShearLoads) h += l.Gl + l.Ql;

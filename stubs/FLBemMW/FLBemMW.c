@@ -8,9 +8,16 @@
    - combined internal forces = sum of factor * load-case internal forces at each point;
    - utilisations: |N| / (f d0 l0), bending edge stress, shear, gaping (e = M/N against a third of
      the section), with f = Sigma0 (DIN 1053-1) or fk / 1.5;
-   - reactions at the wall foot per load case and the utilisation of each concentrated load.
-   It answers 1 with a message number where the wall or its material has no size or strength. */
+   - reactions at the wall foot per load case and the utilisation of each concentrated load;
+   - a basement wall: the earth pressure gammae * depth below the ground (no coefficient), the earth
+     height he standing at the wall foot, adds its shear and moment on the wall of height h0 held at
+     head and foot to the permanent load case.
+   It answers 1 with a message (text, condition, section, values) where the wall or its material has
+   no size or strength. */
 #include <math.h>
+#include <stdlib.h>
+#include <string.h>
+#include <uchar.h>
 #include "MWStructs.h"
 
 #define PERMANENT 1
@@ -43,12 +50,23 @@ static double ratio(double value, double limit)
     return limit > 0.0 ? fabs(value) / limit : 0.0;
 }
 
+/* A string for the caller, who reads it as UTF-16 (LPWStr) and frees it. */
+static void *text(const char16_t *s)
+{
+    size_t n = 0;
+    while (s[n]) n++;
+    return memcpy(malloc((n + 1) * sizeof *s), s, (n + 1) * sizeof *s);
+}
+
 static int check_input(const MWCtrl *c, const MWWall *w, MWResultMessage *m)
 {
     double f = strength(w);
     if (c->nlc > 0 && c->nz > 0 && w->d0 > 0.0 && w->l0 > 0.0 && f > 0.0)
         return 0;
-    m->MessageNumber = 1;
+    m->MessageNumber = m->ConditionNumber = m->SectionNumber = 1;
+    m->Message = text(u"Die Wand ist ohne Abmessungen, Lastfälle oder Festigkeit nicht zu bemessen.");
+    m->Condition = text(u"Festigkeit des Mauerwerks > 0");
+    m->DesignSection = text(u"Wandquerschnitt");
     m->CurrentValue = f;
     m->LimitValue = 0.0;
     return 1;
@@ -140,12 +158,36 @@ int CalcSingleWallByCombinations(MWCtrl *Ctrl, MWOptions *Options, MWWallSystem 
     return 0;
 }
 
+/* Earth pressure on the permanent load case: the load g (z - a) on the wall (0 <= z <= h0, from the
+   head) below the ground a = h0 - he, g = gammae l0; moment of the load above z about z. */
+static double earth_moment(double g, double a, double z)
+{
+    double u0 = fmax(-a, 0.0), t = fmax(z - a, u0);
+    return g * (t * t * t / 6.0 - t * u0 * u0 / 2.0 + u0 * u0 * u0 / 3.0);
+}
+
+static void earth_pressure(const MWCtrl *c, const MWWall *w, const MWLoadCase *lcs, MWInternalForces *in)
+{
+    double g = w->gammae * w->l0, a = w->h0 - w->he, u0 = fmax(-a, 0.0), top, t;
+    int j, z;
+    if (w->he <= 0.0 || w->h0 <= 0.0) return;
+    top = earth_moment(g, a, w->h0) / w->h0;
+    for (j = 0; j < c->nlc && lcs[j].ActionType != PERMANENT; j++);
+    for (z = 0; j < c->nlc && z < c->nz; z++) {
+        MWInternalForces *p = &in[z * c->nlc + j];
+        t = fmax(p->zi - a, u0);
+        p->VExd += top - g * (t * t - u0 * u0) / 2.0;
+        p->MEyd += top * p->zi - earth_moment(g, a, p->zi);
+    }
+}
+
 int CalcBasementWallByCombinations(MWCtrl *Ctrl, MWOptions *Options, MWWallSystem *System,
     MWLoadCase *LoadCases, MWConcentratedLoad *CLoads,
     MWInternalForces *IForces, MWInternalForces *ResIForces, double *SPCol,
     MWResults *results, MWBasementResults *BasementResults,
     MWCLoadResults *cloadResults, MWReaction *Reac, MWResultMessage *retval)
 {
+    earth_pressure(Ctrl, &System->w0, LoadCases, IForces);
     if (CalcSingleWallByCombinations(Ctrl, Options, System, LoadCases, CLoads, 0, IForces, ResIForces,
                                      SPCol, results, cloadResults, Reac, retval))
         return 1;

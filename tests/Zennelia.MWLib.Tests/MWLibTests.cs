@@ -168,6 +168,36 @@ namespace Zennelia.MWLib.Tests
 			Assert.Equal(3, sys.UsedLoadCasesCount());
 		}
 
+		// The reaction of the permanent load case at the wall foot holds the wall's own weight
+		// gamma d0 · h0 · l0 beside the wall and ceiling loads.
+		[Fact]
+		public void OwnWeightOfTheWallReachesGv()
+		{
+			CMWSystem sys = Program.CreateSystem();
+			string fdr = TempFile("w.fdr");
+			Assert.True(sys.Calculate());
+			sys.ExportFDR(fdr, "P", "Pos");
+
+			string gv = File.ReadAllLines(fdr).Single(l => l.StartsWith(" REACTION   1  Gv"));
+			double r = double.Parse(gv.Split(new[] { ' ' }, StringSplitOptions.RemoveEmptyEntries)[4], System.Globalization.CultureInfo.InvariantCulture);
+			Assert.Equal(40.0 + 25.0 + 0.000012 * 24.0 * 275.0 * 100.0, r, 4);
+		}
+
+		// A basement wall: a higher earth raises the bending utilisation.
+		[Fact]
+		public void EarthHeightActsOnTheBasementWall()
+		{
+			Func<double, double> etaSigmaZ = he =>
+			{
+				CMWSystem sys = Program.CreateSystem();
+				sys.TypeOfWallSystem = eMWTypeOfWallSystem.BasementWall;
+				sys.EarthPressure.he = he;
+				Assert.True(sys.Calculate());
+				return sys.GetEta(eMWDesignType.Ed, eMWLCCType.SigmaZ);
+			};
+			Assert.True(etaSigmaZ(250.0) > etaSigmaZ(100.0));
+		}
+
 		[Fact]
 		public void CalculateRefusesAnInvalidSystem()
 		{
