@@ -1068,7 +1068,6 @@ namespace Zennelia.MWLib.Material
 
         private void SetModified()
         {
-            if (m_initialized)
             {
                 string Filter;
 

@@ -77,7 +77,7 @@ namespace Zennelia.MWLib.Material
             switch (e.KeyCode)
             {
                 case Keys.Escape:                    
-                    this.Hide();
+                    this.Close();
                     e.Handled = true;
                     return;
             }
