@@ -5,6 +5,7 @@ using System.IO;
 using System.IO.Compression;
 using System.Linq;
 using System.Reflection;
+using System.Runtime.InteropServices;
 using System.Threading;
 using System.Windows.Forms;
 using C1.Win.C1FlexGrid;
@@ -67,6 +68,39 @@ namespace JalbeRa.Tests
             Set(form, "_log", new Logger(Path.Combine(dirs.InstallTmp, "JalbeRa.log")));
             Set(form, "_cleanUp", false);   // the Extras switch: closing leaves the medium alone
             return form;
+        }
+
+        [DllImport("libc")] private static extern int open(string path, int flags, int mode);
+        [DllImport("libc")] private static extern int flock(int fd, int operation);
+        [DllImport("libc")] private static extern int close(int fd);
+
+        // Load uses the machine's medium /usr/share/Zennelia, which the tries share: it is
+        // taken under their lock (flock /tmp/usrshare.lock), filled with the test's medium and put back as it was.
+        private static void OnMachineMedium(InstallPath dirs, Action run)
+        {
+            string medium = Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.CommonApplicationData), "Zennelia");
+            string saved = medium + ".JalbeRa.Tests";
+            int fd = open("/tmp/usrshare.lock", 0x42, 0x1b6);   // O_RDWR | O_CREAT, 0666
+            flock(fd, 2);                                     // LOCK_EX
+            try
+            {
+                if (Directory.Exists(medium))
+                    Directory.Move(medium, saved);
+                foreach (string file in Directory.GetFiles(dirs.Zennelia, "*", SearchOption.AllDirectories))
+                {
+                    string to = Path.Combine(medium, file.Substring(dirs.Zennelia.Length).TrimStart('/'));
+                    Directory.CreateDirectory(Path.GetDirectoryName(to));
+                    File.Copy(file, to);
+                }
+                run();
+            }
+            finally
+            {
+                Directory.Delete(medium, true);
+                if (Directory.Exists(saved))
+                    Directory.Move(saved, medium);
+                close(fd);
+            }
         }
 
         private static T Get<T>(object o, string field) { return (T)o.GetType().GetField(field, Any).GetValue(o); }
@@ -162,6 +196,28 @@ namespace JalbeRa.Tests
                 dialog.KUNR = 4711;
             }
             Assert.Equal(new[] { "Keine gültige ZENNELIA-Lizenz gewählt." }, shown);
+        }
+
+        [Fact]
+        public void Window_OpensWithTheShellLanguageWhenTheLicenceFileIsRefused()
+        {
+            InstallPath dirs = Medium("window");
+            File.WriteAllText(Path.Combine(dirs.Zennelia, "FLDisk.FLZ"), "made-up, not a licence");
+            FL_Regedit reg = new FL_Regedit();
+            reg.EXEPATH = dirs.EXE;   // creates <EXE>/Zennelia.Aktuell: the program folder is there
+            reg.ROOTPATH = dirs.ROOT;
+            reg.WriteDirs();
+            OnMachineMedium(dirs, () =>
+            {
+                using (frmInstall form = new frmInstall(""))
+                {
+                    form.Show();
+                    Assert.Equal(Languages.language(new FL_Regedit().SHELL), Get<ComboBox>(form, "_cbLanguageScr").SelectedItem);
+                    Assert.False(Get<Button>(form, "_cmdInstallAll").Enabled);
+                    Get<TabControl>(form, "_tabCtrl").SelectedTab = Get<TabPage>(form, "_pgProgramme");
+                    Assert.Equal(1, Get<C1FlexGrid>(form, "_fgProgramme").Rows.Count);
+                }
+            });
         }
 
         [Fact]

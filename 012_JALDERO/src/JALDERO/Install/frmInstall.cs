@@ -1187,7 +1187,7 @@ namespace JALDERO.Install
 				_grpBackUp.Enabled = false;
 			}
 
-			_cbLanguageScr.SelectedItem = new CultureInfo(_reg.SHELL).NativeName;
+			_cbLanguageScr.SelectedItem = Languages.language(_reg.SHELL);
 		}
 
 		private void SetSwitchesEnabled()
@@ -1213,7 +1213,7 @@ namespace JALDERO.Install
 
 		private void _pgProgramme_Enter(object sender, EventArgs e)
 		{
-			if (lcid != LCID(_cbLanguageScr.SelectedIndex))
+			if (_flPrograms != null && lcid != LCID(_cbLanguageScr.SelectedIndex))
 			{
 				lcid = LCID(_cbLanguageScr.SelectedIndex);
 				_fgProgramme.Rows.Count = 1;
