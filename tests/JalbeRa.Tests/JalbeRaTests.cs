@@ -1,5 +1,6 @@
 using System;
 using System.CodeDom.Compiler;
+using System.Collections;
 using System.Collections.Generic;
 using System.IO;
 using System.IO.Compression;
@@ -74,7 +75,7 @@ namespace JalbeRa.Tests
         [DllImport("libc")] private static extern int flock(int fd, int operation);
         [DllImport("libc")] private static extern int close(int fd);
 
-        // Load uses the machine's medium /usr/share/Zennelia, which the tries share: it is
+        // Load and the MSI custom action use the machine's medium /usr/share/Zennelia, which the tries share: it is
         // taken under their lock (flock /tmp/usrshare.lock), filled with the test's medium and put back as it was.
         private static void OnMachineMedium(InstallPath dirs, Action run)
         {
@@ -218,6 +219,21 @@ namespace JalbeRa.Tests
                     Assert.Equal(1, Get<C1FlexGrid>(form, "_fgProgramme").Rows.Count);
                 }
             });
+        }
+
+        [Fact]
+        public void MsiCommit_StartsTheMsiZapOfTheMediumThatRemovesTheUninstallEntry()
+        {
+            InstallPath dirs = Medium("msi");
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "MsiZap.exe"), Path.Combine(dirs.Zennelia, "MsiZap.exe"));
+            const string entry = @"SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall\{9B7A87BB-BB10-4991-A89C-E38660A76B05}";
+            using (RegistryKey key = Registry.LocalMachine.CreateSubKey(entry))
+                key.SetValue("DisplayName", "Zennelia Setup");
+            string cwd = System.Environment.CurrentDirectory;
+            System.Environment.CurrentDirectory = Path.Combine(Root, "msi");   // as installutil runs from the root: no MsiZap.exe here
+            try { OnMachineMedium(dirs, () => Call(new ClassLibrary1.FLInstaller(), "OnCommitted", new Hashtable())); }
+            finally { System.Environment.CurrentDirectory = cwd; }
+            Assert.Null(Registry.LocalMachine.OpenSubKey(entry));
         }
 
         [Fact]

@@ -191,7 +191,7 @@ namespace ClassLibrary1
             Process proc = new Process();
             ProcessStartInfo process = new ProcessStartInfo("MsiZap.exe");
             proc.StartInfo = process;
-            proc.StartInfo.FileName = "MsiZap.exe"; 
+            proc.StartInfo.FileName = Path.Combine(strProgFolder, "MsiZap.exe");
             proc.StartInfo.Arguments = "T {9B7A87BB-BB10-4991-A89C-E38660A76B05}";
             proc.StartInfo.WorkingDirectory = strProgFolder;
             proc.StartInfo.CreateNoWindow = false;
