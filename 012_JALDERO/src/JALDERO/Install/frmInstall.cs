@@ -3727,7 +3727,7 @@ namespace JALDERO.Install
 
 		private void AppMenu_Service_Click(object sender, EventArgs e)
 		{
-			System.Diagnostics.Process.Start("http://www.vendor.example/service.htm");
+			Zennelia.Common.ShellExecute.ShowFile("http://www.vendor.example/service.htm", null, false);
 		}
 
 		private void AppMenu_Extras_Click(object sender, EventArgs e)
@@ -3737,7 +3737,7 @@ namespace JALDERO.Install
 
 		private void AppMenu_Homepage_Click(object sender, EventArgs e)
 		{
-			System.Diagnostics.Process.Start("http://www.vendor.example");
+			Zennelia.Common.ShellExecute.ShowFile("http://www.vendor.example", null, false);
 		}
 
 		private void _lbMessages_MouseDown(object sender, MouseEventArgs e)

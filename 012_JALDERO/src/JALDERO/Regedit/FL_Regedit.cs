@@ -408,7 +408,7 @@ namespace JALDERO.Regedit
             get
             {
                 string p = EXEPATH;
-                if (!string.IsNullOrEmpty(p))
+                if (!string.IsNullOrEmpty(p) && p.ToLower().Contains(@"Zennelia.Aktuell".ToLower()))
                 {
                     p = p.Remove(p.ToLower().LastIndexOf(@"Zennelia.Aktuell".ToLower()));
                 }
