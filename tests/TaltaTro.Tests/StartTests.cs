@@ -1,6 +1,7 @@
 using System;
 using System.Diagnostics;
 using System.IO;
+using System.Reflection;
 using Xunit;
 
 namespace TaltaTro.Tests
@@ -36,6 +37,41 @@ namespace TaltaTro.Tests
                 "/if " + Path.Combine(folder, "FL.Tools.dll"),
                 "/if " + Path.Combine(folder, "sub/FL.Base.DLL"),
             }, calls);
+        }
+
+        private static string Run(string folder, string program, string arguments)
+        {
+            var start = new ProcessStartInfo(program, arguments) { WorkingDirectory = folder, UseShellExecute = false, RedirectStandardOutput = true };
+            using (Process process = Process.Start(start))
+            {
+                string output = process.StandardOutput.ReadToEnd();
+                Assert.True(process.WaitForExit(60000));
+                return output;
+            }
+        }
+
+        // An FL.*.DLL of a Windows medium (upper-case extension) handed on by TaltaTro to the GACUtil.EXE stand-in lands in
+        // Mono's GAC, which the machine shares: it is taken out again.
+        [Fact]
+        public void AnFLDllGoesIntoTheGacWhereGacutilListsItAndTheRuntimeLoadsIt()
+        {
+            string folder = Path.Combine(Path.GetTempPath(), "TaltaTro.Tests." + Guid.NewGuid().ToString("N"));
+            Directory.CreateDirectory(folder);
+            File.WriteAllText(Path.Combine(folder, "a.cs"), "[assembly: System.Reflection.AssemblyVersion(\"1.0.0.0\")] public class TaltaTroGac { }");
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GACUtil.EXE"), Path.Combine(folder, "GACUtil.EXE"));
+            Run(folder, "sn", "-q -k k.snk");
+            Run(folder, "mcs", "-nologo -target:library -keyfile:k.snk -out:FL.TaltaTroGacTest.DLL a.cs");
+            string name = AssemblyName.GetAssemblyName(Path.Combine(folder, "FL.TaltaTroGacTest.DLL")).FullName;
+            try
+            {
+                Run(folder, "mono", "\"" + Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TaltaTro.exe") + "\"");
+                Assert.Contains(name, Run(folder, "gacutil", "-l FL.TaltaTroGacTest"));
+                Assert.True(Assembly.Load(name).GlobalAssemblyCache);
+            }
+            finally
+            {
+                Run(folder, "gacutil", "-u FL.TaltaTroGacTest");
+            }
         }
     }
 }
