@@ -1187,7 +1187,7 @@ namespace JALDERO.Install
 				_grpBackUp.Enabled = false;
 			}
 
-			_cbLanguageScr.SelectedItem = new CultureInfo(_reg.SHELL).NativeName;
+			_cbLanguageScr.SelectedItem = Languages.language(_reg.SHELL);
 		}
 
 		private void SetSwitchesEnabled()
@@ -1213,7 +1213,7 @@ namespace JALDERO.Install
 
 		private void _pgProgramme_Enter(object sender, EventArgs e)
 		{
-			if (lcid != LCID(_cbLanguageScr.SelectedIndex))
+			if (_flPrograms != null && lcid != LCID(_cbLanguageScr.SelectedIndex))
 			{
 				lcid = LCID(_cbLanguageScr.SelectedIndex);
 				_fgProgramme.Rows.Count = 1;
@@ -3727,7 +3727,7 @@ namespace JALDERO.Install
 
 		private void AppMenu_Service_Click(object sender, EventArgs e)
 		{
-			System.Diagnostics.Process.Start("http://www.vendor.example/service.htm");
+			Zennelia.Common.ShellExecute.ShowFile("http://www.vendor.example/service.htm", null, false);
 		}
 
 		private void AppMenu_Extras_Click(object sender, EventArgs e)
@@ -3737,7 +3737,7 @@ namespace JALDERO.Install
 
 		private void AppMenu_Homepage_Click(object sender, EventArgs e)
 		{
-			System.Diagnostics.Process.Start("http://www.vendor.example");
+			Zennelia.Common.ShellExecute.ShowFile("http://www.vendor.example", null, false);
 		}
 
 		private void _lbMessages_MouseDown(object sender, MouseEventArgs e)
