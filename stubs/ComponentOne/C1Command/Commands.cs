@@ -238,6 +238,7 @@ namespace C1.Win.C1Command
                 LinkViews.Fill(item.DropDownItems, _links, true);
             };
             item.DropDownClosed += delegate { OnClosed(); };
+            item.Click += delegate { Invoke(link, ClickSourceEnum.Mouse); };
             return item;
         }
 

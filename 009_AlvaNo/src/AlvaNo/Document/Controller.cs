@@ -1623,6 +1623,7 @@ namespace AlvaNo.Document
           section.Revision = dlgRev.Revision;
 
           _project.TaskManager.Render(section, true, true);
+          _project.Index.Dirty = true;
           _project.TaskManager.Render(_project.Index, false, false);
 
           _project.IncrementRevision(section.Revision);

@@ -27,6 +27,22 @@ namespace AlvaNo.Document.Processor
 			return false;
 		}
 
+		/// <summary>bietet nur an, was das Verzeichnis ausführt: Bearbeiten (neu erstellen), Einfügen und Drucken</summary>
+		public override bool CanCommand(C1.Win.C1Command.C1Command command, object commandKey)
+		{
+			switch ((EnumCommand)commandKey)
+			{
+				case EnumCommand.Rename:
+				case EnumCommand.Delete:
+				case EnumCommand.Lock:
+				case EnumCommand.Visible:
+				case EnumCommand.Property:
+					base.CanCommand(command, commandKey);	// die Häkchen von Sperren und Sichtbar
+					return false;
+			}
+			return base.CanCommand(command, commandKey);
+		}
+
 		public override void Rename()
 		{
 		}
