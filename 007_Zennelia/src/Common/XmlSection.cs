@@ -325,7 +325,7 @@ namespace Zennelia.Common
             try
             {
                 stream.Seek(0, SeekOrigin.Begin);
-                bitmap.Save(stream, ImageFormat.Jpeg);
+                bitmap.Save(stream, ImageFormat.Png);
 
                 Byte[] bytes = stream.ToArray();
 
@@ -339,7 +339,7 @@ namespace Zennelia.Common
 
             XmlSection imgSection = AppendChildSection(name);
 
-            imgSection.AppendAttribute("Format", ImageFormat.Jpeg);
+            imgSection.AppendAttribute("Format", ImageFormat.Png);
 
             // 100er Blöcke zum verteilen auf die einzelnen Zeilen
             for (int i = 0; i < strImage.Length; i += ROWCOUNT)
