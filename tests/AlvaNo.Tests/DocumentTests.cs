@@ -1,7 +1,10 @@
 using System;
 using System.Collections;
+using System.Drawing;
+using System.Drawing.Imaging;
 using System.IO;
 using System.Reflection;
+using System.Runtime.InteropServices;
 using System.Text.RegularExpressions;
 using System.Threading;
 using System.Windows.Forms;
@@ -234,8 +237,33 @@ namespace AlvaNo.Tests
             });
         }
 
+        /// <summary>the section's first page as PNG bytes</summary>
+        private static byte[] PageBytes(AlvaNo.Document.Sections.Section section)
+        {
+            using (MemoryStream stream = new MemoryStream())
+            {
+                ((Image)section.PrintDocument.Pages[0]).Save(stream, ImageFormat.Png);
+                return stream.ToArray();
+            }
+        }
+
+        /// <summary>the pixels of the section's first page that are of the one colour (channel 0 blue, 2 red) alone</summary>
+        private static int Ink(AlvaNo.Document.Sections.Section section, int channel)
+        {
+            Bitmap page = new Bitmap((Image)section.PrintDocument.Pages[0]);
+            BitmapData data = page.LockBits(new Rectangle(Point.Empty, page.Size), ImageLockMode.ReadOnly, PixelFormat.Format32bppArgb);
+            byte[] bytes = new byte[data.Stride * data.Height];
+            Marshal.Copy(data.Scan0, bytes, 0, bytes.Length);
+            page.UnlockBits(data);
+            int count = 0;
+            for (int i = 0; i < bytes.Length; i += 4)
+                if (bytes[i + channel] > 150 && bytes[i + 1] < 100 && bytes[i + 2 - channel] < 100)
+                    count++;
+            return count;
+        }
+
         [Fact]
-        public void FrozenDocument_AsksForTheRevisionLevel_WhenAPositionIsWrittenAnew()
+        public void FrozenDocument_AsksForTheRevisionLevel_WhenAPositionIsWrittenAnew_AndTheIndexShowsIt()
         {
             WithDemoDocument(delegate (MainFrame frame, Controller controller)
             {
@@ -248,6 +276,12 @@ namespace AlvaNo.Tests
                 });
                 controller.CmdFreeze();
                 Assert.True(controller.Project.Freeze);
+                // the position's row chosen, then the index's: its page drawn with the position's line
+                C1.Win.C1FlexGrid.C1FlexGrid tree = ((AlvaNo.Document.ViewPage)frame.ViewManager.SelectedPage).NavigateCtrl.Tree;
+                tree.Row = controller.Project.SectionManager.RowFromSection(position);
+                tree.Row = controller.Project.SectionManager.RowFromSection(controller.Project.Index);
+                WaitForIdle(frame, controller);
+                byte[] index = PageBytes(controller.Project.Index);
                 OnDialog<AlvaNo.Document.Dialog.RevisionLevel>(delegate (AlvaNo.Document.Dialog.RevisionLevel dialog)
                 {
                     dialog.Revision = "b";
@@ -257,6 +291,9 @@ namespace AlvaNo.Tests
                 Zennelia.DB.Notify.EventPosition(dbPosition, Zennelia.DB.Action.PositionWriteXML);
                 WaitFor(delegate { return position.Revision == "b"; });
                 Assert.Equal("b", controller.Project.Revision);
+                // the index is drawn anew with the "b" beside the position's page
+                WaitForIdle(frame, controller);
+                Assert.NotEqual(index, PageBytes(controller.Project.Index));
             });
         }
 
@@ -274,6 +311,43 @@ namespace AlvaNo.Tests
                 position.Locked = true;
                 Assert.False(processor.CanCommand(command, AlvaNo.Document.Processor.EnumCommand.Rename));
                 Assert.True(processor.CanCommand(command, AlvaNo.Document.Processor.EnumCommand.Lock));
+
+                // the index is neither removed nor renamed, so it offers neither
+                processor = (AlvaNo.Document.Processor.Base)controller.Project.SectionManager.TreeControl
+                    .Rows[controller.Project.SectionManager.RowFromSection(controller.Project.Index)].UserData;
+                Assert.False(processor.CanCommand(command, AlvaNo.Document.Processor.EnumCommand.Delete));
+                Assert.False(processor.CanCommand(command, AlvaNo.Document.Processor.EnumCommand.Rename));
+                Assert.True(processor.CanCommand(command, AlvaNo.Document.Processor.EnumCommand.InsertFile));
+            });
+        }
+
+        [Fact]
+        public void RtfFileInserted_DrawsEachRunOfALineInItsOwnFontAndColour()
+        {
+            WithDemoDocument(delegate (MainFrame frame, Controller controller)
+            {
+                // "RTF-Datei einfügen..." on the index row: a bold red word and a plain blue one in one line
+                string rtf = Path.Combine(Machine.TmpPath, "Fett.rtf");
+                File.WriteAllText(rtf, @"{\rtf1\ansi{\fonttbl{\f0 Arial;}}{\colortbl;\red255\green0\blue0;\red0\green0\blue255;}"
+                    + @"\f0\fs28 {\b\cf1 WWWWWWWW} {\cf2 WWWWWWWW}\par}");
+                AlvaNo.Document.ViewPage page = (AlvaNo.Document.ViewPage)frame.ViewManager.SelectedPage;
+                page.NavigateCtrl.Tree.Row = controller.Project.SectionManager.RowFromSection(controller.Project.Index);
+                ArrayList before = new ArrayList(controller.Project.Sections.Values);
+                OnDialog<Form>(delegate (Form dialog)
+                {
+                    foreach (Control control in dialog.Controls)
+                        if (control is ComboBox && control.Text == "")   // the file name
+                            control.Text = rtf;
+                    Press(dialog, "Open");
+                }, "Open");
+                page.SelectedProcessor.Create(AlvaNo.Document.Processor.EnumCreate.RtfFile, false);
+                AlvaNo.Document.Sections.Section inserted = null;
+                foreach (AlvaNo.Document.Sections.Section section in controller.Project.Sections.Values)
+                    if (!before.Contains(section))
+                        inserted = section;
+                WaitFor(delegate { return inserted.PrintDocument != null; });
+                int bold = Ink(inserted, 2), plain = Ink(inserted, 0);
+                Assert.True(plain > 0 && bold > plain * 1.2, "red (bold) " + bold + ", blue (plain) " + plain);
             });
         }
 
@@ -363,5 +437,6 @@ namespace AlvaNo.Tests
                     .GetMethod("Format", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(item, new object[] { item.Text }));
             });
         }
+
     }
 }
