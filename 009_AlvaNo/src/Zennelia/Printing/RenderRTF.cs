@@ -108,7 +108,7 @@ namespace Zennelia.Printing
 			return run;
 		}
 
-		/// <summary>bricht die Absätze um (gemessen wie auf der Seite: ein Millimeter ein Punkt) und setzt die Höhe</summary>
+		/// <summary>bricht die Absätze um (gemessen wie auf der Seite: ein Millimeter ein Bildpunkt) und setzt die Höhe</summary>
 		private void Measure()
 		{
 			float available = Math.Max(1f, _width - _style.Padding.Width);
@@ -144,32 +144,34 @@ namespace Zennelia.Printing
 				Run piece = null;
 				Font font = CymeRa.PageFont(run.Font);
 				using (Font large = new Font(font.FontFamily, font.Size * Enlarged, font.Style, font.Unit))
-				foreach (Match word in Words.Matches(run.Text))
 				{
-					if (word.Length == 0)
-						continue;
-					bool blank = word.Value.Trim().Length == 0;
-					float start = piece != null ? piece.X : x;
-					string text = (piece != null ? piece.Text : "") + word.Value;
-					if (!blank && line.Count > 0 && start + Width(measure, text.TrimEnd(), large, format) > available)
+					foreach (Match word in Words.Matches(run.Text))
 					{
-						paragraph.Lines.Add(Align(line, ink, available, paragraph.Alignment));
-						line = new ArrayList();
-						piece = null;
-						x = 0f;
+						if (word.Length == 0)
+							continue;
+						bool blank = word.Value.Trim().Length == 0;
+						float start = piece != null ? piece.X : x;
+						string text = (piece != null ? piece.Text : "") + word.Value;
+						if (!blank && line.Count > 0 && start + Width(measure, text.TrimEnd(), large, format) > available)
+						{
+							paragraph.Lines.Add(Align(line, ink, available, paragraph.Alignment));
+							line = new ArrayList();
+							piece = null;
+							x = 0f;
+						}
+						if (piece == null)
+						{
+							piece = new Run();
+							piece.Font = run.Font;
+							piece.Color = run.Color;
+							piece.X = x;
+							line.Add(piece);
+						}
+						piece.Text += word.Value;
+						x = piece.X + Width(measure, piece.Text, large, format);
+						if (!blank)
+							ink = piece.X + Width(measure, piece.Text.TrimEnd(), large, format);
 					}
-					if (piece == null)
-					{
-						piece = new Run();
-						piece.Font = run.Font;
-						piece.Color = run.Color;
-						piece.X = x;
-						line.Add(piece);
-					}
-					piece.Text += word.Value;
-					x = piece.X + Width(measure, piece.Text, large, format);
-					if (!blank)
-						ink = piece.X + Width(measure, piece.Text.TrimEnd(), large, format);
 				}
 			}
 			paragraph.Lines.Add(Align(line, ink, available, paragraph.Alignment));
