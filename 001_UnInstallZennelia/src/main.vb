@@ -50,12 +50,16 @@ Module main
         setup.ConfigurationFile = configExe
         dom = AppDomain.CreateDomain("ZenneliaConfig", AppDomain.CurrentDomain.Evidence, setup)
 
-        Dim areg$ = "HKEY_LOCAL_MACHINE\Software\Valsatec + Beldevan GmbH\Globals\Directories"
+        Dim areg$ = "Software\Valsatec + Beldevan GmbH\Globals\Directories"
         Dim mode% = 1
         Dim cust$ = "Uninstall"
         Try
-            ' Written before the tool starts; if writing fails, the tool is not run.
-            Registry.SetValue(areg, cust, mode)
+            ' Written before the tool starts; if writing fails, the tool is not run. Flushed, as the
+            ' tool's new domain reads the registry from disk, where Mono writes it seconds later.
+            Using key As RegistryKey = Registry.LocalMachine.CreateSubKey(areg)
+                key.SetValue(cust, mode)
+                key.Flush()
+            End Using
             ' Installer auführen
             dom.ExecuteAssembly(pgmZenneliaConfig)
         Catch ex As Exception

@@ -45,14 +45,15 @@ Public Class UninstallTests
         Dim marker = Path.Combine(Root, "tool-ran.txt")
         Dim tool As New CompilerParameters With {.GenerateExecutable = True, .OutputAssembly = Path.Combine(service, "ZenneliaConfig.exe")}
         Dim result = New Microsoft.CSharp.CSharpCodeProvider().CompileAssemblyFromSource(tool,
-            "class P { static void Main() { System.IO.File.WriteAllText(@""" & marker & """, System.AppDomain.CurrentDomain.FriendlyName); } }")
+            "class P { static void Main() { System.IO.File.WriteAllText(@""" & marker & """, System.AppDomain.CurrentDomain.FriendlyName + "" Uninstall="" + " &
+            "Microsoft.Win32.Registry.GetValue(@""HKEY_LOCAL_MACHINE\" & DirectoriesKey & """, ""Uninstall"", 0)); } }")
         Assert.False(result.Errors.HasErrors)
         SetExePath(Path.Combine(Root, "inst", "Zennelia.Aktuell") & "/")
 
         Assert.Empty(RunMain())
 
-        Assert.Equal("ZenneliaConfig", File.ReadAllText(marker))
-        Assert.Equal(1, Registry.LocalMachine.OpenSubKey(DirectoriesKey).GetValue("Uninstall"))
+        ' The tool, in its own domain, sees the mark that opens its uninstall dialog.
+        Assert.Equal("ZenneliaConfig Uninstall=1", File.ReadAllText(marker))
         Assert.False(Directory.Exists(Path.Combine(Root, "data", "Zennelia", "___Cache")))
     End Sub
 
