@@ -95,19 +95,19 @@ Module diagnostic
         sFolder = m_PathProgram
         i = 0
 
-        sFileName = IO.Path.Combine(sFolder, "ZenneliaSetup.Log")
+        sFileName = FileOfAnyCase(sFolder, "ZenneliaSetup.Log")
         If IO.File.Exists(sFileName) Then
             Call ShowDataWithNotepad(sFileName)
             i += 1
         End If
 
-        sFileName = IO.Path.Combine(sFolder, "JalbeRa.Log")
+        sFileName = FileOfAnyCase(sFolder, "JalbeRa.Log")
         If IO.File.Exists(sFileName) Then
             Call ShowDataWithNotepad(sFileName)
             i += 1
         End If
 
-        sFileName = IO.Path.Combine(sFolder, "ZenneliaConfig.Log")
+        sFileName = FileOfAnyCase(sFolder, "ZenneliaConfig.Log")
         If IO.File.Exists(sFileName) Then
             Call ShowDataWithNotepad(sFileName)
             i += 1
@@ -115,7 +115,7 @@ Module diagnostic
 
         ' Only the user path is checked here, not the temp fallback used by
         ' GetZenneliaStatusFilename.
-        sFileName = IO.Path.Combine(GetUserPath(True), "ZenneliaStatus.txt")
+        sFileName = FileOfAnyCase(GetUserPath(True), "ZenneliaStatus.txt")
         If IO.File.Exists(sFileName) Then
             Call ShowDataWithNotepad(sFileName)
             i += 1
@@ -128,6 +128,11 @@ Module diagnostic
 
     End Sub
 
+
+    ''' <summary>The file of that name in the folder whatever the case of its letters, else the name in the folder.</summary>
+    Private Function FileOfAnyCase(ByVal folder As String, ByVal name As String) As String
+        Return If(IO.Directory.GetFiles(folder).FirstOrDefault(Function(f) LCase(IO.Path.GetFileName(f)) = LCase(name)), IO.Path.Combine(folder, name))
+    End Function
 
     ''' <summary>
     ''' The user path is tried first, then the temp path. If neither exists, a message is shown and
@@ -302,8 +307,9 @@ Module diagnostic
 
     Private Sub WriteFileInfo(ByVal wr As IO.StreamWriter, ByVal folder As String, ByVal search As String)
 
-        ' Only the top folder is searched. GetFiles throws when the folder does not exist.
-        Dim files() As String = IO.Directory.GetFiles(folder, search)
+        ' Only the top folder is searched, names matched whatever their case. GetFiles throws
+        ' when the folder does not exist.
+        Dim files() As String = IO.Directory.GetFiles(folder).Where(Function(f) LCase(f) Like LCase(search)).ToArray()
         Dim fs As IO.FileInfo
         Dim sSize As String
         Dim sVersion As String

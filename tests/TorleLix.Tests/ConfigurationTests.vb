@@ -149,6 +149,30 @@ Public Class ConfigurationTests
     End Sub
 
     <Fact>
+    Public Sub ShowLogsOpensTheLogsAndTheStatusReportAsTheSuiteNamesThem()
+        For Each name In {"ZenneliaSetup.log", "JalbeRa.log", "ZenneliaConfig.log"}
+            File.WriteAllText(Path.Combine(Installation.Programs, name), "")
+        Next
+        File.WriteAllText(Path.Combine(Installation.UserFolder, "ZenneliaStatus.TXT"), "")
+        ' Notepad, first on the PATH here, notes each file it is given.
+        Dim tools = Directory.CreateDirectory(Path.Combine(Installation.Root, "tools")).FullName
+        Dim opened = Path.Combine(tools, "opened.txt")
+        File.WriteAllText(Path.Combine(tools, "notepad.exe"), "#!/bin/sh" & vbLf & "echo ""$1"" >> " & opened & vbLf)
+        Process.Start("chmod", "+x " & Path.Combine(tools, "notepad.exe")).WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", tools & ":" & Environment.GetEnvironmentVariable("PATH"))
+
+        Dim form = OpenMainWindow()
+        Installation.CloseWindows(Sub() Invoke(form, "cmdDiagnostic_ShowProtocol_Click", form.cmdDiagnostic_ShowProtocol, EventArgs.Empty))
+        form.Close()
+        For i = 1 To 50
+            If File.Exists(opened) AndAlso File.ReadAllLines(opened).Length = 4 Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.Equal({"JalbeRa.log", "ZenneliaConfig.log", "ZenneliaSetup.log", "ZenneliaStatus.TXT"},
+                     File.ReadAllLines(opened).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
+    End Sub
+
+    <Fact>
     Public Sub LicenceManagerFindsNoLicenceWhereNoneIsInstalled()
         Dim manager As New frmLicenceManager
         Dim shown = Installation.CloseWindows(Sub() manager.Show())
