@@ -95,8 +95,8 @@ Friend Class frmSaveRestore
                 End Select
                 If ok Then
 
-                    ' An entry reads like "E:\ (Removable)", and its first three characters "E:\"
-                    ' are the root that every Substring(0, 3) takes.
+                    ' An entry reads like "E:\ (Removable)" or "/ (Fixed)"; DriveRoot takes the root
+                    ' before " (".
                     name = "(" & nd.DriveType.ToString & ")"
                     Me.ComboTransportSelectionDrive.Items.Add(nd.Name & " " & name)
 
@@ -105,7 +105,7 @@ Friend Class frmSaveRestore
         Next
         ComboTransportSelectionDrive.SelectedIndex = 0
 
-        Me.txTransportPath.Text = ComboTransportSelectionDrive.Items(0).ToString.Substring(0, 3)
+        Me.txTransportPath.Text = DriveRoot(ComboTransportSelectionDrive.Items(0).ToString)
 
         ' A folder can only be picked when fixed or network drives are allowed.
         If full Then
@@ -127,7 +127,7 @@ Friend Class frmSaveRestore
 
     Private Sub SetTransportPath(ByVal selectedDrive As String)
         ' If the dialog is cancelled, the drive root stays as the path.
-        Dim pth As String = selectedDrive.Substring(0, 3)
+        Dim pth As String = DriveRoot(selectedDrive)
         Me.FolderSet.RootFolder = Environment.SpecialFolder.MyComputer
         Me.FolderSet.SelectedPath = pth
 
@@ -144,10 +144,14 @@ Friend Class frmSaveRestore
 
     Private Sub ComboTransportSelectionDrive_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboTransportSelectionDrive.SelectedIndexChanged
         With Me.ComboTransportSelectionDrive
-            Dim pth As String = .SelectedItem.ToString.Substring(0, 3)
+            Dim pth As String = DriveRoot(.SelectedItem.ToString)
             Me.txTransportPath.Text = pth
         End With
     End Sub
+
+    Private Shared Function DriveRoot(ByVal entry As String) As String
+        Return entry.Substring(0, entry.LastIndexOf(" ("))
+    End Function
 
     ''' <summary>
     ''' With no direction checked, issave keeps its default False and a restore is run.
