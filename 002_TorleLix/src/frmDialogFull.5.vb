@@ -496,7 +496,7 @@ Partial Friend Class frmDialogFull
                 zenneliaRoot = False
             End If
             If Not varStr = "" Then
-                priv = process.PrivateMemorySize64 / 1024
+                priv = process.PrivateMemorySize64 / 1024 / 1024
                 varStr = process.ProcessName & vbTab & Format(priv, "###,### MB")
                 varStr &= vbTab
                 window = process.MainWindowTitle
@@ -644,19 +644,21 @@ Partial Friend Class frmDialogFull
         End If
         If answer = MsgBoxResult.No Then Return Nothing
 
-        ' The form stays hidden for up to 36 seconds while waiting for the process to exit.
+        ' The form stays hidden for up to 36 seconds while waiting for a closed process to exit.
+        ' Under Mono WaitForExit does not see the end of a process this program did not start; a
+        ' killed one ends for certain (Kill throws where it cannot), so it is not waited for.
         Me.Hide()
         If absolute Then
             myProcess.Kill()
         Else
             myProcess.CloseMainWindow()
+            myProcess.WaitForExit(36000)
         End If
-        myProcess.WaitForExit(36000)
         Me.Show()
 
-        ' True is returned only if the process has actually exited. The caller reloads the list
-        ' only in that case.
-        If myProcess.HasExited Then
+        ' True is returned only if the process was killed or has exited. The caller reloads the
+        ' list only in that case.
+        If absolute OrElse myProcess.HasExited Then
             caption = My.Resources.ProcessStopped
             MsgBox(caption.Replace("%s", processName))
             wasStopped = True
