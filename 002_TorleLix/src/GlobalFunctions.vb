@@ -257,13 +257,13 @@ Friend Module GlobalFunctions
         Return Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
     End Function
     Public Function GetSpecialDir_AllUser_Desktop() As String
-        Return Environment.GetFolderPath(Environment.SpecialFolder.CommonDesktopDirectory)
+        Return Zennelia.Environment.GetSpecialFolderPath(Zennelia.Environment.SpecialFolder.CommonDesktopdirectory)
     End Function
     Public Function GetSpecialDir_User_Programs() As String
         Return Environment.GetFolderPath(Environment.SpecialFolder.Programs)
     End Function
     Public Function GetSpecialDir_AllUser_Programs() As String
-        Return Environment.GetFolderPath(Environment.SpecialFolder.CommonPrograms)
+        Return Zennelia.Environment.GetSpecialFolderPath(Zennelia.Environment.SpecialFolder.CommonPrograms)
     End Function
 #End Region
 
