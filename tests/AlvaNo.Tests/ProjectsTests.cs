@@ -505,6 +505,12 @@ namespace AlvaNo.Tests
             window.Controls.Add(_page);
             window.Show();
             ListView list = Field<ListView>(_page, "_listProgram");
+            list.Items[0].Selected = true;   // GalnoRio renamed first: its group keeps it under the new name
+            C1.Win.C1Command.C1Command renameCommand = Field<C1.Win.C1Command.C1Command>(_page, "_cmdProgramRename");
+            renameCommand.Enabled = true;   // as the list's context menu enables it for one own program
+            using (new Answers<AlvaNo.Programmes.Dialog.Rename>(delegate (AlvaNo.Programmes.Dialog.Rename rename) { rename.ElementName = "Starter"; rename.DialogResult = DialogResult.OK; }))
+                renameCommand.PerformClick();
+            Assert.Equal("Starter", list.Items[0].Text);
             foreach (ListViewItem item in list.Items)
                 item.Selected = true;
 

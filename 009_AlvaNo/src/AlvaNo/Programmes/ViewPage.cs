@@ -1436,8 +1436,10 @@ namespace AlvaNo.Programmes
 				string name=rename.ElementName;
 				if(result==DialogResult.OK && name.Length >0)
 				{
+					group.Remove(program);		// die Gruppe führt das Programm unter seinem Namen
 					program.Name=name;
 					program.ShortName=name;
+					group.Add(program);
 					group.ShowGroup(this._listProgram,this._cmdShowAll.Checked);
 				}
 			}
