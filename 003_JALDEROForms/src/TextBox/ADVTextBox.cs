@@ -99,6 +99,8 @@ namespace JALDERO.Forms.TextBox
                     strHelp = strHelp + this.Text.Substring(this.SelectionStart + this.SelectionLength);
 
                     ValidateInputEventArgs deleEvtArgs = new ValidateInputEventArgs(strHelp);
+                    if (ValidateInput != null)
+                        ValidateInput(this, deleEvtArgs);
                     e.Handled = deleEvtArgs.Handled;
                     break;
             }
@@ -120,6 +122,8 @@ namespace JALDERO.Forms.TextBox
                 strHelp = strHelp + this.Text.Substring(this.SelectionStart + this.SelectionLength);
 
                 ValidateInputEventArgs deleEvtArgs = new ValidateInputEventArgs(strHelp);
+                if (ValidateInput != null)
+                    ValidateInput(this, deleEvtArgs);
                 e.Handled = deleEvtArgs.Handled;
             }
             base.OnKeyPress(e);
@@ -162,6 +166,8 @@ namespace JALDERO.Forms.TextBox
                         strResult = strResult + this.Text.Substring(this.SelectionStart + this.SelectionLength);
 
                         ValidateInputEventArgs ArgDele = new ValidateInputEventArgs(strResult);
+                        if (ValidateInput != null)
+                            ValidateInput(this, ArgDele);
                         if (ArgDele.Handled)
                             return;
 
