@@ -76,7 +76,7 @@ namespace JALDERO.Forms.Tools
                     m_MathExpressionCalculator =
                         new FLMathExpressionCalculator();
                     if (m_MathExpressionCalculator.Evaluate(strInputValue))
-                        return m_MathExpressionCalculator.Value;
+                        return m_DimFac != 0 ? m_MathExpressionCalculator.Value / m_DimFac : 0;
                     else
                         return 0;
                 }
