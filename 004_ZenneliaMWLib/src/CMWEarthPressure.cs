@@ -290,6 +290,8 @@ namespace Zennelia.MWLib
 			ep.mue = this.m_mue;
 			ep.Slope = this.m_Slope;
 			ep.EPFigure = this.m_EPFigure;
+			ep.CompEP = this.m_CompEP;
+			ep.CompEP_b = this.m_CompEP_b;
 			ep.hw = this.m_hw;
 			ep.he = this.m_he;
 			ep.le = this.m_le;
@@ -409,8 +411,8 @@ namespace Zennelia.MWLib
 				} break;
 			}
 
-			InsertCompactionEP_DIN4085(m_ResultSoilLayers, eMWEP.EA);
-			InsertCompactionEP_DIN4085(m_ResultSoilLayers, eMWEP.E0);
+			InsertCompactionEP(m_ResultSoilLayers, eMWEP.EA);
+			InsertCompactionEP(m_ResultSoilLayers, eMWEP.E0);
 			m_ResultSoilLayers.DebugPrintOut("Verdichtungserddruck");
 
 			combineEP(m_ResultSoilLayers);
@@ -860,7 +862,7 @@ namespace Zennelia.MWLib
 				{
 					sl.c = 0;
 					sl.phi = 40;
-					setActiveCoeffs(sl, alphae);
+					setActiveCoeffs(sl, beta);
 					sl.eagi = sl.kagh * sl.sigmaVi  + sl.pwi;
 					sl.eagk = sl.kagh * sl.sigmaVk  + sl.pwk;
 				}
@@ -953,6 +955,8 @@ namespace Zennelia.MWLib
 					// Vertikale Lastkomponente auf die Wand ist umgelagert
 					sl.e0vi = sl.e0vi * sl.kavh;
 					sl.e0vk = sl.e0vk * sl.kavh;
+					sl.eavi = sl.eavi * sl.kavh;
+					sl.eavk = sl.eavk * sl.kavh;
 				}
 			}
 		}
@@ -1097,6 +1101,7 @@ namespace Zennelia.MWLib
 		{
 			switch (CompEP)
 			{
+				case eMWCompationEP.Undefined:
 				case eMWCompationEP.DIN4085:
 					InsertCompactionEP_DIN4085(slcol, eTyp);
 					break;
