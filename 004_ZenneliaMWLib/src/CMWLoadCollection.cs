@@ -168,6 +168,7 @@ namespace Zennelia.MWLib
 			int i;
 			for (i = 0; i < col.Count; i++)
 			{
+                AGrps.Clear();
                 foreach (CMWLoad l in this)
                 {
                     if (l.ZusGrp == col[i])
