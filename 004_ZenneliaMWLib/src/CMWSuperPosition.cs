@@ -145,7 +145,7 @@ namespace Zennelia.MWLib
             sp.Typ = this.m_Typ;
             sp.Design = this.m_Design;
             sp.Name = this.m_Name;
-            this.m_ID = 0;
+            sp.ID = this.m_ID;
             for (int i = 0; i < this.m_Fac.Length; i++)
             {
                 sp.SetFactor(i, this.m_Fac[i]);
