@@ -63,15 +63,15 @@ namespace Zennelia.MWLib
 
         public bool Verify(CMWErr err)
         {
-            if ((((this.u == 0.0) || (this.u == -1.0)) || (0.0 < this.u)) || (((this.v == 0.0) || (this.v == -1.0)) || (0.0 < this.v)))
+            if ((!((this.u == 0.0) || (this.u == -1.0) || (0.0 < this.u))) || (!((this.v == 0.0) || (this.v == -1.0) || (0.0 < this.v))))
             {
                 return false;
             }
-            if ((((this.w == 0.0) || (this.w == -1.0)) || (0.0 < this.w)) || (((this.thetax == 0.0) || (this.thetax == -1.0)) || (0.0 < this.thetax)))
+            if ((!((this.w == 0.0) || (this.w == -1.0) || (0.0 < this.w))) || (!((this.thetax == 0.0) || (this.thetax == -1.0) || (0.0 < this.thetax))))
             {
                 return false;
             }
-            if ((((this.thetay == 0.0) || (this.thetay == -1.0)) || (0.0 < this.thetay)) || (((this.thetaz == 0.0) || (this.thetaz == -1.0)) || (0.0 < this.thetaz)))
+            if ((!((this.thetay == 0.0) || (this.thetay == -1.0) || (0.0 < this.thetay))) || (!((this.thetaz == 0.0) || (this.thetaz == -1.0) || (0.0 < this.thetaz))))
             {
                 return false;
             }
