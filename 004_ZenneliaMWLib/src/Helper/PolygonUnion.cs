@@ -37,11 +37,11 @@ namespace Zennelia.MWLib.Helper
 					if (current.Prev != null && current.Value == current.Prev.Value)
 					{
 						current = current.Next;
-						if (current != null) continue;
+						if (current != null && current != First) continue;
 						else break;
 					}
 					lst.Add(current.Value);
-					if (current.Next == null) break;
+					if (current.Next == null || current.Next == First) break;
 					current = current.Next;
 					fuse--;
 					if (fuse <= 0) break;
