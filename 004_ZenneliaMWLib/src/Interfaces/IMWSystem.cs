@@ -513,7 +513,7 @@ namespace Zennelia.MWLib.Interfaces
         /// <summary>
         /// Gibt die Anzahl von Lastfällen zurück, die in den Lastfallkombinationen mit einem Faktor ungleich Null enthalten sind.
         /// </summary>
-        [DispId(100)]
+        [DispId(101)]
         [Description("Gibt die Anzahl von Lastfällen zurück, die in den Lastfallkombinationen mit einem Faktor ungleich Null enthalten sind.")]
         int UsedLoadCasesCount();
 		#endregion
