@@ -47,6 +47,7 @@ namespace Zennelia.MWLib.Material
 		{
 			try
 			{
+				m_cn.Close();
 				m_cn.ConnectionString = GetConnectionString();
 
 				m_cn.Open();
