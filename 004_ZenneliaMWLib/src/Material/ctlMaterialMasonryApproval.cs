@@ -621,6 +621,13 @@ namespace Zennelia.MWLib.Material
             }
             FillProducts(m_Material.Producer);
             SelectProducts();
+            if (cbProducts.SelectedItem != null)
+            {
+                DataRowView ProductDRV = (DataRowView)cbProducts.SelectedItem;
+                m_Material.ProductName = ProductDRV["Name"].ToString();
+                m_Material.ProductCode = ProductDRV["ZulassungName"].ToString();
+                ZulNo.Text = m_Material.ProductCode;
+            }
 
             //
             //Festigkeiten, Rohdichten und Mörtelgruppen ermitteln oder zuweisen
@@ -732,9 +739,10 @@ namespace Zennelia.MWLib.Material
             if (0 < cbProducts.Items.Count)
             {
                 cbProducts.SelectedItem = cbProducts.Items[0];
+                bool WasInitialized = m_initialized;
                 m_initialized = true;
                 cbProducts_SelectedIndexChanged(cbProducts, new EventArgs());
-                m_initialized = false;
+                m_initialized = WasInitialized;
             }
             
         }
