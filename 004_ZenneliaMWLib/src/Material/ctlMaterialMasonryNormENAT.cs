@@ -231,6 +231,7 @@ namespace Zennelia.MWLib.Material
 
         private void FillSTyp()
         {
+            cbSTyp.Items.Clear();
             cbSTyp.Items.Add(new ObjectHelper(Resources.MAT_EN_STYP_MAUERZIEGEL, (int)eMWSTyp.Mauerziegel));
             cbSTyp.Items.Add(new ObjectHelper(Resources.MAT_EN_STYP_KS, (int)eMWSTyp.Kalksandsteine));
             cbSTyp.Items.Add(new ObjectHelper(Resources.MAT_EN_STYP_BTN, (int)eMWSTyp.Normalbetonsteine));
@@ -257,6 +258,7 @@ namespace Zennelia.MWLib.Material
         }
         private void FillCategory()
         {
+            cbCategory.Items.Clear();
             cbCategory.Items.Add(new ObjectHelper(Resources.MAT_EN_CAT_I, (int)eMWCategory.Category_I));
             cbCategory.Items.Add(new ObjectHelper(Resources.MAT_EN_CAT_II, (int)eMWCategory.Category_II));
         }
@@ -278,6 +280,7 @@ namespace Zennelia.MWLib.Material
         }
         private void FillGroup()
         {
+            cbGroup.Items.Clear();
             eMWNA tNA = m_Material.NA;
 
             if (eMWNA.NA_BS_EN_1996 == tNA)
@@ -311,6 +314,7 @@ namespace Zennelia.MWLib.Material
         }
         private void FillMortar()
         {
+            cbMG.Items.Clear();
             cbMG.Items.Add(new ObjectHelper(Resources.MAT_EN_MOTAR_GP, (int)eMWMG.MGI));
             cbMG.Items.Add(new ObjectHelper(Resources.MAT_EN_MOTAR_TL, (int)eMWMG.MGDM));
             cbMG.Items.Add(new ObjectHelper(Resources.MAT_EN_MOTAR_LW_1, (int)eMWMG.MGLM21));
@@ -334,6 +338,7 @@ namespace Zennelia.MWLib.Material
         }
         private void FillMortarType()
         {
+            cbMortarType.Items.Clear();
             cbMortarType.Items.Add(new ObjectHelper(Resources.MAT_EN_MOTARTYPE_R, (int)eMWMortarType.Prescibed));
             cbMortarType.Items.Add(new ObjectHelper(Resources.MAT_EN_MOTARTYPE_E, (int)eMWMortarType.Designed));
         }
