@@ -337,6 +337,7 @@ namespace Zennelia.Printing
 			}
 			catch (Exception ex)
 			{
+				_image = null;
 				MessageBox.Show(ex.Message);
 				return;
 			}
