@@ -15,6 +15,8 @@ namespace Zennelia.Printing
             : base(document, style)
         {
             _countChars = 68;
+            _height = _style.Padding.Height + 2.0F;
+            _width = _countChars * _document.FixedPitchWidth(_style.Font);
         }
 
         public override Style Style
