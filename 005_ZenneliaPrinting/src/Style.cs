@@ -97,8 +97,8 @@ namespace Zennelia.Printing
             c = section.ChildColor(BACKCOLOR);
             _backBrush = new SolidBrush(c);
 
-            _alignVert = (EnumVert)Enum.Parse(typeof(EnumVert), section.ChildString(ALIGNVERT, EnumVert.Center.ToString()));
-            _alignHorz = (EnumHorz)Enum.Parse(typeof(EnumHorz), section.ChildString(ALIGNHORZ, EnumHorz.Left.ToString()));
+            AlignVert = (EnumVert)Enum.Parse(typeof(EnumVert), section.ChildString(ALIGNVERT, EnumVert.Center.ToString()));
+            AlignHorz = (EnumHorz)Enum.Parse(typeof(EnumHorz), section.ChildString(ALIGNHORZ, EnumHorz.Left.ToString()));
             _lineSpacing= section.ChildFloat(SPACE, 0F);
             _border.Load(section, BORDER);
             _padding.Load(section, PADDING);
