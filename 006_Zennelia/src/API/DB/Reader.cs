@@ -124,13 +124,19 @@ namespace Zennelia.API.DB
 		{
 			_structType = type;
 			StructSize = (short)Marshal.SizeOf(type);
-			DBRead(_sHnd, _sKey1, _sKey2, (short)lRecNum, _structSize, _buffer);
+			if (DBRead(_sHnd, _sKey1, _sKey2, (short)lRecNum, _structSize, _buffer) <= 0)
+			{
+				return null;
+			}
 			return Marshal.PtrToStructure(_buffer, _structType);
 		}
 
 		public virtual object ReadNext()
 		{
-			DBReadNext(_sHnd, _buffer);
+			if (DBReadNext(_sHnd, _buffer) <= 0)
+			{
+				return null;
+			}
 			return Marshal.PtrToStructure(_buffer, _structType);
 		}
 
@@ -146,6 +152,7 @@ namespace Zennelia.API.DB
 		{
 			if (data.GetType() == _structType)
 			{
+				Marshal.StructureToPtr(data, _buffer, true);
 				return DBWriteNext(_sHnd, _buffer);
 			}
 			return 0;
@@ -168,6 +175,10 @@ namespace Zennelia.API.DB
 
 		public void Dispose()
 		{
+			if (_sHnd >= 0)
+			{
+				Close();
+			}
 			if (_buffer != IntPtr.Zero)
 			{
 				Marshal.FreeHGlobal(_buffer	);
