@@ -62,6 +62,16 @@ namespace Zennelia.Common
 			catch(Exception e)
 			{
 				string s = e.Message;
+				// fehlerhafte Profildatei: mit leerem Profil weiterarbeiten
+				_xmlDocument = new XmlDocument();
+				_exist = false;
+				_rootSection = new XmlSection(_xmlDocument);
+				_rootSection = _rootSection.AssureChild("Profile");
+				_layout = _rootSection.AssureChild("Layout");
+				_recentFile = _rootSection.AssureChild("RecentFiles");
+				_settings = _rootSection.AssureChild("Settings");
+				_recentFile.AppendAttribute("MaxCount", "5");
+				_maxRecent = 5;
 			}
 		}
 
