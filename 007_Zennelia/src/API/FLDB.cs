@@ -182,7 +182,8 @@ namespace Zennelia.API
         {
             _structType = type;
             this.StructSize = (short)Marshal.SizeOf(type);
-            DBRead(_sHnd, _sKey1, _sKey2, (short)lRecNum, _structSize, _buffer);
+            if (DBRead(_sHnd, _sKey1, _sKey2, (short)lRecNum, _structSize, _buffer) <= 0)
+                return null;
             return Marshal.PtrToStructure(_buffer, _structType);
         }
 
@@ -208,7 +209,10 @@ namespace Zennelia.API
 
         public virtual short WriteNext(object data)
         {
-            return (data.GetType() == this._structType) ? DBWriteNext(_sHnd, _buffer) : (short)0 ;
+            if (data.GetType() != this._structType)
+                return (short)0;
+            Marshal.StructureToPtr(data, this._buffer, true);
+            return DBWriteNext(_sHnd, _buffer);
         }
 
         public virtual short Del(short lNum)
@@ -240,6 +244,8 @@ namespace Zennelia.API
 
         public void Dispose()
         {
+            if (_sHnd >= 0)
+                Close();
             if (_buffer != IntPtr.Zero)
                 Marshal.FreeHGlobal(_buffer);
             _buffer = IntPtr.Zero;
