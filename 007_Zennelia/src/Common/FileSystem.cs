@@ -40,6 +40,10 @@ namespace Zennelia.Common
                 {
                     ret = PathResult.AccessDenied;
                 }
+                catch (UnauthorizedAccessException)
+                {
+                    ret = PathResult.AccessDenied;
+                }
                 catch (System.Security.SecurityException)
                 {
                     ret = PathResult.RightsMissing;
