@@ -93,6 +93,21 @@ namespace Zennelia.Common
             catch (Exception ex)
             {
                 string ss = ex.Message;
+
+                // Bei fehlerhafter Profildatei mit leerem Profil weiterarbeiten.
+                _xmlDocument = new XmlDocument();
+                _xmlDocument.XmlResolver = null;
+                _exist = false;
+
+                _rootSection = new XmlSection(_xmlDocument);
+                _rootSection = _rootSection.AssureChild("Profile");
+
+                _layout = _rootSection.AssureChild("Layout");
+                _recentFile = _rootSection.AssureChild("RecentFiles");
+                _settings = _rootSection.AssureChild("Settings");
+
+                _recentFile.AppendAttribute("MaxCount", "5");
+                _maxRecent = 5;
             }
         }
 
@@ -267,6 +282,11 @@ namespace Zennelia.Common
             XmlNode node = SelectControl(control);
             if (node == null)
                 return false;
+
+            // Alte Werte löschen.
+            XmlNodeList oldList = node.SelectNodes(key);
+            for (int counter = oldList.Count - 1; counter >= 0; counter--)
+                oldList[counter].ParentNode.RemoveChild(oldList[counter]);
 
             XmlSection section = new XmlSection(node);
             foreach (int value in data)
