@@ -121,7 +121,7 @@ namespace Zennelia.Common
 
         FileGenericRead = 0x00120089,  // all
 
-        FileGenericWrite = 0x00140112,  // all
+        FileGenericWrite = 0x00120116,  // all
 
         /// <summary>
         /// kein Zugriff möglich
