@@ -96,6 +96,7 @@ namespace Zennelia.Common
                 // Element erstellen.
                 XmlDocument document = _root.OwnerDocument == null ? (XmlDocument)_root : _root.OwnerDocument;
                 XmlNode element = document.CreateElement(childName);
+                ((XmlElement)element).SetAttribute(attribute, value);
                 xNode = _root.AppendChild(element);
             }
             else
@@ -359,7 +360,7 @@ namespace Zennelia.Common
         /// <param name="value">Knoten-Wert.</param>
         public XmlNode AppendChild(string name, object value)
         {
-            XmlNode xNode = this._root.OwnerDocument.CreateElement(name);
+            XmlNode xNode = (_root.OwnerDocument == null ? (XmlDocument)_root : _root.OwnerDocument).CreateElement(name);
 
             if (value != null)
             {
