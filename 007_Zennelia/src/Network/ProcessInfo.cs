@@ -50,7 +50,7 @@ namespace Zennelia.Network
             public static bool IsProcessAlive(string hostname, int processID)
             {
                 Process processInfo = GetProcess(hostname, processID);
-                return ((processInfo != null) && !processInfo.HasExited);
+                return (processInfo != null);
             }
 
             /// <summary>
@@ -62,7 +62,7 @@ namespace Zennelia.Network
             public static bool IsProcessAlive(string hostname, string processName)
             {
                 Process processInfo = GetProcess(hostname, processName);
-                return ((processInfo != null) && !processInfo.HasExited);
+                return (processInfo != null);
             }
 
             /// <summary>
@@ -91,6 +91,8 @@ namespace Zennelia.Network
                 // Performance-Wert lesen.
                 try
                 {
+                    performanceCounter.NextValue();
+                    System.Threading.Thread.Sleep(1000);
                     value = performanceCounter.NextValue().ToString();
                 }
                 catch
