@@ -244,6 +244,9 @@ namespace Zennelia.UI.Components
 			
             if (c is Form) {
                	_parent = c as Form;
+               	_parentForm = (Form)c;
+               	_parentForm.KeyPreview = true;
+               	_parentForm.KeyDown += _parentForm_KeyDown;
             }
 			else
 				c.ParentChanged += OnParentChanged;
