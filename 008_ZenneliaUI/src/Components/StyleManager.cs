@@ -84,7 +84,9 @@ namespace Zennelia.UI.Components {
             }
             set {
                 _style.Style = value;
-                PrepareControls(_parent);
+                if (_parent != null) {
+                    PrepareControls(_parent);
+                }
             }
         }
 
@@ -170,7 +172,7 @@ namespace Zennelia.UI.Components {
 
         private bool ShouldSerializeStyleLight(Control c) {
             if (c != null) {
-                if (this[c].StyleLight == false) {
+                if (this[c].StyleLight == true) {
                     return true;
                 }
             }
