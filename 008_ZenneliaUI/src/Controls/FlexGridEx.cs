@@ -608,7 +608,7 @@ namespace Zennelia.UI.Controls
       _timerRow = -1;
 
       // ausgelöstes Ereignis auslösen
-      if (RowChanged != null)
+      if (RowChanged != null && _args != null)
         RowChanged(this, _args);
 
       _args = null;
