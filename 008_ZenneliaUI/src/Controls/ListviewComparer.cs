@@ -92,8 +92,7 @@ namespace Zennelia.UI.Controls
                         if (e1 < p1 || ch1 == '-') ch1 = '0';
                         if (e2 < p2 || ch2 == '-') ch2 = '0';
                         int r3 = ch1.CompareTo(ch2);
-                        if (r3 != 0) r2 = r3;
-                        r2 *= sig;
+                        if (r3 != 0) r2 = r3 * sig;
                         if (ch1 == '0') zeroes1++; else zeroes1 = 0;
                         if (ch2 == '0') zeroes2++; else zeroes2 = 0;
                         e1--;
