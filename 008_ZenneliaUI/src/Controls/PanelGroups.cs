@@ -125,6 +125,8 @@ namespace Zennelia.UI.Controls
 			get
 			{
 	            int row = _gridGroups.Row;
+	            if (row < 0)
+	                return null;
 	            Row rowData = _gridGroups.Rows[row];
 	            return rowData.UserData as PrgGroup;
 			}
