@@ -257,9 +257,9 @@ namespace Zennelia.UI.Controls
         public void StepTo(int val)
         {
             if (this.InvokeRequired)
-                Invoke(new ProgressInvoker(DoProgressPart), new object[] { val, true });
+                Invoke(new ProgressInvoker(DoProgress), new object[] { val, true });
             else
-                DoProgressPart(val, true);
+                DoProgress(val, true);
         }
         
         /// <summary>
@@ -317,12 +317,15 @@ namespace Zennelia.UI.Controls
             if (_form == null && Parent != null)
             {
                 _form = Parent as C1RibbonForm;
-                _form.FormClosing += new FormClosingEventHandler(_form_FormClosing);
+                if (_form != null)
+                    _form.FormClosing += new FormClosingEventHandler(_form_FormClosing);
             }
             if (_enableESC && !LeftPaneItems.Contains(_rbnBtnESCProgress))
                 LeftPaneItems.Insert(_insertProgress, _rbnBtnESCProgress);
             if (!LeftPaneItems.Contains(_rbnProgress))
-                LeftPaneItems.Insert(_insertProgress + 1, _rbnProgress);
+                LeftPaneItems.Insert(LeftPaneItems.Contains(_rbnBtnESCProgress) ? _insertProgress + 1 : _insertProgress, _rbnProgress);
+            if (_rbnLblMessage != null && !LeftPaneItems.Contains(_rbnLblMessage))
+                LeftPaneItems.Add(_rbnLblMessage);
 
             if (ProgressBegin != null)
                 ProgressBegin(this, EventArgs.Empty);
@@ -422,7 +425,7 @@ namespace Zennelia.UI.Controls
                 ProgressEnd(this, EventArgs.Empty);
 
             if (_closeAfterProcess)
-                _form.Close();
+                (_form ?? FindForm())?.Close();
         }
 
         public void EnableAbort(bool enabled)
