@@ -392,7 +392,9 @@ namespace Zennelia.UI.Dialogs
 
 		private void UpdateStatusText()
 		{
-			Text = $"{_title} - {(_progressTotal.Value * 100 / (_progressTotal.Maximum - _progressTotal.Minimum))}% komplett";
+			int range = _progressTotal.Maximum - _progressTotal.Minimum;
+			int percent = range > 0 ? (_progressTotal.Value - _progressTotal.Minimum) * 100 / range : 100;
+			Text = $"{_title} - {percent}% komplett";
 		}
 
 		private void AbortWork()
