@@ -78,6 +78,10 @@ namespace Zennelia.UI.Dialogs {
                 bool controlVisible=!fileNameIsHTML;
                 if (!fileNameIsHTML) {
                     showHTML = File.Exists(_fileName + ".html");
+                    if (showHTML && fileName.EndsWith("rtf", StringComparison.OrdinalIgnoreCase)) {
+                        fileName = _fileName + ".html";
+                        _rbnTglArchive.Pressed = false;
+                    }
                 }
                 else {
                     controlVisible = File.Exists(_fileName + ".rtf");
