@@ -181,10 +181,10 @@ namespace Zennelia.UI.Dialogs
                     DialogResult = (DialogResult)_rbnBtn1.Tag;
                     break;
                 case MessageBoxDefaultButton.Button2:
-                    DialogResult = (DialogResult)_rbnBtn2.Tag;
+                    if (_rbnBtn2.Tag != null) DialogResult = (DialogResult)_rbnBtn2.Tag;
                     break;
                 case MessageBoxDefaultButton.Button3:
-                    DialogResult = (DialogResult)_rbnBtn3.Tag;
+                    if (_rbnBtn3.Tag != null) DialogResult = (DialogResult)_rbnBtn3.Tag;
                     break;
             }
         }
