@@ -136,14 +136,14 @@ namespace Zennelia.UI {
             if (_proccessReturnKey) {
                 if (e.KeyCode == Keys.Return) {
                     if (_acceptButton != null) {
-                        DialogResult = DialogResult.OK;
+                        if (_acceptButton.Enabled) DialogResult = _acceptResult;
                         PerformOnClick(_acceptButton);
                         handled = true;
                     }
                 }
                 else if (e.KeyCode == Keys.Escape) {
                     if (_cancelButton != null) {
-                        DialogResult = DialogResult.Cancel;
+                        if (_cancelButton.Enabled) DialogResult = _cancelResult;
                         PerformOnClick(_cancelButton);
                         handled = true;
                     }
