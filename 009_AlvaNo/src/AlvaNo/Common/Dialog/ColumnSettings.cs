@@ -447,7 +447,8 @@ namespace AlvaNo.Common.Dialog
 			{
 				int index = _listColumns.SelectedIndices[0];
 				int width = (int)_listColumns.Items[index].Tag;
-				_upDownWidth.Value = width;
+				_upDownWidth.Value = Math.Max(_upDownWidth.Minimum, Math.Min(_upDownWidth.Maximum, width));
+				_listColumns.Items[index].Tag = width;
 			}
 		}
 
