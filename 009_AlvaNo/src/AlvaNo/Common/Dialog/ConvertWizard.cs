@@ -828,7 +828,14 @@ namespace AlvaNo.Common.Dialog
 		{
 			bool looking = true;
 			string[] dirs;
-			dirs = Directory.GetDirectories ( path);
+			try
+			{
+				dirs = Directory.GetDirectories ( path);
+			}
+			catch ( UnauthorizedAccessException )
+			{
+				return;
+			}
 			progress.Info = path;
 			
 			for ( int i = 0; i < dirs.Length; i++ )
@@ -949,10 +956,7 @@ namespace AlvaNo.Common.Dialog
 		private void _wizardControl_FinishClick(object sender, System.EventArgs e)
 		{
 			int result = 0;
-			if ( _listSelected.Items.Count == 0 )
-			{
-				CreateSelectedList ();
-			}
+			CreateSelectedList ();
 
 			try
 			{
