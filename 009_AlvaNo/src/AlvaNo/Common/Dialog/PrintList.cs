@@ -603,7 +603,7 @@ namespace AlvaNo.Common.Dialog
 		{
 			get
 			{
-				Margins m = new Margins ( int.Parse ( _textLeft.Text ), int.Parse ( _textRight.Text ), int.Parse ( _textTop.Text ), int.Parse ( _textBottom.Text ) );
+				Margins m = new Margins ( ParseMargin ( _textLeft.Text ), ParseMargin ( _textRight.Text ), ParseMargin ( _textTop.Text ), ParseMargin ( _textBottom.Text ) );
 				return m;
 			}
 			set
@@ -612,6 +612,18 @@ namespace AlvaNo.Common.Dialog
 				_textRight.Text = value.Right.ToString ();
 				_textTop.Text = value.Top.ToString ();
 				_textBottom.Text = value.Bottom.ToString ();
+			}
+		}
+
+		private static int ParseMargin ( string text )
+		{
+			try
+			{
+				return int.Parse ( text );
+			}
+			catch ( FormatException )
+			{
+				return 0;
 			}
 		}
 		#endregion
