@@ -184,7 +184,7 @@ namespace AlvaNo.Common.Dialog
             this._buttonRepair.AccessibleName = resources.GetString("_buttonRepair.AccessibleName");
             this._buttonRepair.Anchor = ((AnchorStyles)(resources.GetObject("_buttonRepair.Anchor")));
             this._buttonRepair.BackgroundImage = ((System.Drawing.Image)(resources.GetObject("_buttonRepair.BackgroundImage")));
-            this._buttonRepair.DialogResult = DialogResult.OK;
+            this._buttonRepair.DialogResult = DialogResult.None;
             this._buttonRepair.Dock = ((DockStyle)(resources.GetObject("_buttonRepair.Dock")));
             this._buttonRepair.Enabled = ((bool)(resources.GetObject("_buttonRepair.Enabled")));
             this._buttonRepair.FlatStyle = ((FlatStyle)(resources.GetObject("_buttonRepair.FlatStyle")));
