@@ -385,6 +385,9 @@ namespace AlvaNo.Common.Dialog
         /// <param name="e"></param>
         private void _comboSelect_TextChanged(object sender, System.EventArgs e)
         {
+            if (File.Exists(_comboSelect.Text)) {
+                this.SetZipInfo(_comboSelect.Text);
+            }
             _buttonRestore.Enabled = this.CheckRestorEnable();
         }
 
