@@ -257,7 +257,7 @@ namespace AlvaNo.Common.Dialog.Settings
 		{
 			get
 			{
-				return (uint) _cultures[_comboDesktop.Text];
+				return _cultures.ContainsKey(_comboDesktop.Text) ? (uint) _cultures[_comboDesktop.Text] : _shellID;
 			}
 			set
 			{
@@ -274,7 +274,7 @@ namespace AlvaNo.Common.Dialog.Settings
 		{
 			get
 			{
-				return (uint) _cultures[_comboOutput.Text];
+				return _cultures.ContainsKey(_comboOutput.Text) ? (uint) _cultures[_comboOutput.Text] : _outID;
 			}
 			set
 			{
