@@ -85,7 +85,7 @@ namespace AlvaNo.Common.Mail {
          outfile.WriteLine("To:"+_recipients[0]);
          outfile.WriteLine("Subject:"+_subject);
 
-         string currStr = _body;
+         string currStr = _body == null ? "" : _body;
          string[] buffer = currStr.Split('\n');
          foreach(string entry in buffer){
             outfile.WriteLine("Text:"+entry);
