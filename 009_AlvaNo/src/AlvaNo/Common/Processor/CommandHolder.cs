@@ -14,14 +14,14 @@ namespace AlvaNo.Common.Processor
 
 		public CommandHolder()
 		{
-			_commands = _empty;
+			_commands = new SortedList();
 		}
 
 		public CommandHolder(SortedList commands)
 		{
 			if ( commands == null )
 			{
-				_commands = _empty;
+				_commands = new SortedList();
 			}
 			else
 			{
