@@ -133,6 +133,8 @@ namespace AlvaNo.Common.Progress
 			}
 			catch (ThreadAbortException) { }
 			catch (ThreadInterruptedException) { }
+			catch (IOException) { }
+			catch (UnauthorizedAccessException) { }
 			finally
 			{
 				create.Close();
