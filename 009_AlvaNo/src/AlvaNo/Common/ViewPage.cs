@@ -166,7 +166,7 @@ namespace AlvaNo.Common
 			{
 				C1CommandHolder holder = ViewManager.SelectedPage.GetCommandHolder();
 				// gibt es dieses Kommando in der Page?
-				C1Command next = holder.FindCommand(cmd.Shortcut);
+				C1Command next = holder != null ? holder.FindCommand(cmd.Shortcut) : null;
 				if (next != null)
 				{
 					// kommando der Page weiterleiten
@@ -234,7 +234,7 @@ namespace AlvaNo.Common
 			if (DockBar != null)
 			{
 				// DockControl in Toolbar verschieben
-				foreach(C1ToolBar ctrl in DockBar.Controls)
+				foreach(C1ToolBar ctrl in new ArrayList(DockBar.Controls))
 				{
 					((Control)MainFrame.DockingBar).Controls.Add(ctrl);
 				}
