@@ -127,7 +127,10 @@ namespace AlvaNo
 			DBMessage msg = new DBMessage();
 			FL_DBMessageInfo_NET(ref msg);
 
-			_messageList.Enqueue(msg);
+			lock (_messageList.SyncRoot)
+			{
+				_messageList.Enqueue(msg);
+			}
 		}       
 
 
@@ -230,7 +233,13 @@ namespace AlvaNo
 		{
 			if (!_execute && _messageList.Count > 0)
 			{
-				DBMessage msg = (DBMessage)_messageList.Dequeue();
+				DBMessage msg;
+				lock (_messageList.SyncRoot)
+				{
+					if (_messageList.Count == 0)
+						return;
+					msg = (DBMessage)_messageList.Dequeue();
+				}
 				_invokeCtrl.Invoke(new FireEventDelegate(FireEvent), new object[] { msg });
 			}
 		}
