@@ -176,7 +176,11 @@ namespace AlvaNo.Document
           project = new Project(this, dbProject);
 
           if (!project.Valid)
+          {
+            _project = null;
+            Cursor.Current = oldCursor;
             return false;
+          }
 
           viewPage = ViewPage as ViewPage;
 
@@ -965,12 +969,20 @@ namespace AlvaNo.Document
       }
       catch (System.Threading.ThreadAbortException)
       {
-        section.Dirty = true;
+        if (section != null)
+          section.Dirty = true;
         result = false;
       }
       catch (System.Threading.ThreadInterruptedException)
       {
-        section.Dirty = true;
+        if (section != null)
+          section.Dirty = true;
+        result = false;
+      }
+      catch (Exception)
+      {
+        if (section != null)
+          section.Dirty = true;
         result = false;
       }
       finally
