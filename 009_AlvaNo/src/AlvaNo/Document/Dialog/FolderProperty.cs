@@ -447,6 +447,11 @@ namespace AlvaNo.Document.Dialog
                 folder.Format = format;
                 changed = true;
             }
+            if(this._checkVisible.Checked != folder.Visible)
+            {
+                folder.Visible = this._checkVisible.Checked;
+                changed = true;
+            }
             return changed;
         }
     }
