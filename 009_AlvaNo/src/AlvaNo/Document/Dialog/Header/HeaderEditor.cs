@@ -1737,6 +1737,7 @@ namespace AlvaNo.Document.Dialog.Header
       if( size.Width > _panelHeader.Width)
       {
         _scale.ZoomFactor = ((float)_panelHeader.Width) / ((float)size.Width);
+        size = _scale.ToDot( _header.Bounds).Size;
       }
       
       _panelHeader.Size = size;
@@ -1882,6 +1883,8 @@ namespace AlvaNo.Document.Dialog.Header
       if( _lastActive != null)
       {
         RemoveControl( _lastActive);
+        _lastActive = null;
+        _propertyGrid.SelectedObject = null;
       }
     }
 
