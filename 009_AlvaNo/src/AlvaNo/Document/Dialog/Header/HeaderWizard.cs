@@ -389,7 +389,7 @@ namespace AlvaNo.Document.Dialog.Header
                 for(int column = 0; column < MaxCol; column++)
                 {
                     Page.HeaderEntity.BaseItem item = _headerItems[row,column];
-                    int curTop = top-(height-item.Bounds.Height);
+                    int curTop = top+(height-item.Bounds.Height);
                     int width = _panelRowText.ColumnWidth(column, widthBitmap);
                     item.Bounds.Y = curTop;
                     item.Bounds.X = curLeft;
@@ -410,6 +410,10 @@ namespace AlvaNo.Document.Dialog.Header
             if(_panelCommon.IsFrame())
             {
                 _header.Border = new Border(true);
+            }
+            else
+            {
+                _header.Border.Frame = false;
             }
             if(_panelCommon.IsBitmap())
             {
