@@ -716,10 +716,13 @@ namespace AlvaNo.Document.Dialog.Layout
 
         private void _buttonPrinter_Click(object sender, System.EventArgs e)
         {
+           string oldPrinterName = _pageSettings.PrinterSettings.PrinterName;
            _printDialog.PrinterSettings = _pageSettings.PrinterSettings;
             if ( _printDialog.ShowDialog() == DialogResult.OK && 
-                _printDialog.PrinterSettings.PrinterName != _pageSettings.PrinterSettings.PrinterName ) 
+                _printDialog.PrinterSettings.PrinterName != oldPrinterName ) 
             { 
+                GetPageSettings();
+                SetPageSettings();
                 Modified = true;
             }
         }
