@@ -665,7 +665,9 @@ namespace AlvaNo.Document.Dialog.Layout
 		/// EventHandler
 		/// </summary>
 		private void _colorFrame_OnColorChanged(object sender, System.EventArgs e)
-		{}
+		{
+			Modified = true;
+		}
 		/// <summary>
 		/// EventHandler
 		/// </summary>
