@@ -441,6 +441,7 @@ namespace AlvaNo.Document.Dialog.Layout {
             this._comboSpace.TabIndex = ((int) (resources.GetObject("_comboSpace.TabIndex")));
             this._comboSpace.Text = resources.GetString("_comboSpace.Text");
             this._comboSpace.Visible = ((bool) (resources.GetObject("_comboSpace.Visible")));
+            this._comboSpace.SelectedIndexChanged += new System.EventHandler(this._comboSpace_SelectedIndexChanged);
             // 
             // _labelFore
             // 
@@ -673,7 +674,7 @@ namespace AlvaNo.Document.Dialog.Layout {
 
         private void _buttonFont_Click(object sender, System.EventArgs e) {
             _fontDialog.Color      = _colorFore.CenterColor;
-            _fontDialog.Font       = new Font(_style.Font,_style.Font.Style);
+            _fontDialog.Font       = new Font(_labelSample.Font,_labelSample.Font.Style);
             _fontDialog.FixedPitchOnly = _fixedPitchOnly;
             _fontDialog.MaxSize    = _maxSize;
             if (_fontDialog.ShowDialog() == DialogResult.OK) {
@@ -718,6 +719,9 @@ namespace AlvaNo.Document.Dialog.Layout {
                 return;
             }
             this.CreateFont(f);                    
+            this.SetModified();
+        }
+        private void _comboSpace_SelectedIndexChanged(object sender, System.EventArgs e) {
             this.SetModified();
         }
         #endregion
