@@ -114,7 +114,6 @@ namespace AlvaNo.Document.Page
 		{
 			get{ return _bounds.Width;}
 			set{ int discrepancy = value - _bounds.Width;
-				_bounds.Width = value;
 				Adjust( discrepancy); 
 			}
 		}
@@ -319,7 +318,7 @@ namespace AlvaNo.Document.Page
 
         public void RenderAll()
         {
-            if (_border.Side != EnumBorderSide.None)
+            if (_printDocument != null && _border.Side != EnumBorderSide.None)
             {
                 _printDocument.RenderDirectRectangle(_bounds.Left, _bounds.Top, 
                                                      _bounds.Width, _bounds.Height, _border);
