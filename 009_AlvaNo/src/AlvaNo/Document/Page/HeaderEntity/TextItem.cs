@@ -100,7 +100,11 @@ namespace AlvaNo.Document.Page.HeaderEntity
         {
             if( base.Load( entitySection ) )
             {
-                this._textColor = Color.FromName( entitySection.Attribute(TEXTCOLOR) );
+                string colorName = entitySection.Attribute(TEXTCOLOR);
+                this._textColor = Color.FromName( colorName );
+                int argb;
+                if( !this._textColor.IsKnownColor && int.TryParse( colorName, System.Globalization.NumberStyles.HexNumber, System.Globalization.CultureInfo.InvariantCulture, out argb ) )
+                    this._textColor = Color.FromArgb( argb );
                 string buf = entitySection.Attribute(ALIGNMENT);
                 this._alignment = (ContentAlignment) Enum.Parse( typeof(ContentAlignment), buf, true);
                 this._text = entitySection.ChildString(TEXT);
