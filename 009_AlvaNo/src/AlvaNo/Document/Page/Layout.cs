@@ -115,6 +115,7 @@ namespace AlvaNo.Document.Page
             _option = new Options(style._option); 
             _pageBorder = (Border)style._pageBorder.Clone();
             _pageSettings = (PageSettings)style._pageSettings.Clone();
+            _pageSettings.PrinterSettings = (PrinterSettings)style._pageSettings.PrinterSettings.Clone();
             _headerName = style._headerName;
             foreach (Style item in style._styles)
             {
@@ -217,6 +218,20 @@ namespace AlvaNo.Document.Page
             if (o != null)
                 _option.Load(o);
 
+            XmlSection printer = section.ChildSection(PRINTER);
+            if (printer != null)
+            {
+                string printerName = printer.ChildString(NAME);
+                foreach (string printerInstalled in PrinterSettings.InstalledPrinters)
+                {
+                    if (string.Compare(printerName, printerInstalled, true) == 0)
+                    {
+                        _pageSettings.PrinterSettings.PrinterName = printerInstalled;
+                        break;
+                    }
+                }
+            }
+
             XmlSection paper = section.ChildSection(PAPER);
             if (paper != null)
             {
@@ -249,19 +264,6 @@ namespace AlvaNo.Document.Page
             }
             _pageBorder.Load(paper, BORDER);
 
-            XmlSection printer = section.ChildSection(PRINTER);
-            if (printer != null)
-            {
-                string printerName = printer.ChildString(NAME);
-                foreach (string printerInstalled in PrinterSettings.InstalledPrinters)
-                {
-                    if (string.Compare(printerName, printerInstalled, true) == 0)
-                    {
-                        _pageSettings.PrinterSettings.PrinterName = printerInstalled;
-                        break;
-                    }
-                }
-            }
             XmlSection header = section.ChildSection(HEADER);
             if (header != null)
             {
