@@ -90,7 +90,7 @@ namespace AlvaNo.Document
 		public Project( Controller workSpace, Zennelia.DB.Project dbProject )
 		{
 			_dbProject = dbProject;
-			_path = dbProject.FilePath;
+			_path = dbProject != null ? dbProject.FilePath : null;
 			_controller = workSpace;
 			_pageStart = 1;
 			_pageNext = 1;	// 1
@@ -163,7 +163,8 @@ namespace AlvaNo.Document
 			project.RemoveAll();
 			project.AppendAttribute(VERSION, Version);
 			project.AppendAttribute(FREEZE, _freeze);
-			project.AppendChild(ACTIVE, _activeSection.Ident );
+			if( _activeSection != null )
+				project.AppendChild(ACTIVE, _activeSection.Ident );
 			project.AppendChild(FREEZECOUNT, (int)_revision );
 			project.AppendChild(NAME, Name );
 
@@ -254,6 +255,12 @@ namespace AlvaNo.Document
 					attempt++;
 				} while( attempt < 2 );
 
+				if( config == null )
+				{
+					_init = false;
+					return false;
+				}
+
 				XmlSection project = config.Root.ChildSection(PROJECT);
 				ViewPage viewPage = (ViewPage) _controller.ViewPage;
 				if( project != null )
@@ -270,7 +277,7 @@ namespace AlvaNo.Document
 						return false;
 					}
 					if( _freeze )
-						_revision = project.ChildString(FREEZECOUNT," ")[0];
+						_revision = (char)project.ChildInt( FREEZECOUNT, (int)' ' );
 					else
 						_revision = ' ';
 					PageStart = project.ChildInt ( STARTPAGE, 0 );
