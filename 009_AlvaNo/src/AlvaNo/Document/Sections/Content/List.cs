@@ -34,8 +34,8 @@ namespace AlvaNo.Document.Sections.Content
 
 		public Base Default 
 		{ 
-			get { return GetByIndex(0); } 
-			set { if (_contents == null) { Add(value); } else {_contents.SetByIndex(0, value); }} 
+			get { return Count == 0 ? null : GetByIndex(0); } 
+			set { if (Count == 0) { Add(value); } else {_contents.SetByIndex(0, value); }} 
 		}
 
         public void Save(XmlSection section)
