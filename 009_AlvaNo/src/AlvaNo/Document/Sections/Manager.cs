@@ -138,6 +138,10 @@ namespace AlvaNo.Document.Sections
 					_project.SetModified();
 					CheckChilds(treeRow.Node, visible);
 				}
+				else
+				{
+					return;
+				}
 			}
 			else if (pi.IsSection())
 			{
@@ -390,13 +394,16 @@ namespace AlvaNo.Document.Sections
 				if (srcContent.Section != dstContent.Section)
 				{
 					bool moved = srcContent.Move(dstContent.Section);
-					if (moved && reformat)
+					if (moved)
 					{
 						MoveTreeRange(sourceRow, 1, destRow);
 						_treeProject.Invalidate();
 
-						_project.Reformat(false);
-						_project.TaskManager.Render(dstContent.Section, true, false);
+						if (reformat)
+						{
+							_project.Reformat(false);
+							_project.TaskManager.Render(dstContent.Section, true, false);
+						}
 					}
 				}
 				else
@@ -511,7 +518,7 @@ namespace AlvaNo.Document.Sections
 							return node.Row.Index;
 						}
 					}
-					else if (node.Row.UserData != null && content == node.Row.UserData)
+					else if (node.Row.UserData != null && content == ((Processor.Base)node.Row.UserData).Data)
 					{
 						return node.Row.Index;
 					}
@@ -578,10 +585,10 @@ namespace AlvaNo.Document.Sections
 					{
 						value = _treeProject.Rows.Count-1;
 					}
-					if (value > 0)
-					{
-						SetSelectedRow(value);
-					}
+				}
+				if (value > 0)
+				{
+					SetSelectedRow(value);
 				}
 			}
 		}
@@ -1412,7 +1419,7 @@ namespace AlvaNo.Document.Sections
 		{
 			Row treeRow = null;
 			int level = 0;
-			Processor.Base processor = GetProcessor(row);
+			Processor.Base processor = GetProcessor(row < 0? _treeProject.Rows.Count-1: row);
 			if (row < 0)
 			{
 				// letzte Zeile
@@ -1447,7 +1454,7 @@ namespace AlvaNo.Document.Sections
 			}
 			_project.Add(section);
 			Processor.Base processor = null;
-			int level = row > 1?_treeProject.Rows[row].Node.Level: 0;
+			int level = row > 1 && row < _treeProject.Rows.Count?_treeProject.Rows[row].Node.Level: 0;
 			if (row < _treeProject.Rows.Count)
 			{
 				bool foundChap = false;
