@@ -320,7 +320,7 @@ namespace AlvaNo.Document.Sections.Render
 			if( _defaultStyle != style ) 
 			{
 				Style newStyle = new Style( style );
-				style.Padding.Left = 2;
+				newStyle.Padding.Left = 2;
 				_renderDefault.Style = newStyle;
 				_defaultStyle = newStyle ;
 				_renderUnderline.Style = newStyle;
