@@ -47,6 +47,7 @@ namespace AlvaNo.Document.Task
 		private bool _reflow;
 		private bool _refreshPositions;
 		private AutoResetEvent  _pendingCmdEvent = new AutoResetEvent( false );
+		private ManualResetEvent _idleEvent = new ManualResetEvent( true );
 		private Project  _project;
 		private ArrayList _pendingCommands;
 		private ProgramExecute	_programExecute;
@@ -118,7 +119,8 @@ namespace AlvaNo.Document.Task
         public void Stop()
         {
             _pendingCmdEvent.Set();
-            _pendingCmdEvent.WaitOne();
+            if (_terminated == false)
+                _idleEvent.WaitOne();
         }
 
         /// <summary>
@@ -162,6 +164,7 @@ namespace AlvaNo.Document.Task
                     _pendingCommands.Insert( 0, cmd );
                 else
                     _pendingCommands.Add( cmd );
+                _idleEvent.Reset();
 			}
 			
 			_pendingCmdEvent.Set();
@@ -200,11 +203,17 @@ namespace AlvaNo.Document.Task
 						_refreshPositions = false;
 					}
 					System.GC.Collect();
+					lock( _pendingCommands )
+					{
+						if( _pendingCommands.Count == 0 )
+							_idleEvent.Set();
+					}
 					_pendingCmdEvent.WaitOne();
 				}
 				if( _terminated	== false )
 				{ EvaluateNextCmd();	}
 			}
+			_idleEvent.Set();
 		}
 
 		private bool EvaluateNextCmd()
