@@ -121,9 +121,9 @@ namespace AlvaNo.Programmes
 					CreateGroup(prgGroup.Name,prgGroup.IconID,pList);
 					foreach (Zennelia.Common.FLProgram fProg in pList.Values)
 					{
-						if (!progList.ContainsKey(fProg.Key))
+						if (!progList.ContainsKey(fProg.Name.ToUpper()))
 						{
-							progList.Add(fProg.Key,fProg);
+							progList.Add(fProg.Name.ToUpper(),fProg);
 						}
 					}
 				}
