@@ -181,7 +181,7 @@ namespace AlvaNo.Projects
 			{
 				if( dialogBusy.IsAborting)
 				{
-					return;
+					break;
 				} // if( postionUpdate.IsAborting)
 
 				Zennelia.DB.Position dbPosition  = positionList[i] as Zennelia.DB.Position;
@@ -300,7 +300,7 @@ namespace AlvaNo.Projects
 			{
 				if( dialogBusy.IsAborting)
 				{
-					return;
+					break;
 				} // if( postionUpdate.IsAborting)
 
 				Zennelia.DB.Position dbPosition  = positionList[i] as Zennelia.DB.Position;
