@@ -426,6 +426,7 @@ namespace AlvaNo.Projects.Controls {
             C1FlexGrid grid = sender as C1FlexGrid;
             Point pt = grid.PointToClient(new Point(e.X, e.Y));
             C1.Win.C1FlexGrid.HitTestInfo hit = grid.HitTest(pt.X, pt.Y);
+            e.Effect = DragDropEffects.None;
             if(e.Data.GetDataPresent(Position.FormatPositions.Name)) {
                 if(hit.Type == HitTestTypeEnum.Cell) {
                     Project project = _gridProjects.Rows[hit.Row].UserData as Project;
@@ -463,7 +464,7 @@ namespace AlvaNo.Projects.Controls {
                     C1FlexGrid grid = sender as C1FlexGrid;
 					Point pt = grid.PointToClient(new Point(e.X, e.Y));
 					C1.Win.C1FlexGrid.HitTestInfo hit = grid.HitTest(pt.X, pt.Y);
-					Project project = grid.Rows[hit.Row].UserData as Project;
+					Project project = (hit.Row > 0) ? grid.Rows[hit.Row].UserData as Project : null;
 					if((project != null) && (_contextDrop != null)) {
 						_contextDrop.UserData = project;
 						_contextDrop.ShowContextMenu(this, this.PointToClient(Control.MousePosition));
