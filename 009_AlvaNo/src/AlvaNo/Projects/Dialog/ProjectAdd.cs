@@ -20,6 +20,7 @@ namespace AlvaNo.Projects.Dialog
 		private const int _colPath			= 3;
 
 		private int _countHiddenProjekts	= 0;
+		private int _countSkippedDirectories = 0;		// subdirectories that could not be read
 		private int _version				= -1;				// start all projekts
 		private Zennelia.DB.ProjectList _projectList;
 		private ArrayList _pathList;
@@ -307,6 +308,12 @@ namespace AlvaNo.Projects.Dialog
 					string info = string.Format("Es konnte {0} Projekt(e) nicht angezeigt werden\nweil der Pfad mehr als 99 Zeichen hat.", _countHiddenProjekts);
 					MessageBox.Show (this, info, "Warnung");
 				}
+
+				if (_countSkippedDirectories > 0)  // some subdirectories could not be read
+				{
+					string info = string.Format("{0} Unterverzeichnis(se) konnten nicht durchsucht werden.\nDie Projektliste ist möglicherweise unvollständig.", _countSkippedDirectories);
+					MessageBox.Show (this, info, "Warnung");
+				}
 			}
 
 			_pathList.Clear();
@@ -326,6 +333,7 @@ namespace AlvaNo.Projects.Dialog
 			try
 			{
 				_countHiddenProjekts = 0;
+				_countSkippedDirectories = 0;
 				_pathList.Clear();
 				progress.Begin();
 
@@ -409,7 +417,18 @@ namespace AlvaNo.Projects.Dialog
 				}
 				else if (_checkSubDirectories.Checked)
 				{
-					FindProjectsNew(directory, progress);
+					try
+					{
+						FindProjectsNew(directory, progress);
+					}
+					catch (UnauthorizedAccessException)
+					{
+						_countSkippedDirectories ++;
+					}
+					catch (IOException)
+					{
+						_countSkippedDirectories ++;
+					}
 				}
 			}
 		}	// FindProjects
@@ -459,7 +478,20 @@ namespace AlvaNo.Projects.Dialog
 			{
 				string[] dirList = Directory.GetDirectories(path);
 				foreach (string dir in dirList)
-					FindProjectsOld (dir, progress);
+				{
+					try
+					{
+						FindProjectsOld (dir, progress);
+					}
+					catch (UnauthorizedAccessException)
+					{
+						_countSkippedDirectories ++;
+					}
+					catch (IOException)
+					{
+						_countSkippedDirectories ++;
+					}
+				}
 			}
 
 		}	// FindProjects
