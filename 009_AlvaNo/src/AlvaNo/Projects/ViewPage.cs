@@ -1973,8 +1973,10 @@ namespace AlvaNo.Projects
 
 		private void _cmdProjectOpen_Click(object sender, C1.Win.C1Command.ClickEventArgs e)
 		{
-			_controller.CmdProject.Open();
-			ViewManager.SelectPage (ViewManager.DocumentController.ViewPage);
+			if (_controller.CmdProject.Open())
+			{
+				ViewManager.SelectPage(typeof(AlvaNo.Document.ViewPage));
+			}
 		}
 
 		private void _cmdProjectProperty_Click(object sender, C1.Win.C1Command.ClickEventArgs e)
