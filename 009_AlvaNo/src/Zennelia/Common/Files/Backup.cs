@@ -47,7 +47,7 @@ namespace Zennelia.Common.Files
 					{
 					continue;
 					}
-				zipFile.Entries.Extract(i);
+				zipFile.Entries.Extract(i, Path.Combine(path, entry.FileName));
 				}
 
 			return fileCount;
