@@ -1076,6 +1076,10 @@ namespace Zennelia.Controls
 					MessageBoxDefaultButton.Button2);
 				if (result == DialogResult.Yes)
 				{
+					if (_fileName == null && _saveFileDialog.ShowDialog() == DialogResult.OK)
+					{
+						_fileName = _saveFileDialog.FileName;
+					}
 					if (_fileName != null)
 					{
 						try
