@@ -41,9 +41,10 @@ namespace Zennelia.DB
                 case Action.PositionNew:
                     if (external)
                     {
-                        if (dbPositionFrom == null)
+                        dbPositionTo = dbProjectTo.Position(positionTo, prgKey);
+                        if (dbPositionTo == null)
                         {
-                            dbPositionFrom = dbProjectTo.AddPosition(positionTo, prgKey);
+                            dbPositionTo = dbProjectTo.AddPosition(positionTo, prgKey);
                         }
                         Notify.EventProject(dbProjectTo, Action.ProjectChanged);
                     }
