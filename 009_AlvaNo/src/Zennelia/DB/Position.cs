@@ -281,13 +281,28 @@ namespace Zennelia.DB
         {
             string filter = FileIdent + "*.*";
 
-            return System.IO.Directory.GetFiles(this.Project.FilePath, filter);
+            return OwnFiles(System.IO.Directory.GetFiles(this.Project.FilePath, filter));
+        }
+
+        private string[] OwnFiles(string[] files)
+        {
+            System.Collections.Generic.List<string> own = new System.Collections.Generic.List<string>();
+            int len = FileIdent.Length;
+
+            foreach (string file in files)
+            {
+                string name = System.IO.Path.GetFileName(file);
+                if (name.Length > len && char.IsDigit(name[len]))
+                    continue;
+                own.Add(file);
+            }
+            return own.ToArray();
         }
 
         public void DeleteFiles()
         {
             string filter = FileIdent + "*.*";
-            string[] files = System.IO.Directory.GetFiles(this.Project.FilePath, filter);
+            string[] files = OwnFiles(System.IO.Directory.GetFiles(this.Project.FilePath, filter));
 
             foreach (string file in files)
             {
