@@ -113,10 +113,8 @@ namespace Zennelia.DB
 
             record.CreateTime = Interface.UnixTimeFromDateTime(tCreated);
 
-            int pos = fileItem.NumberPositions.LastIndexOf('0');
-
-            if (pos >= 0 && pos < fileItem.NumberPositions.Length)
-                record.NumberOfPositions = short.Parse(fileItem.NumberPositions.Substring(pos));
+            if (fileItem.NumberPositions.Trim().Length > 0)
+                record.NumberOfPositions = short.Parse(fileItem.NumberPositions);
             else record.NumberOfPositions = 0;
 
             record.Passwort = "";
