@@ -63,7 +63,7 @@ namespace Zennelia.DB
 
         public bool Contains(string ident)
         {
-            return _projectList.ContainsKey(ident);
+            return _projectList.ContainsKey(ident.ToUpper());
         }
 
         public void Remove(string ident)
@@ -82,7 +82,7 @@ namespace Zennelia.DB
             Error.Code = API.DB.Interface.Project.Remove(ref exchange);
             if (Error.Code > 0)
             {
-                _projectList.Remove(project.Ident);
+                _projectList.Remove(project.Ident.ToUpper());
                 Notify.EventProject(project, Action.ProjectRemove);
                 return true;
             }
@@ -97,7 +97,7 @@ namespace Zennelia.DB
         {
             API.DB.Structs.ProjectRecord proInfo = new API.DB.Structs.ProjectRecord();
 
-            Project project = (Project)_projectList[ident];
+            Project project = (Project)_projectList[ident.ToUpper()];
             if (this.APIFind(ident, ref proInfo))
             {
                 if (project == null)
@@ -131,7 +131,7 @@ namespace Zennelia.DB
         public void Add(Project project)
         {
             string ident = project.Ident;
-            if (!_projectList.ContainsKey(ident))
+            if (!_projectList.ContainsKey(ident.ToUpper()))
             {
                 _projectList.Add(ident.ToUpper(), project);
             }
