@@ -40,7 +40,10 @@ namespace TaltaTro
 
             assProcess.Start();
 
-            assProcess.WaitForExit(4000);
+            if (!assProcess.WaitForExit(4000))
+            {
+                return -1;
+            }
 
             return assProcess.ExitCode;
         }
