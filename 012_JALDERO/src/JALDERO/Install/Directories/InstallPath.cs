@@ -147,10 +147,10 @@ namespace JALDERO.Install.Directories
 					int tp = 0;
 					foreach (string s in testroot)
 					{
-						tp = _Root.LastIndexOf(s);
+						tp = (_Root.Replace('/', '\\') + "\\").LastIndexOf("\\" + s + "\\");
 						if (tp > 0)
 						{
-							_Root = _Root.Remove(tp);
+							_Root = _Root.Remove(tp + 1);
 							break;
 						}
 					}
