@@ -258,7 +258,15 @@ namespace JALDERO.Install
                         }
                         catch
                         {
-                            System.IO.File.Copy(fi.FullName, Path.Combine(to1.FullName, fi.Name), overwrite);
+                            try
+                            {
+                                System.IO.File.Copy(fi.FullName, Path.Combine(to1.FullName, fi.Name), overwrite);
+                                System.IO.File.Delete(fi.FullName);
+                            }
+                            catch (Exception e)
+                            {
+                                _instLog.Add("### MoveDirRecursiv :" + e.Message);
+                            }
                         }
                         procount++;
                     }
