@@ -42,6 +42,8 @@ namespace JALDERO.Install.PreInstall
                 if (lg.LCID == InLcid) this._cbLanguageScr.SelectedItem = lg.LONG;
                 if (lg.LCID == OutLcid) this._cbLanguageOut.SelectedItem = lg.LONG;
             }
+            if (this._cbLanguageScr.SelectedIndex < 0 && this._cbLanguageScr.Items.Count > 0) this._cbLanguageScr.SelectedIndex = 0;
+            if (this._cbLanguageOut.SelectedIndex < 0 && this._cbLanguageOut.Items.Count > 0) this._cbLanguageOut.SelectedIndex = 0;
             //
             // FireBird
             //
