@@ -91,10 +91,10 @@ namespace JALDERO.Install.Shortcut
 				case eLinkDestination.Prgfiles:
 					break;
 			}
-			sLnk = Path.Combine(folder, description + ".lnk");
-			DeleteLnk(sLnk);
 			try
 			{
+				sLnk = Path.Combine(folder, description + ".lnk");
+				DeleteLnk(sLnk);
 				ShellShortcut link = new ShellShortcut(sLnk);
 				link.Path = filename;
 				link.IconPath = icon;  
@@ -154,8 +154,8 @@ namespace JALDERO.Install.Shortcut
 				{
 					case eLinkDestination.Desktop:
 						backupFile = Path.Combine(backupPath, Link.dskTxt);
-						DeleteDir(DesktopDir);
-						DeleteDir(CommonDesktopDir);
+						DeleteLinks(DesktopDir);
+						DeleteLinks(CommonDesktopDir);
 						break;
 					case eLinkDestination.Prgs:
 						backupFile = Path.Combine(backupPath, Link.prgTxt);
@@ -184,6 +184,20 @@ namespace JALDERO.Install.Shortcut
 					break;
 				default:
 					break;
+			}
+		}
+
+		private void DeleteLinks(string dir)
+		{
+			try
+			{
+				if (Directory.Exists(dir))
+					foreach (string f in Directory.GetFiles(dir, "*.lnk"))
+						DeleteLnk(f);
+			}
+			catch (Exception e)
+			{
+				Message("### " + dir + " " + e.Message);
 			}
 		}
 
