@@ -171,7 +171,8 @@ namespace JALDERO.Install
                             // short name of refDir programm
                             refDllShort = new FileInfo(ze.FileName).Name;       // file
                             refDllShort = refDllShort.Remove(refDllShort.LastIndexOf('.')).ToUpper();
-                            _zfRefDir.Add(zipPrgShort, refDllShort);
+                            if (!_zfRefDir.ContainsKey(zipPrgShort))
+                                _zfRefDir.Add(zipPrgShort, refDllShort);
 
                             if (!_zipPrgShort.Contains(zipPrgShort))
                                 _zipPrgShort.Add(zipPrgShort);
@@ -616,7 +617,7 @@ namespace JALDERO.Install
 							line = line.Substring(1);
 						line = line.Replace('\t', ' ');
 
-						string[] items = line.Split(' ');
+						string[] items = line.Split(new char[] { ' ' }, StringSplitOptions.RemoveEmptyEntries);
 						if (items.Length < 3)
 						{
 							callBack.AddLog = "### " + folder + "refDLL:line formate error (PrgTitel PrgKey FileName)";
