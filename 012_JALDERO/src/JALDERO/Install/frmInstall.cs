@@ -54,6 +54,7 @@ namespace JALDERO.Install
 
 		private FL_Regedit _reg;
 		private int _FLError;
+		private int _checkError;
 		private ZIP_Install ZI;
 		private int countSelected;
 		private bool _msgBoxOn;
@@ -1655,6 +1656,7 @@ namespace JALDERO.Install
 			_reg.SetDefaultsFromRoot();
 			_reg.SetDefaultsFromRoot();
 			FLDIRS.SetRegistry(_reg);
+			if (_FLError == _checkError) _FLError = 0;
 			int i = 0;
 			int last = 11;
 			while (_FLError == 0 && i++ < last) {
@@ -1699,6 +1701,7 @@ namespace JALDERO.Install
 					case 10: if (_server && !Firebird_ServerOK()) _FLError = -51; break;
 				}
 			}
+			if (i > 0) _checkError = _FLError;
 			ErrorHandling(_FLError, false);
 
 			if (_FLError != 0) return _FLError;
@@ -2344,9 +2347,12 @@ namespace JALDERO.Install
 			}
 			finally
 			{
-				if (_lbMsgConfig.Text.Contains("Error"))
+				foreach (object item in _lbMsgConfig.Items)
 				{
-					rValue = -42;
+					if (Convert.ToString(item).Contains("Error"))
+					{
+						rValue = -42;
+					}
 				}
 			}
 			_pgAllgemein.Select();
