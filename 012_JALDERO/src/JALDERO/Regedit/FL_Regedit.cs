@@ -136,6 +136,7 @@ namespace JALDERO.Regedit
 
             // basePath 
             {
+                if (!Exist(_basePath))
                 try
                 {
                     _basePath = Registry.GetValue(_cHKLM_FL + _cKeyDirs, _cKeyBase, "").ToString();
@@ -152,6 +153,7 @@ namespace JALDERO.Regedit
             
             // userPath 
             {
+                if (!Exist(_userPath))
                 try
                 {
                     _userPath = Registry.GetValue(_cHKLM_FL + _cKeyDirs, _cKeyUser, "").ToString();
@@ -168,6 +170,7 @@ namespace JALDERO.Regedit
             
             // dataPath
             {
+                if (!Exist(_dataPath))
                 try
                 {
                     _dataPath = Registry.GetValue(_cHKLM_FL + _cKeyDirs, _cKeyData, "").ToString();
@@ -184,6 +187,7 @@ namespace JALDERO.Regedit
 
             // tmpPath
             {
+                if (!Exist(_tmpPath))
                 try
                 {
                     _tmpPath = Registry.GetValue(_cHKLM_FL + _cKeyDirs, _cKeyTmp, "").ToString();
