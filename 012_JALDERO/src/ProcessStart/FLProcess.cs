@@ -30,12 +30,18 @@ namespace ProcessStart
            // IO might throw exception
            if (dirInfo != null)
            {
+               try
+               {
                // try to make drive object
                DriveInfo driveInfo = new DriveInfo(dirInfo.Root.Name);
                // if drive is ready, then check, otherwise return false
                // doing so will avoid IO exceptions
                if (driveInfo.IsReady)
                    return driveInfo.AvailableFreeSpace > reqSpace;
+               }
+               catch (ArgumentException)
+               {
+               }
            }
            // error occured, return false to indicate that the operation should not continue
            return false; 
