@@ -45,7 +45,7 @@ namespace Zennelia.Keys.Sections
         /// </summary>
         public void Set(int ID, string name, int grpId, bool hasData)
         {
-            Set(ID, name, grpId, String.Format("GRP{0}.ico", _grpId), hasData);
+            Set(ID, name, grpId, String.Format("GRP{0}.ico", grpId), hasData);
         }
         /// <summary>
         /// setzt die Grunddaten
@@ -89,7 +89,7 @@ namespace Zennelia.Keys.Sections
                 Id = iniFile.ReadValue(sect, KEY_ID, -1);
                 Name = iniFile.ReadValue(sect, KEY_Name, "Allgemein");
                 Icon = iniFile.ReadValue(sect, KEY_Icon, sect);
-                HasData = Convert.ToBoolean(iniFile.ReadValue(sect, KEY_Data, sect));
+                HasData = Convert.ToBoolean(iniFile.ReadValue(sect, KEY_Data, true.ToString()));
             }
             else
             {
@@ -109,6 +109,7 @@ namespace Zennelia.Keys.Sections
                     iniFile.WriteValue(sect, KEY_Name + "_" + n.Key.ToString(), n.Value);
                 }
             }
+            iniFile.WriteValue(sect, KEY_ID, Id);
             iniFile.WriteValue(sect, KEY_GrpId, GrpId);
             iniFile.WriteValue(sect, KEY_Icon, Icon);
             iniFile.WriteValue(sect, KEY_Data, HasData.ToString());
