@@ -99,7 +99,7 @@ namespace Zennelia.Keys.Sections
         //
         public void Set(PrgSection from)
         {
-            this.Set(from.Key, from.Prg, from.Name, from.Version, from.Datum, from.ExeName, from.ExePar, from.Silent, from.Kurz, from.Group, from._grpId, from._prgRef, from._icon);
+            this.Set(from.Key, from.Prg, from.Name, from.Version, from.Datum, from.Exe, from.ExePar, from.Silent, from.Kurz, from.Group, from._grpId, from._prgRef, from._icon);
             this.Set(from.Titles);
         }
 
