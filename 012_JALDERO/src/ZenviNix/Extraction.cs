@@ -53,7 +53,10 @@ namespace ZenviNix
                     {
                         for (int i = 0; i < zf.Entries.Count; i++)
                         {
-                            extractFile(zf, zf.Entries[i], dpath);
+                            if (!extractFile(zf, zf.Entries[i], dpath) && zf.Entries[i].SizeCompressed > 0)
+                            {
+                                result = false;
+                            }
                         }
                     }
                     catch
@@ -92,7 +95,7 @@ namespace ZenviNix
 
                 for (int i = 0; i < zf.Entries.Count; i++)
                 {
-                    if (zf.Entries[i].FileName.ToLower().LastIndexOf(fn) > 0)
+                    if (zf.Entries[i].FileName.ToLower().LastIndexOf(fn) >= 0)
                     {
                         result = extractFile(zf, zf.Entries[i], dpath);
                         break;
