@@ -192,7 +192,8 @@ namespace Zennelia.API
 		/// </summary>
         public virtual object ReadNext()
         {
-            DBReadNext(_sHnd, _buffer);
+            if (DBReadNext(_sHnd, _buffer) <= 0)
+                return null;
             return Marshal.PtrToStructure(_buffer, _structType);
         }
 
