@@ -212,6 +212,11 @@ namespace Zennelia.Common
 			{
 				return false;
 			}
+			XmlNodeList old = node.SelectNodes(key);
+			for (int i = old.Count - 1; i >= 0; i--)
+			{
+				node.RemoveChild(old[i]);
+			}
 			XmlSection section = new XmlSection(node);
 			foreach (int i in data)
 			{
