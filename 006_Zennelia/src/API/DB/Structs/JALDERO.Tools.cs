@@ -217,7 +217,7 @@ namespace Zennelia.Common
 
 
 		FileGenericRead			= (ReadControl | FileReadData | FileReadAttributes | FileReadEA | Synchronize),
-		FileGenericWrite		= (WriteDAC | FileWriteData | FileWriteAttributes | FileWriteEA | Synchronize),
+		FileGenericWrite		= (ReadControl | FileWriteData | FileWriteAttributes | FileWriteEA | FileAppendData | Synchronize),
 	
 		NotValid                = 0x00
 	}
