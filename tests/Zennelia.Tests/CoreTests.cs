@@ -154,6 +154,11 @@ namespace Zennelia.Tests
             Profile read = new Profile(path, "1.0");
             Assert.Equal("/backup", read.Load("Path", "Backup", ""));
             Assert.Equal("/data/a.prj", read.RecentFiles[0]);
+
+            File.WriteAllText(path, "<Profile><Layout>");     // a broken file: an empty profile
+            Profile broken = new Profile(path, "1.0");
+            broken.AppendRecentFile("/data/b.prj");
+            Assert.Equal("", broken.Load("Path", "Backup", ""));
             read.Delete();
             Assert.False(File.Exists(path));
         }
@@ -275,6 +280,26 @@ namespace Zennelia.Tests
                 }
                 reader.Close();
                 Assert.Equal("101:Pos 1;102:Pos 2;103:Pos 3;", walked);
+            }
+        }
+
+        [Fact]
+        public void RecordIsReadRewrittenAndMissed()
+        {
+            using (FLDB db = new FLDB())
+            {
+                Assert.True(db.Open(Path.Combine(Machine.NewFolder(), "project.fldb")));
+                db.Key1 = FLDB.K_PROINFO;
+                db.Key2 = 0;
+                Zennelia.API.DB.Structs.PROINFO info = new Zennelia.API.DB.Structs.PROINFO();
+                info.Name = "Halle";
+                Assert.Equal(0, db.Write(0, info));
+                info = (Zennelia.API.DB.Structs.PROINFO)db.Read(0, info.GetType());
+                info.Name = "Scheune";
+                Assert.Equal(0, db.WriteNext(info));
+                Assert.Null(db.ReadNext());                 // end of the walk
+                Assert.Equal("Scheune", ((Zennelia.API.DB.Structs.PROINFO)db.Read(0, info.GetType())).Name);
+                Assert.Null(db.Read(1, info.GetType()));    // no such record
             }
         }
 
