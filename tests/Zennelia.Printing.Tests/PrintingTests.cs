@@ -107,6 +107,7 @@ namespace Zennelia.Printing.Tests
             RenderUnderline underline = new RenderUnderline(document, style);
             underline.Style = new Style(new Font("DejaVu Mono", 10F));
             document.Render(underline);
+            document.Render(new RenderUnderline(document));
             document.EndPrinting();
 
             Image page = Page(document, 0);
@@ -117,6 +118,7 @@ namespace Zennelia.Printing.Tests
             Assert.False(Inked(page, new RectangleF(135, 215, 10, 10)));
             Assert.True(Inked(page, new RectangleF(50, 269.5F, 10, 1)));
             Assert.True(Inked(page, new RectangleF(10, 35, 40, 4)));
+            Assert.True(Inked(page, new RectangleF(60, 36.5F, 40, 1.5F)));   // the underline of defaults below it
         }
 
         [Fact]
@@ -186,6 +188,7 @@ namespace Zennelia.Printing.Tests
             Assert.Equal(style.Border, read.Border);
             Assert.Equal(4F, read.Padding.Bottom);
             Assert.Equal(EnumBorderSide.Left | EnumBorderSide.Top, read.Border.Side);
+            Assert.Equal(StringAlignment.Far, read._stringFormat.Alignment);
         }
 
         [Fact]
