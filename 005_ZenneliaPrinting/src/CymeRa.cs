@@ -597,22 +597,22 @@ namespace Zennelia.Printing
 			// the whole page, as .NET's PageSettings.Bounds gives it (Mono's is less the margins)
 			PaperSize paper = DefaultPageSettings.PaperSize;
 			Rectangle bounds = DefaultPageSettings.Landscape ? new Rectangle(0, 0, paper.Height, paper.Width) : new Rectangle(0, 0, paper.Width, paper.Height);
-			_page.X = (float)(bounds.X * HInchToMM);
-			_page.Y = (float)(bounds.Y * HInchToMM);
-			_page.Width = (float)(bounds.Width * HInchToMM);
-			_page.Height = (float)(bounds.Height * HInchToMM);
+			_page.X = bounds.X * HInchToMM;
+			_page.Y = bounds.Y * HInchToMM;
+			_page.Width = bounds.Width * HInchToMM;
+			_page.Height = bounds.Height * HInchToMM;
 
-			_printArea.X = (float)(_page.X + (DefaultPageSettings.Margins.Left * HInchToMM));
+			_printArea.X = _page.X + (DefaultPageSettings.Margins.Left * HInchToMM);
 
 			// width and height of the print area are rounded to whole millimetres
-            float width = (float)(_page.Width - (
+            float width = _page.Width - (
                  (DefaultPageSettings.Margins.Left +
-				  DefaultPageSettings.Margins.Right) * HInchToMM));
+				  DefaultPageSettings.Margins.Right) * HInchToMM);
             _printArea.Width = (float)Math.Round(width);
 
-			_printArea.Y = (float)(_page.Y + ((DefaultPageSettings.Margins.Top) * HInchToMM));
+			_printArea.Y = _page.Y + ((DefaultPageSettings.Margins.Top) * HInchToMM);
             
-            float heightprintArea= (float)(_page.Height - ((DefaultPageSettings.Margins.Bottom + DefaultPageSettings.Margins.Top) * HInchToMM));
+            float heightprintArea= _page.Height - ((DefaultPageSettings.Margins.Bottom + DefaultPageSettings.Margins.Top) * HInchToMM);
             _printArea.Height = (float)Math.Round(heightprintArea);
 
 			_clipArea = _printArea;

@@ -45,8 +45,8 @@ namespace Zennelia.Printing
 		{
 			if (_image != null)
 			{
-				float width = _image.Width / (float)_image.HorizontalResolution * InchToMM;
-				float height = _image.Height / (float)_image.VerticalResolution * InchToMM;
+				float width = _image.Width / _image.HorizontalResolution * InchToMM;
+				float height = _image.Height / _image.VerticalResolution * InchToMM;
 
 				float scale = 1.0f;
 

@@ -40,7 +40,7 @@ namespace Zennelia.Printing
                 if (_countChars != value)
                 {
                     _countChars = value;
-                    _width = (float)(_countChars * _document.FixedPitchWidth(_style.Font));
+                    _width = _countChars * _document.FixedPitchWidth(_style.Font);
                 }
             }
         }

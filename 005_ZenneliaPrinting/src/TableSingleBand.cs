@@ -137,8 +137,8 @@ namespace Zennelia.Printing
 
 		public void AddScaleImage(Image image)
 		{
-			float width = image.Width / (float)image.HorizontalResolution * InchToMM;
-			float height = image.Height / (float)image.VerticalResolution * InchToMM;
+			float width = image.Width / image.HorizontalResolution * InchToMM;
+			float height = image.Height / image.VerticalResolution * InchToMM;
 
 			float maxWidth;
 			float maxHeight;

@@ -116,7 +116,7 @@ namespace Zennelia.API.DB
 
 		public void Close()
 		{
-			DBClose((short)_sHnd);
+			DBClose(_sHnd);
 			_sHnd = -1;
 		}
 
