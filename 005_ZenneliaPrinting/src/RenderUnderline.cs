@@ -1,5 +1,4 @@
 using System.Drawing;
-using _xm = System.Xml;
 
 namespace Zennelia.Printing
 {

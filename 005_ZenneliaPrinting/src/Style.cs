@@ -1,6 +1,5 @@
 using System;
 using System.Drawing;
-using _xm = System.Xml;
 using Drawing2D = System.Drawing.Drawing2D;
 using Zennelia.Common;
 using Zennelia.Printing;
