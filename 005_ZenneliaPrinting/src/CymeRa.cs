@@ -548,9 +548,7 @@ namespace Zennelia.Printing
 			SizeF size3 = _measure.MeasureString("000", PageFont(font));
 			SizeF size2 = _measure.MeasureString("00", PageFont(font));
 
-			float width1 = size3.Width - size2.Width;
-			float width = width1 * 1.007F;
-			return width;
+			return (size3.Width - size2.Width) * 1.007F;
 		}
 		#endregion
 		
