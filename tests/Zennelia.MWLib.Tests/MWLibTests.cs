@@ -53,10 +53,17 @@ namespace Zennelia.MWLib.Tests
 			Assert.Equal(title, err.Title);
 		}
 
+		// Also where each load group keeps to an action group of its own.
 		[Fact]
 		public void VerifyAcceptsTheExampleSystem()
 		{
 			Assert.True(Program.CreateSystem().Verify(new CMWErr()));
+
+			CMWSystem sys = Program.CreateSystem();
+			CMWLoad l = sys.WallLoads.Add(new CMWLoad(eMWLoadType.ContinuousLoad, eMWAxis.AxisZ));
+			l.Gl = 10.0; l.EWGrp = 1; l.ZusGrp = 2;
+			sys.WallLoads[0].ZusGrp = 1;
+			Assert.True(sys.Verify(new CMWErr()));
 		}
 
 		// Every message, title and question CMWErr asks for stands in the resources.
@@ -249,8 +256,13 @@ namespace Zennelia.MWLib.Tests
 			m.MG = eMWMG.MGIIa; m.Rk = eMWRk.Rk120; m.Producer = 1; m.Product = 1; m.Group = 2;
 			m.fb = 1.2; m.fm = 0.5; m.fk = 0.4;
 
-			// On the approval page the user picks the second product of the producer.
-			bool changed = CloseWithOK(() => new CMWMaterialSelection(db).ShowDialog(ref m),
+			// The same selection opens its dialog twice: for a copy closed as it stands first (the approval page
+			// takes over the stored product's approval), then on the approval page the user picks the second product.
+			CMWMaterialSelection selection = new CMWMaterialSelection(db);
+			CMWMaterial first = m.Clone();
+			CloseWithOK(() => selection.ShowDialog(ref first), f => { });
+			Assert.Equal(typ == eMWMTyp.Approval ? "Z-17.1-001" : "", first.ProductCode);
+			bool changed = CloseWithOK(() => selection.ShowDialog(ref m),
 				f => { foreach (ComboBox cb in f.Controls.Find("cbProducts", true)) if (cb.Items.Count > 1) cb.SelectedIndex = 1; });
 
 			Assert.Equal(typ == eMWMTyp.Approval, changed);
