@@ -134,6 +134,22 @@ namespace Zennelia.MWLib.Tests
 			Assert.True(ep.ResultSoilLayers.GetMaxE0() > ep.ResultSoilLayers.GetMaxEa());
 		}
 
+		// A shallow wall takes the compaction pressure of DIN 4085 (25 kN/m² active) unless the host
+		// turns it off; a copy keeps that setting.
+		[Fact]
+		public void CompactionPressureAsTheHostSetsIt()
+		{
+			CMWEarthPressure ep = Program.CreateSystem().EarthPressure;
+			ep.he = 150.0;
+			ep.CalcEP();
+			Assert.Equal(0.0025, ep.ResultSoilLayers.GetMaxEa(), 6);
+
+			ep.CompEP = eMWCompationEP.none;
+			CMWEarthPressure copy = ep.Clone();
+			copy.CalcEP();
+			Assert.True(copy.ResultSoilLayers.GetMaxEa() < 0.0025);
+		}
+
 		// The union of two earth-pressure diagrams over the depth (as CMWSoilLayerCollection.ToArray
 		// builds them: base line, then the ordinates) is their envelope, the intersection their minimum.
 		[Fact]
