@@ -142,7 +142,7 @@ namespace Zennelia.UI.Components
 		protected virtual void OnEscapeKey()
 		{
 			if (_cancelButton != null)  {
-                _parentForm.DialogResult = DialogResult.Cancel;
+                if (_cancelButton.Enabled) _parentForm.DialogResult = DialogResult.Cancel;
 				PerformOnClick(_cancelButton);
 			}
 		}
