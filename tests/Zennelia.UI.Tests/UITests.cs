@@ -83,7 +83,7 @@ namespace Zennelia.UI.Tests
         public void ProgressDualShowsAWorkersProgressAndItsAbortEndsTheWork()
         {
             ProgressDual progress = new ProgressDual { Title = "Export" };
-            string shown = null;
+            string shown = null, fromMinimum = null;
             bool aborted = false;
             Thread worker = new Thread(() =>
             {
@@ -92,6 +92,9 @@ namespace Zennelia.UI.Tests
                     progress.Begin(0, 10);
                     progress.StepTo(5);
                     shown = (string)progress.Invoke(new Func<string>(() => progress.Text));
+                    progress.SetRange(10, 20);
+                    progress.StepTo(15);
+                    fromMinimum = (string)progress.Invoke(new Func<string>(() => progress.Text));
                     progress.Invoke(new MethodInvoker(() => Field<Button>(progress, "_buttonEsc").PerformClick()));
                     for (int i = 0; i < 100 && !progress.IsAborting; i++)
                         Thread.Sleep(50);
@@ -107,6 +110,7 @@ namespace Zennelia.UI.Tests
             worker.Join(5000);
 
             Assert.Equal("Export - 50% komplett", shown);
+            Assert.Equal("Export - 50% komplett", fromMinimum);
             Assert.True(aborted);
             Assert.Equal(DialogResult.Cancel, result);
         }
@@ -135,6 +139,30 @@ namespace Zennelia.UI.Tests
             Assert.True(bar.ProgressSuccess);
             Assert.Empty(bar.LeftPaneItems);
             form.Close();
+            Assert.True(form.IsDisposed);
+        }
+
+        [Fact]
+        public void StatusProgressBarOnAPlainFormShowsOnlyThePartProgressAndItsLabelAgainAndClosesAtTheEnd()
+        {
+            Form form = new Form();
+            RibbonLabel label = new RibbonLabel();
+            StatusProgressBar bar = new StatusProgressBar { Label = label };
+            form.Controls.Add(bar);
+            form.Show();
+            bar.Begin(0, 10);
+            bar.SetPartRange(0, 10);
+            bar.PartStepTo(4);
+            bar.StepTo(7);
+            int value = bar.LeftPaneItems.OfType<RibbonProgressBar>().Single().Value;
+            bar.End(true);
+            bar.Begin();
+            bool labelShown = bar.LeftPaneItems.Contains(label);
+            bar.CloseAfterProcess = true;
+            bar.End(true);
+
+            Assert.Equal(4, value);
+            Assert.True(labelShown);
             Assert.True(form.IsDisposed);
         }
 
@@ -187,6 +215,7 @@ namespace Zennelia.UI.Tests
 
             Assert.True(comparer.Compare(item("Programm 9"), item("Programm 10")) < 0);
             Assert.True(comparer.Compare(item("-2"), item("1")) < 0);
+            Assert.True(comparer.Compare(item("-10"), item("-2")) < 0);
             Assert.True(comparer.Compare(item("balken"), item("Stütze")) < 0);
         }
     }
