@@ -48,15 +48,15 @@ namespace Zennelia.UI.Components
 
             string sPdfFileName = program.Name + ".pdf";
 
-            string etoroot = Environment.LanguageShellPath;
+            string languagePath = Environment.LanguageShellPath;
 
-            string pdfDirectory = Path.Combine(etoroot, "PDF");
+            string pdfDirectory = Path.Combine(languagePath, "PDF");
             string pdfFilePath = Path.Combine(pdfDirectory, sPdfFileName);
             if (!File.Exists(pdfFilePath))
             {
                 // Im deutschen Verzeichnis suchen
-                string etoDirDeu = Path.Combine(Environment.ExePath, "Deu");
-                pdfDirectory = Path.Combine(etoDirDeu, "PDF");
+                string germanPath = Path.Combine(Environment.ExePath, "Deu");
+                pdfDirectory = Path.Combine(germanPath, "PDF");
                 pdfFilePath = Path.Combine(pdfDirectory, sPdfFileName);
                 if (File.Exists(pdfFilePath))
                 {
