@@ -252,18 +252,18 @@ namespace Zennelia.UI.Controls
 			if(_listViewProgram.SelectedItems.Count > 0)
 			{
 				string pfadInfoName = "fl-info-" + Program.Name;
-				string pfadEtoDir = Path.Combine(Environment.LanguageShellPath, pfadInfoName);
-				if (File.Exists(pfadEtoDir + ".xml"))
+				string pfadInfo = Path.Combine(Environment.LanguageShellPath, pfadInfoName);
+				if (File.Exists(pfadInfo + ".xml"))
 				{
-					_infoFile = pfadEtoDir + ".xml";
+					_infoFile = pfadInfo + ".xml";
 				}
-				else if (File.Exists(pfadEtoDir + ".html"))
+				else if (File.Exists(pfadInfo + ".html"))
 				{
-					_infoFile = pfadEtoDir + ".html";
+					_infoFile = pfadInfo + ".html";
 				}
-				else if (File.Exists(pfadEtoDir + ".rtf"))
+				else if (File.Exists(pfadInfo + ".rtf"))
 				{
-					_infoFile = pfadEtoDir + ".rtf";
+					_infoFile = pfadInfo + ".rtf";
 				}
 				else
 				{
