@@ -92,8 +92,7 @@ namespace Zennelia.UI.Components {
 
         public Properties this[object o] {
             get {
-                Properties p = EnsureExists(o);
-                return p;
+                return EnsureExists(o);
             }
             set {
                 if(o is Control){
