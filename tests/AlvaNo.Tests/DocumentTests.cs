@@ -229,6 +229,14 @@ namespace AlvaNo.Tests
                     AlvaNo.Document.Sections.Position position = (AlvaNo.Document.Sections.Position)controller.Project[dbPosition.FileIdent];
                     Assert.NotNull(position);
                     Assert.True(File.Exists(position.XmlFileName));
+
+                    // a document file cut short, without a backup: the project is opened with the error messages
+                    controller.CloseProject();
+                    string file = Path.Combine(MainFrame.ProjectList.ProjectFromName("FL-Manager Beispiel").FilePath, Project.FileName);
+                    File.WriteAllText(file, "<Document");
+                    File.Delete(file + ".bak");
+                    using (Machine.Answer(10, "OK"))
+                        Assert.True(controller.OpenProject(MainFrame.ProjectList.ProjectFromName("FL-Manager Beispiel")));
                 }
                 finally
                 {
@@ -294,6 +302,11 @@ namespace AlvaNo.Tests
                 // the index is drawn anew with the "b" beside the position's page
                 WaitForIdle(frame, controller);
                 Assert.NotEqual(index, PageBytes(controller.Project.Index));
+
+                // the document file keeps the letter: reopened, the project is at "b" still
+                controller.CloseProject();
+                Assert.True(controller.OpenProject(MainFrame.ProjectList.ProjectFromName("FL-Manager Beispiel")));
+                Assert.Equal("b", controller.Project.Revision);
             });
         }
 
@@ -364,6 +377,16 @@ namespace AlvaNo.Tests
                     text.Rtf = File.ReadAllText(((AlvaNo.Document.Sections.Content.RTF)note.Contents.Default).PathAndFile());
                     Assert.Equal("Nutzungsklasse 1", text.Text.Trim());
                 }
+
+                // its properties with "Sichtbar" unticked: the section is hidden
+                AlvaNo.Document.Sections.Manager manager = controller.Project.SectionManager;
+                OnDialog<AlvaNo.Document.Dialog.FolderProperty>(delegate (AlvaNo.Document.Dialog.FolderProperty dialog)
+                {
+                    ((CheckBox)Field(dialog, "_checkVisible")).Checked = false;
+                    ((Button)Field(dialog, "_buttonOK")).PerformClick();
+                });
+                ((AlvaNo.Document.Processor.Base)manager.TreeControl.Rows[manager.RowFromSection(note)].UserData).Property();
+                Assert.False(note.Visible);
             });
         }
 
