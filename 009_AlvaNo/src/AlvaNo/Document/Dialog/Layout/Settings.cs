@@ -92,8 +92,7 @@ namespace AlvaNo.Document.Dialog.Layout
 		{
 			get
 			{
-				bool flag = this._propertyMode && this._header.Name.CompareTo("Im Dokument aktiv") == 0;
-				if (flag)
+				if (this._propertyMode && this._header.Name.CompareTo("Im Dokument aktiv") == 0)
 				{
 					this._header.Name = this._originalName;
 				}
@@ -102,8 +101,7 @@ namespace AlvaNo.Document.Dialog.Layout
 			set
 			{
 				this._header = new Header(value);
-				bool propertyMode = this._propertyMode;
-				if (propertyMode)
+				if (this._propertyMode)
 				{
 					this._originalName = value.Name;
 					this._header.Name = "Im Dokument aktiv";
@@ -536,23 +534,19 @@ namespace AlvaNo.Document.Dialog.Layout
 
 		private void LoadLayout()
 		{
-			bool flag = this._layout == null || this._header == null;
-			if (!flag)
+			if (this._layout != null && this._header != null)
 			{
-				bool flag2 = this._headers.ContainsKey("Im Dokument aktiv");
-				if (flag2)
+				if (this._headers.ContainsKey("Im Dokument aktiv"))
 				{
 					this._headers.Remove("Im Dokument aktiv");
 				}
-				bool propertyMode = this._propertyMode;
-				if (propertyMode)
+				if (this._propertyMode)
 				{
 					this._headers.Add("Im Dokument aktiv", this._header);
 				}
 				this._panelHeader.HeaderList = this._headers;
 				System.Drawing.Printing.PageSettings pageSettings = (System.Drawing.Printing.PageSettings)this._layout.PageSettings.Clone();
-				bool propertyMode2 = this._propertyMode;
-				if (propertyMode2)
+				if (this._propertyMode)
 				{
 					this._panelHeader.HeaderName = "Im Dokument aktiv";
 				}
@@ -585,8 +579,7 @@ namespace AlvaNo.Document.Dialog.Layout
 		private void SaveLayout()
 		{
 			this._header = this._headers[this._panelHeader.HeaderName];
-			bool flag = this._header.Name.CompareTo("Im Dokument aktiv") != 0;
-			if (flag)
+			if (this._header.Name.CompareTo("Im Dokument aktiv") != 0)
 			{
 				this._layout.PageHeaderName = this._header.Name;
 			}
@@ -616,8 +609,7 @@ namespace AlvaNo.Document.Dialog.Layout
 
 		private void Settings_Closed(object sender, EventArgs e)
 		{
-			bool flag = this.DialogResult == DialogResult.OK;
-			if (flag)
+			if (this.DialogResult == DialogResult.OK)
 			{
 				this.SaveLayout();
 				this.HeaderCollection.Modify = true;
@@ -631,8 +623,7 @@ namespace AlvaNo.Document.Dialog.Layout
 
 		private void _listBar_SelectionChanged(object sender, SelectionChangedEventArgs e)
 		{
-			bool flag = e.Item == this._listItemHeader;
-			if (flag)
+			if (e.Item == this._listItemHeader)
 			{
 				System.Drawing.Printing.PageSettings pageSettings = this._panelPaper.PageSettings;
 				pageSettings.Margins = this._panelMargins.Margins;
@@ -643,20 +634,15 @@ namespace AlvaNo.Document.Dialog.Layout
 		private void _buttonLoadLayout_Click(object sender, EventArgs e)
 		{
 			LayoutLoad layoutLoad = new LayoutLoad(this._layouts);
-			bool flag = layoutLoad.ShowDialog(this) == DialogResult.OK;
-			if (flag)
+			if (layoutLoad.ShowDialog(this) == DialogResult.OK)
 			{
-				DialogResult dialogResult = MessageBox.Show(this, "Soll die aktuelle Einstellung wirklich überschrieben werden ?", "Frage", MessageBoxButtons.YesNo);
-				bool flag2 = dialogResult == DialogResult.Yes;
-				if (flag2)
+				if (MessageBox.Show(this, "Soll die aktuelle Einstellung wirklich überschrieben werden ?", "Frage", MessageBoxButtons.YesNo) == DialogResult.Yes)
 				{
 					AlvaNo.Document.Page.Layout layoutSelected = layoutLoad.LayoutSelected;
-					bool flag3 = layoutSelected != null;
-					if (flag3)
+					if (layoutSelected != null)
 					{
 						this._layout = layoutSelected;
-						bool flag4 = this._headers.ContainsKey(layoutSelected.PageHeaderName);
-						if (flag4)
+						if (this._headers.ContainsKey(layoutSelected.PageHeaderName))
 						{
 							this._header = this._headers[layoutSelected.PageHeaderName];
 						}
