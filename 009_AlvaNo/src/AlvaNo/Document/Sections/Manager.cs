@@ -945,23 +945,23 @@ namespace AlvaNo.Document.Sections
 		public void Save(XmlSection root)
 		{
 			root.AppendAttribute("Version", "1.0.0.1");
-			XmlSection obj = null;
+			XmlSection node = null;
 			for (int row = 1; row < _treeProject.Rows.Count; row++)
 			{
 				Row treeRow = _treeProject.Rows[row];
 				Processor.Base pi = (Processor.Base)treeRow.UserData;
 				string page = (string)_treeProject[row, COL_SHEET];
 				
-				obj = root.AppendChildSection("Node");
-				obj.AppendAttribute(TYPE, pi.GetType().Name);
-				obj.AppendAttribute(LEVEL, treeRow.Node.Level);
+				node = root.AppendChildSection("Node");
+				node.AppendAttribute(TYPE, pi.GetType().Name);
+				node.AppendAttribute(LEVEL, treeRow.Node.Level);
 				if(page != null)
 				{
-					obj.AppendAttribute(PAGE, page);
+					node.AppendAttribute(PAGE, page);
 				}
 				if (pi.Location > 0)
 				{
-					obj.AppendAttribute(LOCATION, pi.Location);
+					node.AppendAttribute(LOCATION, pi.Location);
 				}
 				string name = null;
 				string ident = null;
@@ -987,11 +987,11 @@ namespace AlvaNo.Document.Sections
 				}
 				if (ident != null)
 				{
-					obj.AppendChild(IDENT, ident);
+					node.AppendChild(IDENT, ident);
 				}
 				if (name != null)
 				{
-					obj.AppendChild(NAME, name);
+					node.AppendChild(NAME, name);
 				}
 
 			}

@@ -821,10 +821,10 @@ namespace AlvaNo.Document.Dialog.Layout
 
 		private void _checkIndChapter_CheckedChanged(object sender, System.EventArgs e)
 		{
-			bool flag = _checkIndChapter.Checked;
-			_checkPrnChapter.Enabled = flag;
-			_checkIndexChapter.Enabled = flag;
-			if (!flag)
+			bool chapters = _checkIndChapter.Checked;
+			_checkPrnChapter.Enabled = chapters;
+			_checkIndexChapter.Enabled = chapters;
+			if (!chapters)
 			{
 				_checkPrnChapter.Checked = false;
 				_checkIndexChapter.Checked = false;
