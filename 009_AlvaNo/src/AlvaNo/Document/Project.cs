@@ -209,16 +209,16 @@ namespace AlvaNo.Document
 			bool mod = false;
 
 			// Text-Pool
-			string x = _dbProject.FilePath + "Texte.XML";
+			string textsFile = _dbProject.FilePath + "Texte.XML";
 			try	{
-				_insertions = new Persistent( x, "matters",
-					File.Exists(x) );
+				_insertions = new Persistent( textsFile, "matters",
+					File.Exists(textsFile) );
 				_contentsSection = _insertions.Root.AssureChild("contents");
 			}
 			catch( Exception ){
-				if( File.Exists( x ) )
-					File.Delete( x );
-				_insertions = new Persistent( x, "matters", false );
+				if( File.Exists( textsFile ) )
+					File.Delete( textsFile );
+				_insertions = new Persistent( textsFile, "matters", false );
 				_contentsSection = _insertions.Root.AssureChild("contents");
 			}
 
@@ -471,7 +471,7 @@ namespace AlvaNo.Document
 			if( Index != null )
 				Index.Dirty = true;
 			_pageCount += section.PageCount;
-			if( section.Ident == SheetIdents[2] )
+			if( section.Ident == SheetIdents[(int)EnumSheet.NotesSheet] )
 			{
 				SetSheetFormat( EnumSheet.NotesSheet, _layout.Options );
 				_notesSheet = true;
@@ -545,7 +545,7 @@ namespace AlvaNo.Document
 		{
 			if( section.OnDelete() )
 			{
-				if( section.Ident == SheetIdents[2] )
+				if( section.Ident == SheetIdents[(int)EnumSheet.NotesSheet] )
 				{
 					_notesSheet = false;
 				}
@@ -779,8 +779,7 @@ namespace AlvaNo.Document
 		}
 		public bool ContainsSheet( EnumSheet sheet)
 		{
-			string x = SheetIdents[(int)sheet];
-			return _sections.ContainsKey( x );
+			return _sections.ContainsKey( SheetIdents[(int)sheet] );
 		}
 		public bool NotesSheet
 		{
