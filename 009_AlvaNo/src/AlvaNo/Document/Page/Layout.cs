@@ -175,8 +175,8 @@ namespace AlvaNo.Document.Page
             section.AppendAttribute(NAME, _name);
             section.AppendAttribute(DEFAULT, Default);
 
-            XmlSection o = section.AppendChildSection(OPTIONS);
-            _option.Save(o);
+            XmlSection options = section.AppendChildSection(OPTIONS);
+            _option.Save(options);
 
             XmlSection paper = section.AppendChildSection(PAPER);
             paper.AppendAttribute(LANDSCAPE, _pageSettings.Landscape);
@@ -214,9 +214,9 @@ namespace AlvaNo.Document.Page
         public void Load(XmlSection section)
         {
             _default = bool.Parse(section.Attribute(DEFAULT));
-            XmlSection o = section.ChildSection(OPTIONS);
-            if (o != null)
-                _option.Load(o);
+            XmlSection options = section.ChildSection(OPTIONS);
+            if (options != null)
+                _option.Load(options);
 
             XmlSection printer = section.ChildSection(PRINTER);
             if (printer != null)

@@ -186,24 +186,24 @@ namespace AlvaNo.Document.Processor
 					{
 						AlvaNo.Document.Sections.Manager manager = _controller.Project.SectionManager;
 						int row = manager.TreeControl.Row;
-						AlvaNo.Document.Sections.Vacant v = new AlvaNo.Document.Sections.Vacant ( _controller.Project, view.SectionName );
-						v.Description = view.Description;
-						v.PageCount   = view.CountPages;
-						v.Format      = view.Format;
+						AlvaNo.Document.Sections.Vacant vacant = new AlvaNo.Document.Sections.Vacant ( _controller.Project, view.SectionName );
+						vacant.Description = view.Description;
+						vacant.PageCount   = view.CountPages;
+						vacant.Format      = view.Format;
 						bool insert = true;
 						if ( append )
 						{
-							manager.Append( v );
+							manager.Append( vacant );
 						}
 						else
 						{
-							insert = manager.Insert( v, v.Name, row );
+							insert = manager.Insert( vacant, vacant.Name, row );
 						}
 						if ( insert )
 						{
-							_controller.Project.Add( v );
+							_controller.Project.Add( vacant );
 							manager.TreeControl.Invalidate( true );
-							section = v;
+							section = vacant;
 						}
 					}
 					break;

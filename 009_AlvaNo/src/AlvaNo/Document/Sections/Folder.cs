@@ -41,13 +41,13 @@ namespace AlvaNo.Document.Sections
        		}
    		public override bool   	Load( XmlSection section )
    		{
-			bool b = base.Load( section );
-			if ( b )
+			bool loaded = base.Load( section );
+			if ( loaded )
 			{
 				section.ChildString( HEADER );
 				_topID = section.ChildInt( TOPID, 1 );
 			}
-			return b;
+			return loaded;
 		}
    		public override void   	Save( XmlSection section )
    		{

@@ -595,12 +595,12 @@ namespace AlvaNo.Document.Dialog.Layout
         {
             InitializeComponent();
 
-            System.Reflection.Assembly ass = this.GetType().Module.Assembly;
+            System.Reflection.Assembly assembly = this.GetType().Module.Assembly;
 
-            ass.GetManifestResourceNames();
+            assembly.GetManifestResourceNames();
 
-            _imageHorizontal = new Bitmap(ass.GetManifestResourceStream("AlvaNo.Document.Dialog.Layout.LandscapeYes.bmp"));
-            _imageVertical = new Bitmap(ass.GetManifestResourceStream("AlvaNo.Document.Dialog.Layout.LandscapeNo.bmp"));
+            _imageHorizontal = new Bitmap(assembly.GetManifestResourceStream("AlvaNo.Document.Dialog.Layout.LandscapeYes.bmp"));
+            _imageVertical = new Bitmap(assembly.GetManifestResourceStream("AlvaNo.Document.Dialog.Layout.LandscapeNo.bmp"));
 
             _checkFooter.CheckState = CheckState.Unchecked;
 
