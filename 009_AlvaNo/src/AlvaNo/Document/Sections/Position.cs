@@ -32,7 +32,7 @@ namespace AlvaNo.Document.Sections
         private Layout _layoutSpecial;
 		private DateTime _fileTime;
 
-		private AlvaNo.Common.Processor.Position _controler;
+		private AlvaNo.Common.Processor.Position _processor;
 		private string _sessionID;
 		private C1.Win.C1FlexGrid.C1FlexGrid _treeControl;
 
@@ -61,7 +61,7 @@ namespace AlvaNo.Document.Sections
 			_fileTime = DateTime.MinValue;
             _changeTime = DateTime.MinValue;
 
-			_controler = new AlvaNo.Common.Processor.Position(dbPosition);
+			_processor = new AlvaNo.Common.Processor.Position(dbPosition);
 
 			if (dbPosition != null)
 			{
@@ -106,7 +106,7 @@ namespace AlvaNo.Document.Sections
 				if (posID != null)
 				{
 					ulong ident = DB.Position.CreateIdent(UInt16.Parse(posID), (UInt16)prgKey);
-					_controler.DBPosition = (DB.Position)_project.DBProject.Positions[ident];
+					_processor.DBPosition = (DB.Position)_project.DBProject.Positions[ident];
 				}
 				if (Contents.Count == 0)
 				{
@@ -677,7 +677,7 @@ namespace AlvaNo.Document.Sections
 		{ 
 			get 
 			{ 
-				return _controler.DBPosition; 
+				return _processor.DBPosition; 
 			} 
 		}
 
