@@ -125,6 +125,8 @@ namespace AlvaNo.Common.Progress
 
 						done = true;
 					}
+					catch (IOException) { }
+					catch (UnauthorizedAccessException) { }
 					finally
 					{
 						zipFile.Close();
