@@ -8,7 +8,7 @@ namespace AlvaNo.Tests
 {
     /// <summary>
     /// The Extras menu's jobs through their dialogs and processors: backup and restore, settings,
-    /// conversion of an old project, page layouts, data recovery.
+    /// conversion of an old project, page layouts, data recovery; the print list's margins.
     /// </summary>
     public class ExtrasTests
     {
@@ -60,16 +60,23 @@ namespace AlvaNo.Tests
             Assert.NotNull(back);
             Assert.Equal(data, File.ReadAllBytes(back.PathAndFile));
             Assert.True(list.Delete(back));
+
+            // the backup file's name typed in instead of chosen
+            RestoreThroughTheDialog(backup, true);
+            back = list.ProjectFromName("Halle Süd");
+            Assert.NotNull(back);
+            Assert.True(list.Delete(back));
         }
 
-        /// <summary>Wiederherstellen: the file as chosen with "...", the data folder, the restore button</summary>
-        private static void RestoreThroughTheDialog(string backup)
+        /// <summary>Wiederherstellen: the file as chosen with "..." (or typed in), the data folder, the restore button</summary>
+        private static void RestoreThroughTheDialog(string backup, bool typed = false)
         {
             AlvaNo.Common.Dialog.Restore restore = new AlvaNo.Common.Dialog.Restore();
             restore.DataPath = Machine.DataPath;
             restore.Show();
-            typeof(AlvaNo.Common.Dialog.Restore).GetMethod("SetZipInfo", BindingFlags.NonPublic | BindingFlags.Instance)
-                .Invoke(restore, new object[] { backup });
+            if (!typed)
+                typeof(AlvaNo.Common.Dialog.Restore).GetMethod("SetZipInfo", BindingFlags.NonPublic | BindingFlags.Instance)
+                    .Invoke(restore, new object[] { backup });
             Field<ComboBox>(restore, "_comboSelect").Text = backup;
             Field<Button>(restore, "_buttonRestore").PerformClick();
             restore.Close();
@@ -134,8 +141,11 @@ namespace AlvaNo.Tests
                 settings.Show();
                 AlvaNo.Common.Dialog.Settings.PanelDirectories directories = Field<AlvaNo.Common.Dialog.Settings.PanelDirectories>(settings, "_panelDirectories");
                 Field<Zennelia.Controls.PathSelect>(directories, "_ctrlTmp").SelectedLocation = folder;
+                uint language = FLDisk.LanguageShell();
+                Field<Zennelia.Controls.ButtonListBar>(settings, "_listBar").SelectedItem = 2;   // Sprachen: no language folder here, empty lists
                 Field<Button>(settings, "_buttonOK").PerformClick();
                 Assert.Equal(folder, FLDisk.TmpPath);
+                Assert.Equal(language, FLDisk.LanguageShell());
 
                 AlvaNo.Common.Dialog.Settings.Settings again = new AlvaNo.Common.Dialog.Settings.Settings();
                 again.Show();
@@ -200,6 +210,49 @@ namespace AlvaNo.Tests
             Assert.NotNull(converted);
             Assert.StartsWith(Path.GetFullPath(target), Path.GetFullPath(converted.PathAndFile));
             Assert.True(list.Delete(converted));
+        }
+
+        [Fact]
+        public void ConvertWizard_AfterALookAtTheLastPage_ConvertsTheProjectTickedSince()
+        {
+            Zennelia.DB.ProjectList list = Started();
+            string first = OldProjectFile(list, "Stadel", "alt2", "PRO00002.PRO");
+            OldProjectFile(list, "Remise", "alt2", "PRO00003.PRO");
+
+            AlvaNo.Common.Dialog.ConvertWizard wizard = new AlvaNo.Common.Dialog.ConvertWizard();
+            wizard.SearchPath = Path.GetDirectoryName(first);
+            C1.Win.C1FlexGrid.C1FlexGrid projects = Field<C1.Win.C1FlexGrid.C1FlexGrid>(wizard, "_listProjects");
+            Crownwood.DotNetMagic.Controls.WizardControl pages = Field<Crownwood.DotNetMagic.Controls.WizardControl>(wizard, "_wizardControl");
+            wizard.Shown += delegate
+            {
+                int stadel = Path.GetFileName((string)projects[1, 2]) == "PRO00002.PRO" ? 1 : 2;
+                projects[stadel, 0] = true;
+                pages.SelectedIndex = 2;   // the last page lists Stadel; back, Remise instead
+                pages.SelectedIndex = 1;
+                projects[stadel, 0] = false;
+                projects[3 - stadel, 0] = true;
+                Field<Zennelia.Controls.PathSelect>(wizard, "_pathDestination").SelectedLocation = Path.Combine(Machine.Root, "neu2");
+                pages.FinishButton.PerformClick();
+            };
+            using (Machine.Answer(5, "OK", "Ja", "Yes"))
+                wizard.ShowDialog();
+
+            Assert.Null(list.ProjectFromName("Stadel"));
+            Zennelia.DB.Project converted = list.ProjectFromName("Remise");
+            Assert.NotNull(converted);
+            Assert.True(list.Delete(converted));
+        }
+
+        [Fact]
+        public void PrintList_AnEmptyOrWrongMargin_ReadsAsNone()
+        {
+            Started();
+            AlvaNo.Common.Dialog.PrintList print = new AlvaNo.Common.Dialog.PrintList();
+            Field<TextBox>(print, "_textLeft").Text = "";
+            Field<TextBox>(print, "_textTop").Text = "2 cm";
+            System.Drawing.Printing.Margins margins = print.Margins;
+            Assert.Equal(new int[] { 0, 10, 0, 15 }, new int[] { margins.Left, margins.Right, margins.Top, margins.Bottom });
+            print.Close();
         }
 
         [Fact]
