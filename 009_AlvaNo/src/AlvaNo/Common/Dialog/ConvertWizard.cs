@@ -14,14 +14,14 @@ namespace AlvaNo.Common.Dialog
 	{
 		#region Event-Deklaration
 		public delegate void ProjectsChanged (object sender, EventArgs e);
-		private static event ProjectsChanged ar;
+		private static event ProjectsChanged _projectsChanged;
 		/// <summary>
 		/// ProjectsChanged wird aufgerufen, wenn Projekte eingefügt wurden.
 		/// </summary>
 		public static event ProjectsChanged OnProjectsChanged
 		{
-			add { ar += value; }
-			remove { ar -= value; }
+			add { _projectsChanged += value; }
+			remove { _projectsChanged -= value; }
       }
 		#endregion
 
@@ -1035,8 +1035,8 @@ namespace AlvaNo.Common.Dialog
 					}
 				}
 				MainFrame.ProjectList.Refresh ( true );
-				if (ar != null)
-					ar(this, new EventArgs());
+				if (_projectsChanged != null)
+					_projectsChanged(this, new EventArgs());
 			}
 			
 			this.DialogResult = DialogResult.OK;
