@@ -780,7 +780,7 @@ namespace AlvaNo.Common.Dialog
 				string[] pfad = _stream.ToString ().Split ( '\n' );
 				foreach ( string P in pfad )
 				{
-					string ps = P.ToString ().Trim ('\r');
+					string ps = P.Trim ('\r');
 					int pos = ps.IndexOf ( @"\\" );
 					if ( pos > 0 )
 					{
@@ -826,7 +826,6 @@ namespace AlvaNo.Common.Dialog
 		
 		private void CheckDirectory ( string path, ProgessBusy progress )
 		{
-			bool looking = true;
 			string[] dirs;
 			try
 			{
@@ -845,10 +844,9 @@ namespace AlvaNo.Common.Dialog
 					_stream = null;
 					return;
 				}
-				string name = ( string ) dirs [ i ];
-				CheckDirectory ( name, progress );
+				CheckDirectory ( dirs [ i ], progress );
 			}
-			if ( looking && _stream != null )
+			if ( _stream != null )
 			{
 				string sf = Zennelia.API.DB.Interface.Project.GetStreamPRO ( path, false );
 				_stream.Append ( sf );
