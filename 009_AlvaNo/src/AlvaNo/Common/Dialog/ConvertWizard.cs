@@ -784,7 +784,7 @@ namespace AlvaNo.Common.Dialog
 					int pos = ps.IndexOf ( @"\\" );
 					if ( pos > 0 )
 					{
-						string fliePath = ps.Substring ( 0, pos );
+						string projectName = ps.Substring ( 0, pos );
 						pos += 2;
 						string file = ps.Substring ( pos );
 						if ( File.Exists ( file ) )
@@ -792,7 +792,7 @@ namespace AlvaNo.Common.Dialog
 							C1.Win.C1FlexGrid.Row r = _listProjects.Rows.Add();
 							r.UserData = file;
 							_listProjects [ r.Index, 0 ] = false;
-							_listProjects [ r.Index, 1 ] = fliePath;
+							_listProjects [ r.Index, 1 ] = projectName;
 							_listProjects [ r.Index, 2 ] = file;
 						}
 					}
