@@ -157,8 +157,6 @@ namespace AlvaNo
 					Position position = project.Position((ushort)slotMsg.PosIdFrom,(ushort)slotMsg.ProgramKey);
 					
 
-					StringBuilder sb = new StringBuilder(256);
-
 					switch (action)
 					{
 						case Action.PositionSave:
