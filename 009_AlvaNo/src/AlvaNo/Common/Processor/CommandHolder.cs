@@ -8,8 +8,6 @@ namespace AlvaNo.Common.Processor
 {
 	public class CommandHolder
 	{	
-		private static SortedList _empty = new SortedList();
-
 		protected SortedList _commands;
 
 		public CommandHolder()
