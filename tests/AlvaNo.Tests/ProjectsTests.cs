@@ -243,10 +243,13 @@ namespace AlvaNo.Tests
 
             processor = new AlvaNo.Common.Processor.Position(position);
             processor.Lock(false);
+            string tenth = project.FilePath + position.FileIdent + "0.XML";   // a file of position 10
+            File.WriteAllText(tenth, "");
             using (new Answers<Form>(null, "Yes"))
                 processor.Delete();
             Assert.Null(project.Position("Position 1", 101));
             Assert.False(File.Exists(project.FilePath + position.FileIdent + ".XML"));
+            Assert.True(File.Exists(tenth));
         }
 
         [Fact]
