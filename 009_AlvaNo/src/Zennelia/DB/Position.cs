@@ -382,9 +382,9 @@ namespace Zennelia.DB
             exchange.TmpPath = Zennelia.API.FLDisk.TmpPath;
             exchange.PositionName = this.Name;
 
-            FLProgram read_frdx = _project.ProgramList[PrgKey];
-            if (read_frdx != null)
-                exchange.ProgramName = read_frdx.Name;
+            FLProgram program = _project.ProgramList[PrgKey];
+            if (program != null)
+                exchange.ProgramName = program.Name;
 
             exchange.Author = this.Project.Author;
 
@@ -427,11 +427,11 @@ namespace Zennelia.DB
         {
             get
             {
-                FLProgram read_frdx = _project.ProgramList[PrgKey];
-                if (read_frdx == null)
+                FLProgram program = _project.ProgramList[PrgKey];
+                if (program == null)
                     return ID.ToString();
 
-                return read_frdx.Name + "_" + ID.ToString();
+                return program.Name + "_" + ID.ToString();
             }
         }
 
