@@ -1007,6 +1007,7 @@ namespace AlvaNo.Programmes
 		//-------------------------------------------
 		private void _listProgram_DragOver(object sender, System.Windows.Forms.DragEventArgs e)
 		{
+			e.Effect=DragDropEffects.None;
 			TreeNode node=this._treeGroup.SelectedNode;
 			if(node!=null && node.Tag!=null)
 			{
