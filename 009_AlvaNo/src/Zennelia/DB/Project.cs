@@ -679,16 +679,16 @@ namespace Zennelia.DB
 				if (reader.Open(this.PathAndFile, true))
 				{
                     short recordState = reader.Read(-1);
-					short romNumber   = prgKey;
+					short programKey   = prgKey;
 					while (recordState > 0)
 					{
 						if (prgKey==K_WILD)
 						{
                             short group = 0, number = prgKey;
                             reader.GetKeys(ref group, ref number);
-                            romNumber = number;
+                            programKey = number;
 						}
-						UInt64 ident = Zennelia.DB.Position.CreateIdent(reader._record.Base.Id, (ushort) romNumber);
+						UInt64 ident = Zennelia.DB.Position.CreateIdent(reader._record.Base.Id, (ushort) programKey);
 						if ((refresh) && (_positions.ContainsKey(ident)))
 						{
 							Position position = _positions[ident] as Position;
@@ -698,7 +698,7 @@ namespace Zennelia.DB
 						else if (ident!=0)
 						{
 							Position position = new Position(this, ref reader._record,
-								(ushort) romNumber);
+								(ushort) programKey);
 							positions[ident] = position;
 						}
 						recordState = reader.ReadNext();
