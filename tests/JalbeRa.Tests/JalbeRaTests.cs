@@ -161,6 +161,31 @@ namespace JalbeRa.Tests
             Assert.False(zip.ZIP_Exist("FCC.exe"));
         }
 
+        // an INI catalogue as older media and installations have it: a group section without HasData
+        [Fact]
+        public void StartupAnalysis_ReadsAnIniCatalogue()
+        {
+            InstallPath dirs = Medium("startupini");
+            File.Delete(Path.Combine(dirs.Service, "FLKeys.XML"));
+            File.WriteAllText(Path.Combine(dirs.Service, "FLKeys.INI"), "[HEADER]\nID=2026120\nVersion=Release-2026.1\nDatum=01.12.2026\n" +
+                "[GRP1]\nGruppe=1\nName=Allgemein\n[PRG1]\nDBKey=101\nPrg=GR\nName=GalnoRio\nExeName=GalnoRio.exe\nGruppe=1\nVersion=12/26\n");
+            PreInstaller pre = new PreInstaller { FLDIR = dirs };
+            Assert.Equal(0, pre.GetError());
+            Assert.Equal(new[] { 101 }, pre.flKeys.PrgList.Keys);
+        }
+
+        // the data root is cut back to the folder above Basis, User, Tmp, Daten or Projekte, and only there
+        [Fact]
+        public void DataRoot_TakesTheChosenFolderAndItsSubfolders()
+        {
+            InstallPath dirs = new InstallPath(Root);
+            string root = Path.Combine(Root, "Users", "anna", "Zennelia");
+            dirs.ROOT = root;
+            Assert.Equal(Path.Combine(root, "Basis"), dirs.BASE);
+            dirs.ROOT = Path.Combine(root, "Daten");
+            Assert.Equal(Path.Combine(root, "Tmp"), dirs.TEMP);
+        }
+
         [Theory]
         [InlineData(1, FLConst.ERR_NOT_SSV)]  // a licence file that cannot be read is no SSV licence
         [InlineData(2, FLConst.ERR_2FLZ)]     // only one licence file on the medium
@@ -390,18 +415,20 @@ namespace JalbeRa.Tests
             }
         }
 
-        [Fact]
-        public void ExtrasDialog_HandsBackLanguagesDatabaseUpdateModeAndCleanUp()
+        [Theory]
+        [InlineData(1031, 1033, 1031, 1033)]
+        [InlineData(127, 127, 1031, 1031)]    // LANG=C, a language outside the list: the first one
+        public void ExtrasDialog_HandsBackLanguagesDatabaseUpdateModeAndCleanUp(int shell, int output, int shellBack, int outputBack)
         {
             using (ExtrasDlg dialog = new ExtrasDlg())
             {
                 dialog.FIREBIRD = false;
-                dialog.SetValues(1031, 1033, true, "server", true, false);
+                dialog.SetValues(shell, output, true, "server", true, false);
                 int lcidIn, lcidOut;
                 bool server, update, cleanUp;
                 string name;
                 dialog.GetValues(out lcidIn, out lcidOut, out server, out name, out update, out cleanUp);
-                Assert.Equal(new object[] { 1031, 1033, false, "", true, false }, new object[] { lcidIn, lcidOut, server, name, update, cleanUp });
+                Assert.Equal(new object[] { shellBack, outputBack, false, "", true, false }, new object[] { lcidIn, lcidOut, server, name, update, cleanUp });
             }
         }
 
