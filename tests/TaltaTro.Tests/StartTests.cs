@@ -15,11 +15,11 @@ namespace TaltaTro.Tests
         {
             string folder = Path.Combine(Path.GetTempPath(), "TaltaTro.Tests." + Guid.NewGuid().ToString("N"));
             Directory.CreateDirectory(Path.Combine(folder, "sub"));
-            foreach (string file in new[] { "FL.Tools.dll", "sub/FL.Base.DLL", "C1.Win.dll", "sub/C1.Zip.dll", "Other.dll", "FL.Notes.txt" })
+            foreach (string file in new[] { "FL.Tools.dll", "sub/FL.Base.DLL", "C1.Win.dll", "C1.Slow.dll", "sub/C1.Zip.dll", "Other.dll", "FL.Notes.txt" })
                 File.WriteAllText(Path.Combine(folder, file), "");
-            // A GACUtil.EXE of the test's own that writes down what it is given.
+            // A GACUtil.EXE of the test's own that writes down what it is given; C1.Slow.dll takes it longer than TaltaTro waits.
             string log = Path.Combine(folder, "gacutil.log");
-            File.WriteAllText(Path.Combine(folder, "GACUtil.EXE"), "#!/bin/sh\necho \"$@\" >> '" + log + "'\n");
+            File.WriteAllText(Path.Combine(folder, "GACUtil.EXE"), "#!/bin/sh\necho \"$@\" >> '" + log + "'\ncase \"$2\" in *Slow*) sleep 5;; esac\n");
             Process.Start("chmod", "+x \"" + Path.Combine(folder, "GACUtil.EXE") + "\"").WaitForExit();
 
             var start = new ProcessStartInfo("mono", "\"" + Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TaltaTro.exe") + "\"") { WorkingDirectory = folder, UseShellExecute = false };
@@ -33,6 +33,7 @@ namespace TaltaTro.Tests
             Array.Sort(calls);
             Assert.Equal(new[]
             {
+                "/if " + Path.Combine(folder, "C1.Slow.dll"),
                 "/if " + Path.Combine(folder, "C1.Win.dll"),
                 "/if " + Path.Combine(folder, "FL.Tools.dll"),
                 "/if " + Path.Combine(folder, "sub/FL.Base.DLL"),
