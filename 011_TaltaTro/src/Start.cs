@@ -51,7 +51,6 @@ namespace TaltaTro
         private static int ServiceLoadToGAC()
         {
             string[] files;
-            int iAnswer = 0;
             string path = Environment.CurrentDirectory;
             try
             {
@@ -67,7 +66,7 @@ namespace TaltaTro
 
             LoadToGAC(files);
             
-            return iAnswer;
+            return 0;
         }
 
         // "*.DLL" in any case: file names are case-sensitive on Linux.
@@ -78,12 +77,9 @@ namespace TaltaTro
 
         private static void LoadToGAC(string[] files)
         {
-            string s;
-            string[] loopTo = files;
-            for (int index = 0, loopTo1 = loopTo.Length; (index < loopTo1); index++)
+            for (int index = 0; index < files.Length; index++)
             {
-                s = loopTo[index];
-                AssAddToCache(s, false);
+                AssAddToCache(files[index], false);
             }
 
         }
@@ -101,8 +97,7 @@ namespace TaltaTro
 
             catch (Exception ex)
             {
-                Exception exc = ex;
-                Interaction.MsgBox(exc.Message, MsgBoxStyle.OkOnly, null);
+                Interaction.MsgBox(ex.Message, MsgBoxStyle.OkOnly, null);
                 isAdmin = false;
             }
 
