@@ -1661,13 +1661,13 @@ namespace JALDERO.Install
 			int last = 11;
 			while (_FLError == 0 && i++ < last) {
 				switch (i) {
-					case 1: _FLError = _PreInstaller.FLProcessActive() ? -50 : 0; break;
-					case 2: _FLError = FLServer_Test() ? 0 : -47; break;
+					case 1: _FLError = _PreInstaller.FLProcessActive() ? FLConst.ERR_FLAKTIV : 0; break;
+					case 2: _FLError = FLServer_Test() ? 0 : FLConst.ERR_FLSERVER; break;
 					case 3: _FLError = MediumTest(); break;
 					case 4: 
 						if (!FLDIRS.CheckAndCreate(FLDIRS.EXE)) 
 						{ 
-							_FLError = -31; 
+							_FLError = FLConst.ERR_EXE; 
 							DoAddDetailLog(FLDIRS.EXE, JALDERO.Install.Properties.Resources.createUnpossible); 
 							DoAddMessageLog(JALDERO.Install.Properties.Resources.installNotPossible); 
 						} 
@@ -1675,7 +1675,7 @@ namespace JALDERO.Install
 					case 5: 
 						if (!FLDIRS.CheckAndCreate(FLDIRS.ROOT)) 
 						{ 
-							_FLError = -32; 
+							_FLError = FLConst.ERR_ROOT; 
 							DoAddDetailLog(FLDIRS.ROOT, JALDERO.Install.Properties.Resources.createUnpossible); 
 							DoAddMessageLog(JALDERO.Install.Properties.Resources.installNotPossible); 
 						} 
@@ -1683,7 +1683,7 @@ namespace JALDERO.Install
 					case 6: 
 						if (!FLDIRS.CheckAndCreate(FLDIRS.BASE)) 
 						{ 
-							_FLError = -33; 
+							_FLError = FLConst.ERR_BASE; 
 							DoAddDetailLog(FLDIRS.BASE, JALDERO.Install.Properties.Resources.createUnpossible); 
 							DoAddMessageLog(JALDERO.Install.Properties.Resources.installNotPossible); 
 						} 
@@ -1691,14 +1691,14 @@ namespace JALDERO.Install
 					case 7: 
 						if (!FLDIRS.CheckAndCreate(FLDIRS.USERS)) 
 						{ 
-							_FLError = -34; 
+							_FLError = FLConst.ERR_USER; 
 							DoAddDetailLog(FLDIRS.USERS, JALDERO.Install.Properties.Resources.createUnpossible); 
 							DoAddMessageLog(JALDERO.Install.Properties.Resources.installNotPossible); 
 						} 
 						break;
 					case 8: _FLError = _reg.IsZenneliaAktuell(); break;
 					case 9: _FLError = _reg.CheckAll(_log); break;
-					case 10: if (_server && !Firebird_ServerOK()) _FLError = -51; break;
+					case 10: if (_server && !Firebird_ServerOK()) _FLError = FLConst.ERR_FIREBIRD; break;
 				}
 			}
 			if (i > 0) _checkError = _FLError;
@@ -2040,7 +2040,7 @@ namespace JALDERO.Install
 			{
 				if (!File.Exists(Path.Combine(FLDIRS.Zennelia, "FLInstall.zip")))
 				{
-					info = -15;
+					info = FLConst.ERR_NO_ZIP;
 					DoAddMessageLog("Medium Test:", JALDERO.Install.Properties.Resources.zenneliaFailed);
 					DoAddMessageLog("FLInstall.zip", JALDERO.Install.Properties.Resources.notFound);
 					if (!Directory.Exists(FLDIRS.Install))
@@ -2054,7 +2054,7 @@ namespace JALDERO.Install
 			{
 				DoAddMessageLog("Medium Test:", JALDERO.Install.Properties.Resources.zenneliaFailed);
 				DoAddMessageLog(FLDIRS.Zennelia, JALDERO.Install.Properties.Resources.notFound);
-				info = -1;
+				info = FLConst.ERR_NO_DIR;
 			}
 			if (info == 0 && !FLDIRS.EXERoot.StartsWith("//") && !FLDIRS.EXERoot.StartsWith("\\\\"))
 			{
@@ -2237,7 +2237,7 @@ namespace JALDERO.Install
 				Msg += String.Format("\n{0,-25} \t {1, 15} MB", JALDERO.Install.Properties.Resources.required, required);
 				Msg = Msg + "\n\n" + JALDERO.Install.Properties.Resources.freespace;
 				MessageBox.Show(Msg);
-				return -45;
+				return FLConst.ERR_NO_SPACE;
 			}
 
 			return 0;

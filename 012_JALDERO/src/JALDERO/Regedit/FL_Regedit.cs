@@ -866,7 +866,7 @@ namespace JALDERO.Regedit
             int Errors = 0;
             if (EXEPATH.Length > 2 && (!EXEPATH.ToLower().Contains(@"Zennelia.Aktuell".ToLower())))
             {
-                Errors = -31;
+                Errors = FLConst.ERR_EXE;
             }
             return Errors;
         }
@@ -880,19 +880,19 @@ namespace JALDERO.Regedit
                 if (log != null)
                 {
                     bOk = false;
-                    log.Add(FLConst.GetErrStr(-31));
+                    log.Add(FLConst.GetErrStr(FLConst.ERR_EXE));
                     log.Add(string.Format("{0,-12} \t {1,-12}\t'{2}'", "", "ExePath  =", EXEPATH));
                     log.Add(string.Format("{0,-12} \t {1,-12}\t'{2}'", "#", "ExePath  =", EXEPATH));
                 }
                 else
-                    return -31;
+                    return FLConst.ERR_EXE;
             }
             if (!CheckAndCreate(BASEPATH))
             {
                 if (log != null)
                 {
                     bOk = false;
-                    log.Add(FLConst.GetErrStr(-33));
+                    log.Add(FLConst.GetErrStr(FLConst.ERR_BASE));
                     log.Add(string.Format("{0,-12} \t {1,-12}\t'{2}'", "", "BasePath  =", BASEPATH));
                     log.Add(string.Format("{0,-12} \t {1,-12}\t'{2}'", "#", "BasePath  =", BASEPATH));
                 }
@@ -903,7 +903,7 @@ namespace JALDERO.Regedit
                 if (log != null)
                 {
                     bOk = false;
-                    log.Add(FLConst.GetErrStr(-34));
+                    log.Add(FLConst.GetErrStr(FLConst.ERR_USER));
                     log.Add(string.Format("{0,-12} \t {1,-12}\t'{2}'", "", "UserPath  =", USERPATH));
                     log.Add(string.Format("{0,-12} \t {1,-12}\t'{2}'", "#", "UserPath  =", USERPATH));
                 }
@@ -911,14 +911,14 @@ namespace JALDERO.Regedit
             }
 
             if (!bOk)
-                return -30;
+                return FLConst.ERR_REG_FALSE;
 
             if (EXEPATH.Length > 2)
             {
-                if (IsSpecial(EXEPATH)) Errors = -36;
-                if (DATAPATH.ToLower() == EXEPATH.ToLower()) Errors = -37;
+                if (IsSpecial(EXEPATH)) Errors = FLConst.ERR_EXE_SPECIAL;
+                if (DATAPATH.ToLower() == EXEPATH.ToLower()) Errors = FLConst.ERR_DATA_EXE;
 
-                if (BASEPATH.ToLower() == EXEPATH.ToLower()) Errors = -39;
+                if (BASEPATH.ToLower() == EXEPATH.ToLower()) Errors = FLConst.ERR_BASE_EXE;
 
                 if (USERPATH.ToLower() == EXEPATH.ToLower())
                 {
