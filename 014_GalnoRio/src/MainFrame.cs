@@ -27,7 +27,7 @@ namespace GalnoRio
     public class MainFrame : C1RibbonForm, IPersistent
     {
         private const string ZenneliaSetupLog = "ZenneliaSetup.log";
-        private const string JalbeRaog = "JalbeRa.log";
+        private const string JalbeRaLog = "JalbeRa.log";
         private const string ZenneliaConfigLog = "ZenneliaConfig.log";
 
         private bool _checkState = false;
@@ -446,7 +446,7 @@ namespace GalnoRio
             List<string> lst = new List<string>(3);
             string path = Zennelia.Environment.ExePath;
             string fileSetup = Path.Combine(path, ZenneliaSetupLog);
-            string fileInstal = Path.Combine(path, JalbeRaog);
+            string fileInstal = Path.Combine(path, JalbeRaLog);
             string fileConfig = Path.Combine(path, ZenneliaConfigLog);
             if (File.Exists(fileSetup))
                 lst.Add(fileSetup);
