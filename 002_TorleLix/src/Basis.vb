@@ -384,7 +384,7 @@ Module Basis
         Dim targetFile As String = Addpath(GlobalDefinition.m_PathProgram, "FLDB900.DLL")
         Try
             System.IO.File.Copy(sourceFile, targetFile, True)
-            GlobalDefinition.m_dbStatus = 1
+            GlobalDefinition.m_dbStatus = mC_dbfirebird
             GlobalDefinition.m_programStart = "fcc.exe"
         Catch ex As Exception
             AddInfo(ex.Message, messageBox)
@@ -398,7 +398,7 @@ Module Basis
         Dim targetFile As String = Addpath(GlobalDefinition.m_PathProgram, "FLDB900.DLL")
         Try
             System.IO.File.Copy(sourceFile, targetFile, True)
-            GlobalDefinition.m_dbStatus = 2
+            GlobalDefinition.m_dbStatus = mC_dbStandard
             GlobalDefinition.m_programStart = "flexplorer.exe"
         Catch ex As Exception
             AddInfo(ex.Message, messageBox)
@@ -412,7 +412,7 @@ Module Basis
         Dim targetFile As String = Addpath(GlobalDefinition.m_PathProgram, "FLDB900.DLL")
         Try
             System.IO.File.Copy(sourceFile, targetFile, True)
-            GlobalDefinition.m_dbStatus = 3
+            GlobalDefinition.m_dbStatus = mC_dbManager
             GlobalDefinition.m_programStart = "alvano.exe"
         Catch ex As Exception
             AddInfo(ex.Message, messageBox)

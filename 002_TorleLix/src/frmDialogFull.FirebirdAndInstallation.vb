@@ -115,7 +115,7 @@ Partial Friend Class frmDialogFull
 
         Try
             File.Copy(sourceFile, targetFile, True)
-            m_dbStatus = 1
+            m_dbStatus = mC_dbfirebird
             m_programStart = "fcc.exe"
         Catch ex As Exception
             ZenneliaProcessMessage(ex.Message)
@@ -361,7 +361,7 @@ Partial Friend Class frmDialogFull
 
         Try
             File.Copy(sourceFile, targetFile, True)
-            m_dbStatus = 2
+            m_dbStatus = mC_dbStandard
             m_programStart = "flexplorer.exe"
         Catch ex As Exception
             ZenneliaProcessMessage(ex.Message)
@@ -383,7 +383,7 @@ Partial Friend Class frmDialogFull
 
         Try
             File.Copy(sourceFile, targetFile, True)
-            m_dbStatus = 3
+            m_dbStatus = mC_dbManager
             m_programStart = "alvano.exe"
         Catch ex As Exception
             ZenneliaProcessMessage(ex.Message)

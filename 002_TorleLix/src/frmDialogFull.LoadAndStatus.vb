@@ -138,7 +138,7 @@ Partial Class frmDialogFull
                 Case "tabDataBaseSelection".ToLower
                     ' Database tabs are kept only in DBx mode (m_dbStatus 1) when CheckFCC
                     ' succeeds. Otherwise an empty tag marks them for removal below.
-                    If CheckFCC() And m_dbStatus = 1 Then
+                    If CheckFCC() And m_dbStatus = mC_dbfirebird Then
                         tp.Tag = "STA;PRO;ALL"
                         mTabCountALL += 1 : mTabCountPRO += 1 : mTabCountSTA += 1
                     Else
@@ -158,7 +158,7 @@ Partial Class frmDialogFull
                     mTabCountALL += 1 : mTabCountPRO += 1
                 Case "tabDataBaseServer".ToLower
                     ' Only NETServer, package FCC.SERVER service is a control center server
-                    If CheckFCC() And m_dbStatus = 1 Then
+                    If CheckFCC() And m_dbStatus = mC_dbfirebird Then
                         tp.Tag = "ALL"
                         mTabCountALL += 1
                     Else
@@ -243,7 +243,7 @@ Partial Class frmDialogFull
         rbTabsStandard.PerformClick()
         ' A status of -1 here is left over after the ping and install attempts in SetStatus. The
         ' start button stays off and the view switches to the second tab.
-        If (m_Firebird_Status = -1) And m_dbStatus = 1 Then
+        If (m_Firebird_Status = -1) And m_dbStatus = mC_dbfirebird Then
             ' Wechsel in den FCC Tab, sobald der Scanvorgang abgeschlossen ist
             cmdFCC.Enabled = False
             tbc.TabPages(1).Show()
@@ -477,26 +477,26 @@ Partial Class frmDialogFull
     ''' </summary>
     Private Sub DBClickSelection()
         Select Case m_dbStatus
-            Case 0
+            Case mc_dbNothing
                 rbNothing.PerformClick()
-            Case 2
+            Case mC_dbStandard
                 rb900.PerformClick()
-            Case 3
+            Case mC_dbManager
                 rb901.PerformClick()
-            Case 1
+            Case mC_dbfirebird
                 rbDBx.PerformClick()
         End Select
     End Sub
 
     Private Sub DBSetSelection()
         Select Case m_dbStatus
-            Case 0
+            Case mc_dbNothing
                 rbNothing.Checked = True
-            Case 2
+            Case mC_dbStandard
                 rb900.Checked = True
-            Case 3
+            Case mC_dbManager
                 rb901.Checked = True
-            Case 1
+            Case mC_dbfirebird
                 rbDBx.Checked = True
         End Select
     End Sub
@@ -544,7 +544,7 @@ Partial Class frmDialogFull
         m_dbStatus = -1
         ' no database installaion available
         If Not fiDB900.Exists Then
-            m_dbStatus = 0
+            m_dbStatus = mc_dbNothing
             m_InstallStatus = 1
             SetNoInstallation(True)
             Return
@@ -577,17 +577,17 @@ Partial Class frmDialogFull
             If fiDB901.Exists Then
                 ' 901 Installation, use filesize for checking
                 If fiDB900.Length = fiDB901.Length Then
-                    m_dbStatus = 3
+                    m_dbStatus = mC_dbManager
                 Else
-                    m_dbStatus = 2
+                    m_dbStatus = mC_dbStandard
                 End If
             Else
-                m_dbStatus = 2
+                m_dbStatus = mC_dbStandard
             End If
 
 
         ElseIf fiDBx.Exists Then
-            m_dbStatus = 1
+            m_dbStatus = mC_dbfirebird
         End If
         ' Only three conditions possible
         If m_dbStatus < 0 Then
@@ -622,7 +622,7 @@ Partial Class frmDialogFull
         ListServerService.Items.Clear()
         rbNothing.Enabled = False
         Select Case m_dbStatus
-            Case 0 'Keine Datenbankinstallation
+            Case mc_dbNothing 'Keine Datenbankinstallation
                 rbNothing.Checked = True
                 rbNothing.Enabled = True
                 ListServerService.Items.Add(My.Resources.UserInfo_JalbeRaationNichtOK)
@@ -631,17 +631,17 @@ Partial Class frmDialogFull
                 rbDBx.Enabled = False
                 cmdFCC.Text = ""
                 cmdFCC.Enabled = False
-            Case 2
+            Case mC_dbStandard
                 rb900.Checked = True
                 ListServerService.Items.Add(My.Resources.UserInfo_Service_Nicht_Erforderlich)
                 m_programStart = "flexplorer.exe"
                 cmdFCC.Text = My.Resources.Start_Explorer
-            Case 3
+            Case mC_dbManager
                 rb901.Checked = True
                 ListServerService.Items.Add(My.Resources.UserInfo_BasisverzeichnisLeer)
                 m_programStart = "alvano.exe"
                 cmdFCC.Text = My.Resources.Start_Manager
-            Case 1
+            Case mC_dbfirebird
                 rbDBx.Checked = True
                 cbServer.Visible = True
                 cmdServerRemove.Visible = True
@@ -672,7 +672,7 @@ Partial Class frmDialogFull
 
     Private Sub SetControlStatus(ByVal installstatus As Integer)
 
-        If (m_dbStatus = 1) Then
+        If (m_dbStatus = mC_dbfirebird) Then
             PanelServerSettings.Visible = True
         Else
             PanelServerSettings.Visible = False
@@ -690,7 +690,7 @@ Partial Class frmDialogFull
         '
         ' Show Admin Control Panel
         '
-        If m_dbStatus = 1 Then
+        If m_dbStatus = mC_dbfirebird Then
             cmdAdminInfo.Visible = Not cmdFCC.Enabled
 
         End If
@@ -843,9 +843,9 @@ Partial Class frmDialogFull
         '
         If result = Windows.Forms.DialogResult.No Then
             Select Case m_dbStatus
-                Case 2
+                Case mC_dbStandard
                     rb900.PerformClick()
-                Case 3
+                Case mC_dbManager
                     rb901.PerformClick()
             End Select
 
