@@ -572,7 +572,7 @@ Partial Class frmDialogFull
         ' An FLDB900.DLL larger than 700000 bytes counts as a 900 family install. If FLDB901.DLL
         ' has the same length, for example both 812345 bytes, the 901 variant is taken as active.
         ' Otherwise the DBx DLL decides, and without it m_dbStatus stays -1.
-        If fiDB900.Length > 700000 Then
+        If fiDB900.Length > mc_db900minLength Then
             ' 900 Installation
             If fiDB901.Exists Then
                 ' 901 Installation, use filesize for checking
