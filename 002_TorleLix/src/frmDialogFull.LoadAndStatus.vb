@@ -531,7 +531,7 @@ Partial Class frmDialogFull
         ' Ist C/S installiert?
         '
         If m_PathProgram = "" Then
-            m_InstallStatus = 1
+            m_InstallStatus = mC_Install_Status_NoInstallation
             SetNoInstallation(True)
             Return
         End If
@@ -545,7 +545,7 @@ Partial Class frmDialogFull
         ' no database installaion available
         If Not fiDB900.Exists Then
             m_dbStatus = mc_dbNothing
-            m_InstallStatus = 1
+            m_InstallStatus = mC_Install_Status_NoInstallation
             SetNoInstallation(True)
             Return
         Else
@@ -592,10 +592,10 @@ Partial Class frmDialogFull
         ' Only three conditions possible
         If m_dbStatus < 0 Then
             ' error status
-            m_InstallStatus = 3
+            m_InstallStatus = mC_Install_Status_Undefined
         Else
             ' standard or database select
-            m_InstallStatus = 2
+            m_InstallStatus = mC_Install_Status_OK
         End If
 
     End Sub
@@ -605,7 +605,7 @@ Partial Class frmDialogFull
         SetControlStatus(m_InstallStatus)
 
         Select Case m_InstallStatus
-            Case 1
+            Case mC_Install_Status_NoInstallation
                 Return
             Case Else
         End Select
@@ -775,7 +775,7 @@ Partial Class frmDialogFull
 
     Private Sub SetListeDLL()
         ' Status 1 means there is no program path, so there is no folder to scan.
-        If m_InstallStatus = 1 Then Exit Sub
+        If m_InstallStatus = mC_Install_Status_NoInstallation Then Exit Sub
 
         Dim i As Int32
         Dim strdll() As String
