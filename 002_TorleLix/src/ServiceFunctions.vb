@@ -798,7 +798,7 @@ Module ServiceFunctions
         'Test auf FireBird-Installation. Socket
         If GlobalFunctions.ConnectSocket(instance, serverObj.fireBirdPort) = True Then
 
-            GlobalDefinition.m_Firebird_Status = 1
+            GlobalDefinition.m_Firebird_Status = mC_Firebird_Available
 
             If serverObj.localComputer = 1 Then
                 'lokale Datenbank
@@ -819,7 +819,7 @@ Module ServiceFunctions
             m = m.Replace("%s", serverObj.fireBirdPort.ToString)
             messagebox.Items.Add(m)
             FirebirdActive = False
-            GlobalDefinition.m_Firebird_Status = -1
+            GlobalDefinition.m_Firebird_Status = mC_Firebird_Not_Available
             Return -1
 
         End If
@@ -858,13 +858,13 @@ Module ServiceFunctions
                     serviceFirebird = X
                     Select Case X.Status
                         Case ServiceControllerStatus.Running
-                            GlobalDefinition.m_Firebird_Status = 1
+                            GlobalDefinition.m_Firebird_Status = mC_Firebird_Available
                         Case ServiceControllerStatus.Stopped
                             Dim firebirdClass As New clsFirebird(GlobalFunctions.GetFBInstallPath, messagebox)
                             If firebirdClass.StartService() <> 0 Then
-                                GlobalDefinition.m_Firebird_Status = 2
+                                GlobalDefinition.m_Firebird_Status = mC_Firebird_Stopped
                             Else
-                                GlobalDefinition.m_Firebird_Status = 1
+                                GlobalDefinition.m_Firebird_Status = mC_Firebird_Available
                             End If
                     End Select
                 End If
@@ -877,20 +877,20 @@ Module ServiceFunctions
             messagebox.Items.Add(m)
         Else
             Select Case GlobalDefinition.m_Firebird_Status
-                Case 2
+                Case mC_Firebird_Stopped
                     m = My.Resources.dbCheck_Database_Firebird_Installed_But_Not_Active
                     messagebox.Items.Add(m)
                     m = My.Resources.dbCheck_Database_Firebird_Start_Manually
                     messagebox.Items.Add(m)
                     Exit Select
-                Case 1
+                Case mC_Firebird_Available
                     m = My.Resources.dbCheck_Database_Name_Of_Service & serviceFirebird.ServiceName & ">"
                     messagebox.Items.Add(m)
             End Select
         End If
 
         ServerSelected = True
-        If GlobalDefinition.m_Firebird_Status <> 1 Then
+        If GlobalDefinition.m_Firebird_Status <> mC_Firebird_Available Then
             ServerSelected = False
         End If
 
@@ -970,7 +970,7 @@ Module ServiceFunctions
         Dim m As String
         Dim ex As Exception
 
-        If GlobalDefinition.m_Firebird_Status <> 1 Then Return False
+        If GlobalDefinition.m_Firebird_Status <> mC_Firebird_Available Then Return False
         If GlobalDefinition.m_FirebirdZenneliaUser = False Then Exit Function
 
         connectionFB = New FirebirdSql.Data.FirebirdClient.FbConnection()
@@ -1009,7 +1009,7 @@ Module ServiceFunctions
         Dim ex As Exception
         Dim m As String
 
-        If GlobalDefinition.m_Firebird_Status <> 1 Then Exit Sub
+        If GlobalDefinition.m_Firebird_Status <> mC_Firebird_Available Then Exit Sub
 
         'Zennelia-Datenbank-Datei auf Existenz prüfen
         m = My.Resources.dbZenneliaCheck_001

@@ -170,7 +170,7 @@ Partial Friend Class frmDialogFull
     Private Sub SetServerUserInfo()
         ' The list is left untouched when m_Firebird_Status is -1; with no current server it is
         ' cleared and stays empty.
-        If m_Firebird_Status = -1 Then Exit Sub
+        If m_Firebird_Status = mC_Firebird_Not_Available Then Exit Sub
         ListServerService.Items.Clear()
 
         If m_CurrentServer Is Nothing Then Exit Sub

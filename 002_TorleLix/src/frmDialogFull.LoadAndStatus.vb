@@ -243,7 +243,7 @@ Partial Class frmDialogFull
         rbTabsStandard.PerformClick()
         ' A status of -1 here is left over after the ping and install attempts in SetStatus. The
         ' start button stays off and the view switches to the second tab.
-        If (m_Firebird_Status = -1) And m_dbStatus = mC_dbfirebird Then
+        If (m_Firebird_Status = mC_Firebird_Not_Available) And m_dbStatus = mC_dbfirebird Then
             ' Wechsel in den FCC Tab, sobald der Scanvorgang abgeschlossen ist
             cmdFCC.Enabled = False
             tbc.TabPages(1).Show()
@@ -648,7 +648,7 @@ Partial Class frmDialogFull
                 cmdFCC.Text = My.Resources.Start_Control_Center
                 cmdFCC.Enabled = True
                 PingAction()
-                If m_Firebird_Status = -1 Then
+                If m_Firebird_Status = mC_Firebird_Not_Available Then
                     ' The form is repainted before the install call. The ping is then forced to
                     ' run again by clearing m_LastPingAction.
                     Me.Refresh()
