@@ -15,7 +15,7 @@ Class ServerInfo
     Public enableAlias As Integer = 0             'Aliasverwaltung wird mit Config erledigt
     Public projectFolderPath As String = Nothing  'Pfad zum Projektordner
     Public localComputer As Integer = 0           'Server läuft auf lokalem Computer
-    Public fireBirdPort As Integer = 3050         'Standardwert
+    Public fireBirdPort As Integer = mC_FB_DefaultPort 'Standardwert
     'InstallKey
     Public ServerKey As String
     Public ZenneliaServer As Integer = 0               'kennzeichnet, ob der Firebirdserver von Zennelia installiert wurde
@@ -204,7 +204,7 @@ Class ServerInfo
         useAlias = CInt(ValueFromReg(Keyname, "useAlias", CStr(0)))
         enableAlias = CInt(ValueFromReg(Keyname, "enableAlias", CStr(0)))
         localComputer = CInt(ValueFromReg(Keyname, "localComputer", CStr(0)))
-        fireBirdPort = CInt(ValueFromReg(Keyname, "FirebirdPort", CStr(3050)))
+        fireBirdPort = CInt(ValueFromReg(Keyname, "FirebirdPort", CStr(mC_FB_DefaultPort)))
         ZenneliaServer = CInt(ValueFromReg(Keyname, "ZenneliaServer", CStr(0)))
         'Wenn keine Datenbankpfade vorliegen, Defaultwerte anlegen (wenn alter Server.mdb Eintrag o.ä.)
         If projectFolderPath Is Nothing Or dbDataFile Is Nothing Then
