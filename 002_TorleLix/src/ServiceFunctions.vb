@@ -639,7 +639,7 @@ Module ServiceFunctions
         p.process.StartInfo.CreateNoWindow = True
         p.process.StartInfo.UseShellExecute = False
         p.process.Start()
-        p.process.WaitForExit(60000)
+        p.process.WaitForExit(mC_ProcessWaitTimeMax)
 
         reader = p.process.StandardOutput
         Dim message As String = reader.ReadToEnd

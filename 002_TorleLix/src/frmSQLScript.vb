@@ -69,7 +69,7 @@ Friend Class frmSQLScript
             runProcess.Start()
             ' Waits at most 60000 ms, one minute, and the return value is ignored, so the output
             ' and the completion line below follow a timeout too.
-            runProcess.WaitForExit(60000)
+            runProcess.WaitForExit(mC_ProcessWaitTimeMax)
             ShowProcessMessage(runProcess, ListSQLResults)
             runProcess.Close()
             runProcess.Dispose()
