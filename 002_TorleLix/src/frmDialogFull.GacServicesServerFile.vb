@@ -444,14 +444,14 @@ Partial Friend Class frmDialogFull
 
 
     Private Sub AppMenuLayoutSilver_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AppMenuLayoutSilver.Click
-        GlobalDefinition.m_VisualLayout = 1
+        GlobalDefinition.m_VisualLayout = mC_Layout_Office2007Silver
         SetLayoutFullDialog()
         Style.SetStyleToControl(Me)
         Style.SetStyleToControl(m_frmAddServer)
     End Sub
 
     Private Sub AppMenuColorBlue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AppMenuColorBlue.Click
-        GlobalDefinition.m_VisualLayout = 2
+        GlobalDefinition.m_VisualLayout = mC_Layout_Office2007Blue
         SetLayoutFullDialog()
         Style.SetStyleToControl(Me)
         Style.SetStyleToControl(m_frmAddServer)

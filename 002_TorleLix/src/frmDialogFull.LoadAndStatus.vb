@@ -85,7 +85,7 @@ Partial Class frmDialogFull
         ' Layoutinitialisierung
         '
         Application.EnableVisualStyles()
-        m_VisualLayout = 2
+        m_VisualLayout = mC_Layout_Office2007Blue
         SetLayoutFullDialog()
         '
         ' Admin Check

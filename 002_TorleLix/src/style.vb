@@ -36,7 +36,7 @@ Friend Module style
         ' and each visual style at enum value 0, so Windows Forms controls fall back to their
         ' default or inherited colours.
         Select Case GlobalDefinition.m_VisualLayout
-            Case 2
+            Case mC_Layout_Office2007Blue
                 ' Styles are picked by underlying enum value, not by member name, so changing a
                 ' number changes the style.
                 DialogStyle = CType(2, C1.Win.C1Command.VisualStyle)
@@ -50,7 +50,7 @@ Friend Module style
                 gridBackColor = Color.AliceBlue
                 backControlColor = Color.AliceBlue
 
-            Case 1
+            Case mC_Layout_Office2007Silver
                 ' Layouts 1 and 3 share the same visual styles and differ only in their colours.
                 DialogStyle = CType(4, C1.Win.C1Command.VisualStyle)
                 gridVisualStyle = CType(3, C1.Win.C1FlexGrid.VisualStyle)
@@ -63,7 +63,7 @@ Friend Module style
                 backControlColor = Color.LightGray
                 gridBackColor = Color.LightGray
 
-            Case 3
+            Case mC_Layout_Office2007Zennelia
                 DialogStyle = CType(4, C1.Win.C1Command.VisualStyle)
                 gridVisualStyle = CType(3, C1.Win.C1FlexGrid.VisualStyle)
                 ribbnVisualStyle = C1.Win.C1Ribbon.VisualStyle.Office2007Black
