@@ -403,8 +403,8 @@ Partial Friend Class frmDialogFull
 
         ' m_ListeProgrammeTyp 1 is EXE, 2 is DLL and 3 is all files. m_ListeProgramme is False
         ' only when the type changes.
-        If Not m_ListeProgrammeTyp = 2 Then
-            m_ListeProgrammeTyp = 2
+        If Not m_ListeProgrammeTyp = mC_ListeProgrammeDLL Then
+            m_ListeProgrammeTyp = mC_ListeProgrammeDLL
             m_ListeProgramme = False
         Else
             m_ListeProgramme = True
@@ -415,8 +415,8 @@ Partial Friend Class frmDialogFull
     Private Sub rbListAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         m_ComponentSelection = "*.*"
 
-        If Not m_ListeProgrammeTyp = 3 Then
-            m_ListeProgrammeTyp = 3
+        If Not m_ListeProgrammeTyp = mC_ListeProgrammeALL Then
+            m_ListeProgrammeTyp = mC_ListeProgrammeALL
             m_ListeProgramme = False
         Else
             m_ListeProgramme = True
@@ -427,8 +427,8 @@ Partial Friend Class frmDialogFull
     Private Sub rbListPRG_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbListPRG.Click
         m_ComponentSelection = "*.EXE"
 
-        If Not m_ListeProgrammeTyp = 1 Then
-            m_ListeProgrammeTyp = 1
+        If Not m_ListeProgrammeTyp = mC_ListeProgrammePRG Then
+            m_ListeProgrammeTyp = mC_ListeProgrammePRG
             m_ListeProgramme = False
         Else
             m_ListeProgramme = True
@@ -510,7 +510,7 @@ Partial Friend Class frmDialogFull
                 Entry = varStr.Split(vbTab)
                 doInsert = False
                 If zenneliaRoot Then doInsert = True
-                If m_ProcessList = 1 Then doInsert = True
+                If m_ProcessList = mC_ProcessListALL Then doInsert = True
                 If hide_Irrelevant_Processes = True Then doInsert = True
                 If doInsert Then C1_FX_AddRowByTextArray(fxShowVarious, Entry)
             End If
