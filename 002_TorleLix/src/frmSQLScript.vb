@@ -94,7 +94,7 @@ Friend Class frmSQLScript
 
         ' Only the first dropped file is looked at, and it is accepted only with a .TXT extension.
         If (Path.GetExtension(droppedItems(0).ToUpper) = ".TXT") Then
-            mDragObject = CType(droppedItems(0), String)
+            mDragObject = droppedItems(0)
             Return True
         End If
 
