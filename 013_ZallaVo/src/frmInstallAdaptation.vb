@@ -781,7 +781,7 @@ Public Class frmInstallAdaptation
                 ' ExePath goes to HKLM and HKCU before any file moves. If this fails, nothing is
                 ' moved and _StartInstallation becomes False.
                 Microsoft.Win32.Registry.SetValue(mC_RY_Key_HKLM & "\" & mc_RY_Key_ZenneliaDirectories, "ExePath", _exePathZenneliaAktuell)
-                Microsoft.Win32.Registry.SetValue(mC_RY_Key_HKCU & "\" & mc_RY_Key_ZenneliaDirectories, "ExePath", CType(_exePathZenneliaAktuell, String))
+                Microsoft.Win32.Registry.SetValue(mC_RY_Key_HKCU & "\" & mc_RY_Key_ZenneliaDirectories, "ExePath", _exePathZenneliaAktuell)
                 Dim message As String = "<%s> als neuen Exe-Path in Registry eingetragen"
                 ListBoxInfo.Items.Add(message.Replace("%s", _exePathZenneliaAktuell))
             Catch ex As Exception
