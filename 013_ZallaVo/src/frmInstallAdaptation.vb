@@ -1124,8 +1124,7 @@ Public Class frmInstallAdaptation
             lb.Items.Add("Analyse der Zennelia Umgebung vor der Anpassung")
         End If
         lb.Items.Add(_line)
-        ' One exception stops the
-        ' remaining reads, and those fields keep what an earlier call stored.
+        ' One exception stops the remaining reads, and those fields keep what an earlier call stored.
         Dim GlobalPath As String = mC_RY_Key_HKLM & "\" & mc_RY_Key_ZenneliaDirectories
         Try
             Dim KeyName As String
