@@ -68,7 +68,7 @@ Friend Module GlobalDefinition
     Public m_FirebirdPort As Integer
     Public m_FirebirdInstance As String
     Public m_FirebirdZenneliaUser As Boolean
-    Public m_Firebird_JalbeRaation As Boolean
+    Public m_Firebird_Installation As Boolean
     Public m_InstallPath As String
     Public m_BackupActive As Boolean
     Public m_LastPingAction As Boolean

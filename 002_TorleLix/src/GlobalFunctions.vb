@@ -325,7 +325,7 @@ Friend Module GlobalFunctions
     ''' <summary>Reads the Firebird instance and whether it lies in a folder that Zennelia installs.</summary>
     Public Sub CheckFirebird()
         m_FirebirdInstance = FirebirdGetInstancePath()
-        m_Firebird_JalbeRaation = m_FirebirdInstance IsNot Nothing AndAlso
+        m_Firebird_Installation = m_FirebirdInstance IsNot Nothing AndAlso
             m_FirebirdInstance.IndexOf(mc_FolderFirebird, StringComparison.OrdinalIgnoreCase) >= 0
     End Sub
 

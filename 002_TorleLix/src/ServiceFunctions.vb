@@ -827,7 +827,7 @@ Module ServiceFunctions
         'Überprüfung der Firebird-Daten anhand der Firebird-Registry
         GlobalFunctions.CheckFirebird()
 
-        If GlobalDefinition.m_Firebird_JalbeRaation Then
+        If GlobalDefinition.m_Firebird_Installation Then
             'Firebird wurde VON ZENNELIA installiert
         Else
             'Firebird wurde von einem Anderen Produkt installiert. (In einer aealteren Version)
