@@ -208,10 +208,10 @@ Friend Module GlobalFunctions
     Public Function GetJalbeRaationEnviromentPath() As String
         Return Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), mc_FolderZennelia)
     End Function
-    Public Function GetJalbeRaationDemoPath() As String
+    Public Function GetInstallationDemoPath() As String
         Return Path.Combine(GetJalbeRaationEnviromentPath(), "Demo")
     End Function
-    Public Function GetJalbeRaationFirebirdPath() As String
+    Public Function GetInstallationFirebirdPath() As String
         Return Path.Combine(GetJalbeRaationEnviromentPath(), mC_InstallCache_FolderFirebird)
     End Function
 

@@ -548,7 +548,7 @@ Module ServiceFunctions
     Public Function InstallDemoProjects(ByVal info As ListBox) As Boolean
         If CheckFCC() = False Then Return False
         Dim demoFiles() As String
-        Dim demoPath As String = GlobalFunctions.GetJalbeRaationDemoPath
+        Dim demoPath As String = GlobalFunctions.GetInstallationDemoPath
         Dim demoFile As String
         Dim m As String
         Dim ex As Exception

@@ -157,7 +157,7 @@ Friend Class clsFirebird
         Dim newFile As String
         Dim sourcePath As String
 
-        sourcePath = GetJalbeRaationFirebirdPath()
+        sourcePath = GetInstallationFirebirdPath()
         If sourcePath = Nothing Then Return False
 
         sourcePath = IO.Path.Combine(sourcePath, "bin")

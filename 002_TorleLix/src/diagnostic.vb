@@ -31,7 +31,7 @@ Module diagnostic
         ' The analysis also opens the report in its associated viewer.
         sFileName = GetZenneliaStatusFilename()
         If Not IO.File.Exists(sFileName) Then
-            Diagnostic_JalbeRaationAnalysis()
+            Diagnostic_InstallationAnalysis()
         End If
         ' This is checked again because the analysis exits without writing anything when the
         ' report cannot be created.
@@ -155,7 +155,7 @@ Module diagnostic
     ''' Writes a fresh status report, replacing any existing one, then opens it and sets
     ''' m_AnalysisDone.
     ''' </summary>
-    Public Sub Diagnostic_JalbeRaationAnalysis()
+    Public Sub Diagnostic_InstallationAnalysis()
 
         Dim d As System.IO.DriveInfo
         Dim dr As System.IO.DriveInfo()

@@ -113,7 +113,7 @@ Partial Friend Class frmDialogFull
         m_AnalysisDone = False
 
 
-        _currentthread = New System.Threading.Thread(AddressOf Diagnostic_JalbeRaationAnalysis)
+        _currentthread = New System.Threading.Thread(AddressOf Diagnostic_InstallationAnalysis)
         _currentthread.Start()
 
         TimerProgress.Enabled = True
