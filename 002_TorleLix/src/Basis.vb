@@ -220,8 +220,8 @@ Module Basis
         zenneliaFiles = GetUNCPath(fileSource)
 
         fileSource = Path.Combine(GetZenneliaServicePath, "ZallaVo.exe")
-        Dim jalbeRaFiles As String
-        jalbeRaFiles = GetUNCPath(fileSource)
+        Dim zallaVoFiles As String
+        zallaVoFiles = GetUNCPath(fileSource)
 
         fileSource = Path.Combine(GetZenneliaServicePath, "TaltaTro.exe")
         Dim taltaTroFiles As String
