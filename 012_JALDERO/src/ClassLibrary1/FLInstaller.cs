@@ -113,7 +113,7 @@ namespace ClassLibrary1
             System.Windows.Forms.Application.EnableVisualStyles();
             System.Windows.Forms.Application.SetCompatibleTextRenderingDefault(false);
 
-            ZenviNix.Form1 f1 = new ZenviNix.Form1();
+            ZenviNix.frmUnzip f1 = new ZenviNix.frmUnzip();
             f1.ShowDialog();
             return f1.DialogResult;
         }

@@ -9,11 +9,11 @@ namespace ZenviNix
 	/// Setup-Dialog: entpackt das Service-Paket des Mediums (Zennelia\FLService.zip) in seinen Ordner,
 	/// bevor das Setup die Service-Programme startet. OK, wenn nichts zu entpacken war oder das Entpacken gelang.
 	/// </summary>
-	public class Form1 : Form
+	public class frmUnzip : Form
 	{
 		private Label _lbInfo = new Label();
 
-		public Form1()
+		public frmUnzip()
 		{
 			_lbInfo.Dock = DockStyle.Fill;
 			_lbInfo.TextAlign = ContentAlignment.MiddleCenter;
