@@ -686,7 +686,7 @@ namespace Zennelia.MWLib
 
 		private void setKavh(CMWSoilLayer sl, double beta)
 		{
-			sl.kavh = sinD(sl.theta - sl.phi) * cosD(sl.delta) / cosD(sl.delta - sl.theta - sl.phi);
+			sl.kavh = sinD(sl.theta - sl.phi) * cosD(sl.delta) / cosD(sl.delta - sl.theta + sl.phi);
 		}
 
 		private void setKach(CMWSoilLayer sl, double beta)
@@ -721,7 +721,7 @@ namespace Zennelia.MWLib
 
 		private void setK0vh(CMWSoilLayer sl, double beta)
 		{
-			sl.kavh = sinD(sl.theta - sl.phi) * cosD(sl.delta) / cosD(sl.delta - sl.theta - sl.phi);
+			sl.kavh = sinD(sl.theta - sl.phi) * cosD(sl.delta) / cosD(sl.delta - sl.theta + sl.phi);
 			sl.kavh *= sl.k0gh / sl.kagh;
 		}
 

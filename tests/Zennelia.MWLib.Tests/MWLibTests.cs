@@ -134,6 +134,22 @@ namespace Zennelia.MWLib.Tests
 			Assert.True(ep.ResultSoilLayers.GetMaxE0() > ep.ResultSoilLayers.GetMaxEa());
 		}
 
+		// A line load on the ground behind the wall (the earth pressure's own load) acts through the
+		// sliding wedge: without wall friction its horizontal part is tan(theta - phi), here
+		// theta - phi = 45° - phi/2 = 30°.
+		[Fact]
+		public void LineLoadOnTheGroundBehindTheWall()
+		{
+			CMWEarthPressure ep = Program.CreateSystem().EarthPressure;
+			ep.Loads[0].Ql = 0.1;
+			ep.Loads[0].ey = 50.0;
+			ep.CalcEP();
+
+			foreach (CMWSoilLayer sl in ep.ResultSoilLayers)
+				Assert.Equal(Math.Tan(Math.PI / 6), sl.kavh, 6);
+			Assert.InRange(ep.ResultSoilLayers.GetMaxEa(), 0.0, 0.01);
+		}
+
 		// A shallow wall takes the compaction pressure of DIN 4085 (25 kN/m² active) unless the host
 		// turns it off; a copy keeps that setting.
 		[Fact]
