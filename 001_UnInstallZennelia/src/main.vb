@@ -43,6 +43,7 @@ Module main
         Dim dom As AppDomain
         Dim setup As New AppDomainSetup()
         setup.ApplicationName = "ZenneliaConfig"
+        setup.ApplicationBase = dirService
         ' The tool runs from copies placed in dirCache, so its installed files stay deletable.
         setup.ShadowCopyFiles = "true"
         setup.CachePath = dirCache
