@@ -163,7 +163,7 @@ Module Basis
             FoundDirectorie = System.IO.Directory.GetDirectories(searchPath, "ZENNELIA*", SearchOption.AllDirectories)
             If FoundDirectorie.Length > 0 Then
                 For Each Directory In FoundDirectorie
-                    System.IO.Directory.Delete(Directory, True)
+                    If System.IO.Directory.Exists(Directory) Then System.IO.Directory.Delete(Directory, True)
                 Next
 
             End If
