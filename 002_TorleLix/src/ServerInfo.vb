@@ -61,7 +61,8 @@ Class ServerInfo
         End Try
         'Softwarehaus an oberster Stelle
         Try
-            Registry.LocalMachine.CreateSubKey(Keyname)
+            Using Registry.LocalMachine.CreateSubKey(Keyname)
+            End Using
             ' Registry.SetValue needs the full key name, including the root hive.
             Keyname = "HKEY_LOCAL_MACHINE\" & Keyname
         Catch ex As Exception
