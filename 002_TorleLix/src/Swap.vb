@@ -74,13 +74,19 @@ Friend Module Swap
                      "fl_" & NewInstallName
 
         Try
-            ' If this move fails, the previous installation stays under its fl_ name and the
-            ' program path is left without a folder. Nothing moves it back.
+            ' If this move fails, the previous installation is moved back from its fl_ name to
+            ' the program path.
             Directory.Move(PathSource, PathDestination)
 
         Catch e As Exception
             MsgBox("Umbenennen von <" & PathSource &
                    "> auf <" & PathDestination & "> fehlgeschlagen.")
+            If blockError Then
+                Try
+                    Directory.Move(GlobalDefinition.m_PathProgramRoot & "fl_" & currentInstallName, PathDestination)
+                Catch ex As Exception
+                End Try
+            End If
             Exit Function
         End Try
         swapOK = True
@@ -270,7 +276,9 @@ Friend Module Swap
         ' This blocks until regsvr32 exits. Exit code 0 counts as success and every other code as
         ' failed.
         pInfo.WaitForExit()
-        If pInfo.ExitCode = 0 Then
+        Dim exitCode As Integer = pInfo.ExitCode
+        pInfo.Dispose()
+        If exitCode = 0 Then
             Return GlobalDefinition.eStatusRegister.success
         Else
             Return GlobalDefinition.eStatusRegister.failed
