@@ -146,7 +146,8 @@ Friend Class clsFirebird
 #End Region
 
     Public Function CheckFirebirdTools() As Boolean
-        CheckFirebirdTools_Intern(_firebirdBinPath)
+        If _firebirdBinPath Is Nothing Then Return False
+        Return CheckFirebirdTools_Intern(_firebirdBinPath)
     End Function
     ''' <summary>
     ''' Copies gsec from the application's own Firebird folder only when the tools folder differs
@@ -173,6 +174,7 @@ Friend Class clsFirebird
                 LocalMessage(ex.Message)
             End Try
         End If
+        Return File.Exists(newFile)
 
     End Function
 
@@ -265,7 +267,10 @@ Friend Class clsFirebird
             installProcess.StartInfo.Arguments = dbname
 
             installProcess.Start()
-            installProcess.WaitForExit(5000)
+            If Not installProcess.WaitForExit(5000) Then
+                installProcess.Kill()
+                installProcess.WaitForExit()
+            End If
 
             ShowProcessMessage(installProcess, _MessageBox)
 
@@ -310,6 +315,7 @@ Friend Class clsFirebird
         Dim executeCmd As String
         Dim swStandardInput As StreamWriter
 
+        If _firebirdBinPath Is Nothing Then Return EnumUserStatus.unknown
         executeCmd = IO.Path.Combine(_firebirdBinPath, _utilitySecurity)
         If File.Exists(executeCmd) = False Then Return EnumUserStatus.unknown
         result = EnumUserStatus.none
@@ -505,6 +511,7 @@ Friend Class clsFirebird
                 End Try
             Loop
         End If
+        Return Not Directory.Exists(firebirdPath)
 
     End Function
     Public Function InstallService() As Integer
