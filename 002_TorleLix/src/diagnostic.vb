@@ -173,6 +173,7 @@ Module diagnostic
         ' The report cannot be created when no path is available or the file cannot be opened. In
         ' that case nothing is written and m_AnalysisDone stays unchanged.
         If m_SW Is Nothing Then Exit Sub
+        Try
 
         m_SW.WriteLine("System Protocol created at " & Date.Now.ToString)
         HorizontalLine(m_SW, "=")
@@ -280,9 +281,13 @@ Module diagnostic
         m_SW.WriteLine(My.Resources.Resources.InstalledServiceFunctions)
         HorizontalLine(m_SW, "-")
         Call WriteFileInfo(m_SW, GetZenneliaServicePath, "*.*")
-        ' The writer must be closed before the report is launched, so the viewer sees all the
-        ' content and the file is not locked.
-        m_SW.Close()
+        Catch ex As Exception
+            m_SW.WriteLine(ex.Message)
+        Finally
+            ' The writer must be closed before the report is launched, so the viewer sees all the
+            ' content and the file is not locked.
+            m_SW.Close()
+        End Try
 
         ' File im Editor anzeigen: the .TXT opens with its associated program.
         ShowWindowsDataWithApplication(GetZenneliaStatusFilename())
