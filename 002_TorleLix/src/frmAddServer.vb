@@ -161,7 +161,7 @@ Friend Class frmAddServer
                                   ByVal e As System.EventArgs) Handles cmdDBSearch.Click
         Dim pDialog As String
 
-        If serverData.dbDataFile.Length > 0 Then
+        If Not String.IsNullOrEmpty(serverData.dbDataFile) Then
             pDialog = System.IO.Path.GetDirectoryName(serverData.dbDataFile)
         Else
             pDialog = GetFBDataBaseDefaultFile()
@@ -182,8 +182,8 @@ Friend Class frmAddServer
                                       ByVal e As System.EventArgs) Handles cmdFolderSearch.Click
         Dim pDialog As String
 
-        If m_CurrentServer.projectFolderPath.Length > 0 Then
-            pDialog = m_CurrentServer.projectFolderPath
+        If serverData.projectFolderPath.Length > 0 Then
+            pDialog = serverData.projectFolderPath
         Else
             pDialog = GetProjectFolderDefaultPath()
         End If
