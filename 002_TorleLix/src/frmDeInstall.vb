@@ -580,6 +580,7 @@ Friend Class frmDeInstall
 
         ' With CheckOnClick, the click both selects and toggles the item. The new state is copied
         ' back into the option object, because the list is rebuilt from those objects.
+        If chkDeInstallOptions.SelectedIndex < 0 Then Exit Sub
         currentDeInstallOption = chkDeInstallOptions.SelectedItem
         currentDeInstallOption.checked = chkDeInstallOptions.GetItemChecked(chkDeInstallOptions.SelectedIndex)
 
@@ -595,7 +596,10 @@ Friend Class frmDeInstall
             Case eActionType.removeBackup
                 ' The confirmation lists each backup subfolder. It is shown only when at least one
                 ' exists.
-                dirs = System.IO.Directory.GetDirectories(GetZenneliaBackupPath())
+                dirs = New String() {}
+                If System.IO.Directory.Exists(GetZenneliaBackupPath()) Then
+                    dirs = System.IO.Directory.GetDirectories(GetZenneliaBackupPath())
+                End If
                 If dirs.Length > 0 Then
                     message += My.Resources.BackupDelete_001 + Chr(13) + Chr(13)
                     message += My.Resources.BackupDelete_002 + Chr(13) + Chr(13)
@@ -616,6 +620,12 @@ Friend Class frmDeInstall
         End If
 
     End Sub
+    Private Sub chkDeInstallOptions_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles chkDeInstallOptions.ItemCheck
+        ' Every change of a check mark, by mouse or keyboard, is stored in the option object.
+        Dim itemOption As deInstallOption = DirectCast(chkDeInstallOptions.Items(e.Index), deInstallOption)
+        itemOption.checked = (e.NewValue = CheckState.Checked)
+    End Sub
+
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Me.Close()
     End Sub
