@@ -79,6 +79,9 @@ Partial Class frmDialogFull
                 Info = Info.Replace("<%lf>", vbNewLine)
                 MsgBox(Info.Replace("%s", sUserFileFull))
                 System.Environment.Exit(-1)
+            Else
+                MsgBox(ioex.Message)
+                System.Environment.Exit(-1)
             End If
         End Try
         '
@@ -155,7 +158,7 @@ Partial Class frmDialogFull
                     mTabCountALL += 1 : mTabCountPRO += 1
                 Case "tabEnvironment".ToLower
                     tp.Tag = "STA;PRO;ALL"
-                    mTabCountALL += 1 : mTabCountPRO += 1
+                    mTabCountALL += 1 : mTabCountPRO += 1 : mTabCountSTA += 1
                 Case "tabDataBaseServer".ToLower
                     ' Only NETServer, package FCC.SERVER service is a control center server
                     If CheckFCC() And m_dbStatus = mC_dbfirebird Then
