@@ -209,7 +209,7 @@ Partial Friend Class frmDialogFull
         ' Mono raises this with no item selected while the selected entry is removed.
         If cb.SelectedItem Is Nothing Then Exit Sub
         cb.Refresh()
-        If cb.SelectedItem.ToString <> m_CurrentServer.name Then
+        If cb.SelectedItem.ToString <> m_CurrentServer.publicName Then
             m_CurrentServer = GetServerInfoFromList(cb.SelectedItem.ToString)
             cb.Tag = cb.SelectedItem
             m_CurrentServer.SetRegistry()
@@ -321,8 +321,8 @@ Partial Friend Class frmDialogFull
 
     Private Sub ShowZenneliaManagerProjects(ByVal lbx As ListBox)
         Dim sPath As String = GetDataPath(True)
-        ' Path.GetFileNameWithoutExtension treats the text after the last dot as an extension, so
-        ' a folder "FLPRO.A1" is listed as "FLPRO".
+        ' Path.GetFileName keeps the whole folder name, so a folder "FLPRO.A1" is listed as
+        ' "FLPRO.A1".
         Dim asInfo() As String = Directory.GetDirectories(sPath, "FLPRO*.*")
         Dim s As String
         lbx.Items.Clear()
@@ -331,7 +331,7 @@ Partial Friend Class frmDialogFull
         Else
             lbx.Items.Add(My.Resources.ZENNELIAManagerProjekte.Replace("%s", sPath))
             For Each s In asInfo
-                lbx.Items.Add(Path.GetFileNameWithoutExtension(s))
+                lbx.Items.Add(Path.GetFileName(s))
             Next
         End If
     End Sub
@@ -562,6 +562,7 @@ Partial Friend Class frmDialogFull
                 Me.Hide()
                 frm.ShowDialog()
                 Me.Show()
+                frm.Dispose()
             Case 23
                 'Projekteinstellungen;EnvironmentRootPath..ProjectPath, eigenes Projekt:
                 grpDummy.Visible = False
@@ -584,6 +585,7 @@ Partial Friend Class frmDialogFull
                 Dim frm As New frmSaveRestore
                 style.SetStyleToControl(frm)
                 frm.ShowDialog()
+                frm.Dispose()
 
         End Select
     End Sub
