@@ -100,10 +100,11 @@ Partial Friend Class frmDialogFull
             ' Zennelia ist "eigentlich" nicht installation, da es schon eine Installation mit diesem Namen gibt.
             ' Wir benennen also die aktuelle Installation mit Datumsanhang um, damit sich kein Datenverlust ergibt
             If System.IO.Directory.Exists(backupPath) Then
-                ' The timestamp depends on the current culture. Colons, dots and blanks are
+                ' The timestamp depends on the current culture. Colons, slashes, dots and blanks are
                 ' removed so it can be appended to a folder name after a "-".
                 Dim sAppend As String = Now.ToString()
                 sAppend = sAppend.Replace(":", "")
+                sAppend = sAppend.Replace("/", "")
                 sAppend = sAppend.Replace(".", "")
                 sAppend = sAppend.Replace(" ", "")
                 Dim newName As String = backupPath & "-" & sAppend
@@ -270,8 +271,11 @@ Partial Friend Class frmDialogFull
         ' Anzahl der Dateien im Fremd-Programmverzeichnis ermitteln
         ' The pattern (*.EXE, *.DLL) is matched without regard to case, as on Windows.
         myFiles = System.IO.Directory.GetFiles(m_PathProgram).Where(Function(f) LCase(f) Like LCase(m_ComponentSelection)).ToArray()
-        ' With no matching files the method ends early and the grid keeps its previous listing.
-        If myFiles.Length = 0 Then Exit Sub
+        ' With no matching files the previous listing rows are removed and the method ends early.
+        If myFiles.Length = 0 Then
+            fxProgramme.Rows.Count = fxProgramme.Rows.Fixed
+            Exit Sub
+        End If
 
         Dim fxDest As C1.Win.C1FlexGrid.C1FlexGrid
 
@@ -630,8 +634,14 @@ Partial Friend Class frmDialogFull
         If processID <= 0 Then Return Nothing
 
         ' GetProcessById throws if the process has ended since the list was built.
-        myProcess = System.Diagnostics.Process.GetProcessById(processID)
-        processName = myProcess.ProcessName
+        Try
+            myProcess = System.Diagnostics.Process.GetProcessById(processID)
+            processName = myProcess.ProcessName
+        Catch ex As ArgumentException
+            Return Nothing
+        Catch ex As InvalidOperationException
+            Return Nothing
+        End Try
 
         If absolute Then
             caption = My.Resources.ProcessNameKill
