@@ -96,7 +96,7 @@ Partial Friend Class frmDialogFull
 
             lspalten = strLine.Split(ChrW(44))
 
-            If lspalten.Length > 1 Then
+            If lspalten.Length > 3 Then
                 ' Fields 2 and 3 are read directly, so an accepted line must have at least four
                 ' comma fields.
                 lp = lspalten(2).IndexOf("Culture")
@@ -646,8 +646,14 @@ Partial Friend Class frmDialogFull
             lpKey = "Software\Microsoft\Windows\CurrentVersion\Policies\System"
             lpValue = "EnableLinkedConnections"
 
-            lRegKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(lpKey, True)
+            Try
+                lRegKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(lpKey, True)
+            Catch ex As System.Security.SecurityException
+                MsgBox(ex.Message)
+                Exit Sub
+            End Try
             lRegKey.SetValue(lpValue, 1, Microsoft.Win32.RegistryValueKind.DWord)
+            lRegKey.Close()
 
             MsgBox(My.Resources.MessageEnableLinkedConnection)
         End If
