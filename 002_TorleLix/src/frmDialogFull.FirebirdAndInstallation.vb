@@ -211,6 +211,7 @@ Partial Friend Class frmDialogFull
         ' Only the last line of Label.History is read; its second ';' field is shown, e.g. "x; abc
         ' " shows "abc" after the prefix text.
         Dim Label() As String = File.ReadAllLines(infoFile)
+        If Label.Length = 0 Then Return True
         Dim InfoText As String = Label(Label.Length - 1)
         InfoText = InfoText.Replace(vbLf, "")
         InfoText = InfoText.Replace(vbCr, "")
@@ -515,6 +516,7 @@ Partial Friend Class frmDialogFull
             Dim frm As New frmLicenceManager
             frm.SetLicenceFilename = mDragObject
             frm.ShowDialog()
+            frm.Dispose()
         End If
 
         ' Cleared so a later drop cannot reuse this object.
