@@ -83,9 +83,12 @@ Partial Friend Class frmDialogFull
                 End If
             Next SourceFile
         Catch ex As Exception
-            ' Any failure ends the whole merge. Files copied so far stay in place, and the code
-            ' below still runs.
+            ' Any failure ends the whole merge. Files copied so far stay in place, and the merge
+            ' is neither reported as done nor registered.
             MsgBox(ex.Message)
+            C1RemarkLeft.Text = ""
+            C1Status.Refresh()
+            Exit Sub
         End Try
         C1RemarkLeft.Text = ""
         C1Status.Refresh()
