@@ -49,6 +49,7 @@ Friend Class frmDialogServer
         If Not m_ProgramAdminStatus Then
             MsgBox(My.Resources.AdminRequired)
             Me.Close()
+            Return
         End If
         txPathServerProgram.Enabled = False
 
@@ -334,7 +335,7 @@ Friend Class frmDialogServer
                     s = s & My.Resources.Server_Firebird_Uninstall_002 & vbCrLf & vbCrLf
                     s = s & My.Resources.Server_Firebird_Uninstall_003 & vbCrLf
 
-                    If MsgBox(s, MsgBoxStyle.YesNo) <> MsgBoxResult.Ok Then Return
+                    If MsgBox(s, MsgBoxStyle.YesNo) <> MsgBoxResult.Yes Then Return
 
                 End If
 
