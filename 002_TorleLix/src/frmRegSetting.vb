@@ -73,8 +73,8 @@ Public Class frmRegSetting
 
     'Prüfung ob Pfade vorhanden
     Try
-      ' If the user declines creation, or any error occurs checking or creating the folder, the
-      ' form stays open with no message.
+      ' If the user declines creation, the form stays open with no message; an error checking or
+      ' creating the folder shows its message and keeps the form open.
       If Not Directory.Exists(_keyValue) Then
         If MsgBox("Das Verzeichnis <" & _keyValue & "> existiert nicht - neu anlegen?", vbYesNo) = vbYes Then
           Directory.CreateDirectory(_keyValue)
@@ -83,6 +83,7 @@ Public Class frmRegSetting
         End If
       End If
     Catch ex As Exception
+      MsgBox(ex.Message)
       Exit Sub
     End Try
 
