@@ -79,6 +79,7 @@ Friend Class frmSQLScript
     End Function
 
     Private Sub frmSQLScript_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
+        Me.Cursor = Cursors.Default
         MsgBox("File: " & mDragObject)
     End Sub
 
@@ -91,6 +92,7 @@ Friend Class frmSQLScript
     End Sub
     Private Function SetDragObject(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) As Boolean
         Dim droppedItems As String() = e.Data.GetData(DataFormats.FileDrop, False)
+        If droppedItems Is Nothing OrElse droppedItems.Length = 0 Then Return False
 
         ' Only the first dropped file is looked at, and it is accepted only with a .TXT extension.
         If (Path.GetExtension(droppedItems(0).ToUpper) = ".TXT") Then
