@@ -84,6 +84,7 @@ Friend Class frmSettings
                 GlobalFunctions.ZenneliaGlobalsSetPathCU(path, keyName)
                 Return 0
             Catch ex
+                MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Return -1
             End Try
         End If
