@@ -38,6 +38,7 @@ Friend Class frmTextString
             cbText.Items.Add(mCurrentText)
             DialogResult = Windows.Forms.DialogResult.OK
         End If
+        mCloseStatus = 0
     End Sub
 
     ''' <summary>
