@@ -8,8 +8,9 @@ Imports System.ServiceProcess
 ''' <remarks>Erfüllung Tool Aktion und Installation Aktion</remarks>
 Public Module Zugriff
     Public Sub UninstallDialog()
-        Dim frmDeInstall = New TorleLix.frmDeInstall
-        frmDeInstall.ShowDialog()
+        Using frmDeInstall = New TorleLix.frmDeInstall
+            frmDeInstall.ShowDialog()
+        End Using
     End Sub
 
     Public Sub FullDialog2()
@@ -19,33 +20,37 @@ Public Module Zugriff
     End Sub
     ''' <summary>Vollständiger Konfigurationsdialog</summary>
     Public Sub FullDialog()
-        Dim frmConfiguration As New frmDialogFull
-        frmConfiguration.ShowDialog()
+        Using frmConfiguration As New frmDialogFull
+            frmConfiguration.ShowDialog()
+        End Using
 
     End Sub
     ''' <summary>Basisdialog für Configuration von Zennelia</summary>
     Public Sub DialogBasis()
-        Dim frmDialogBasis As New frmDialogBasis
-        frmDialogBasis.ShowDialog()
+        Using frmDialogBasis As New frmDialogBasis
+            frmDialogBasis.ShowDialog()
+        End Using
     End Sub
     ''' <summary>Dialog für Server Konfiguration</summary>
     Public Sub DialogServer()
-        Dim frmDialogServer As New frmDialogServer
-        frmDialogServer.ShowDialog()
+        Using frmDialogServer As New frmDialogServer
+            frmDialogServer.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>Client Installationsdialog</summary>
     Public Function ClientInstallation() As System.Windows.Forms.DialogResult
-        Dim frmClientInstall As New frmClientInstall
-
-        ' Returns the dialog result so the caller can tell how the dialog was closed.
-        Return frmClientInstall.ShowDialog()
+        Using frmClientInstall As New frmClientInstall
+            ' Returns the dialog result so the caller can tell how the dialog was closed.
+            Return frmClientInstall.ShowDialog()
+        End Using
     End Function
 
     Public Sub DialogLicenceManager()
 
-        Dim frmLicenceManager As New frmLicenceManager
-        frmLicenceManager.ShowDialog()
+        Using frmLicenceManager As New frmLicenceManager
+            frmLicenceManager.ShowDialog()
+        End Using
 
 
     End Sub
@@ -69,8 +74,9 @@ Public Module Zugriff
     End Function
 
     Public Sub LicenceManager()
-        Dim frmLicence As New frmLicenceManager
-        frmLicence.ShowDialog()
+        Using frmLicence As New frmLicenceManager
+            frmLicence.ShowDialog()
+        End Using
     End Sub
     ''' <summary>Server Check lokale Serveradressierung</summary>
     ''' <param name="mbox">Protokollausgabe</param>
