@@ -34,7 +34,7 @@ Module Service
             Dim str As String
             If dirs.Length > 0 Then
                 For Each str In dirs
-                    Directory.Delete(str, True)
+                    If Directory.Exists(str) Then Directory.Delete(str, True)
                 Next
             End If
         Catch ex As Exception
@@ -47,19 +47,11 @@ Module Service
     End Function
 
     ''' <summary>
-    ''' Derived by replacing every occurrence of the user name in the desktop path, e.g.
-    ''' C:\Users\&lt;name&gt;\Desktop becomes C:\Users\Public\Desktop on major version 6 and later.
+    ''' The common desktop special folder, e.g. C:\Users\Public\Desktop, where the installer puts
+    ''' its desktop links.
     ''' </summary>
     Public Function GetSpecialDir_AllUser_Desktop() As String
-
-        Dim sdir As String = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
-        Dim user As String
-        user = Environment.UserName()
-        If CheckVista() Then
-            Return sdir.Replace(user, "Public")
-        Else
-            Return sdir.Replace(user, "All Users")
-        End If
+        Return Zennelia.Environment.GetSpecialFolderPath(Zennelia.Environment.SpecialFolder.CommonDesktopdirectory)
     End Function
 
     Public Function GetSpecialDir_User_Programs() As String
@@ -69,6 +61,7 @@ Module Service
     ''' On major version 6 and later, the per-user roaming application data prefix is swapped for
     ''' common application data, e.g. ...\AppData\Roaming\Microsoft\Windows\Start Menu\Programs
     ''' becomes C:\ProgramData\Microsoft\Windows\Start Menu\Programs.
+    ''' Earlier versions take the common programs special folder.
     ''' </summary>
     Public Function GetSpecialDir_AllUser_Programs() As String
         Dim commonAppDir As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
@@ -79,12 +72,10 @@ Module Service
         userAppDir = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
         Dim dirAll As String = commondir.Replace(commonAppDir, userAppDir)
 
-        Dim user As String
-        user = Environment.UserName()
         If CheckVista() Then
             Return dirAll
         Else
-            Return commondir.Replace(user, "All Users")
+            Return Zennelia.Environment.GetSpecialFolderPath(Zennelia.Environment.SpecialFolder.CommonPrograms)
         End If
     End Function
 
@@ -272,8 +263,8 @@ Optional ByVal sWorkingDir As String = "", Optional ByVal sIconFile As String = 
             End With
             Return True
         Catch ex As Exception
-            ' The link file is deleted on any failure, even in modify mode.
-            If File.Exists(sLinkFile) Then
+            ' The link file is deleted on failure only when it was created here.
+            If create AndAlso File.Exists(sLinkFile) Then
                 File.Delete(sLinkFile)
             End If
             Return False
