@@ -612,12 +612,11 @@ Public Class frmInstallAdaptation
                     If thisTargetPath = ZenneliaFolderPath Then
                         Check = True
                         Exit For
-                    Else
-                        If Not Check Then
-                            ZenneliaFoldersUser.Add(thisTargetPath)
-                        End If
                     End If
                 Next
+                If Not Check Then
+                    ZenneliaFoldersUser.Add(thisTargetPath)
+                End If
             Next
             For Each ZenneliaFolderPath In ZenneliaFoldersFLPrint
                 ZenneliaFoldersUser.Add(ZenneliaFolderPath)
@@ -655,7 +654,7 @@ Public Class frmInstallAdaptation
         ' Code 0 keeps the base folder. If the new folder cannot be created, the method stops
         ' before any move or registry change.
         If _moveBase = 0 Then
-            _basePath = _pathBaseNeu
+            _pathBaseNeu = _basePath
             Exit Sub
         End If
         ListBoxInfo.Items.Add(_line)
@@ -843,7 +842,7 @@ Public Class frmInstallAdaptation
                 destpath = sourcepath.Replace(_exePath, _exePathZenneliaAktuell)
                 ListBoxInfo.Items.Add("Files from <" & sourcepath & ">")
                 ' Here the roles swap: checkstatus True moves every file in the tree and FileCheck
-                ' is False. Once the source top level holds no files, the source tree is deleted.
+                ' is False. Once the source tree holds no matching files, it is deleted.
                 ' A missing language folder makes the call return False without creating anything.
                 ZenneliaFileMove(sourcepath, searchPattern, destpath, checkstatus, ListBoxInfo, moveStatus, IO.SearchOption.AllDirectories)
 
@@ -959,7 +958,13 @@ Public Class frmInstallAdaptation
 
                 Do While tr.Peek() >= 0
                     errstr = tr.ReadLine.ToLower
-                    SetRegister(errstr, _exePathZenneliaAktuell)
+                    Try
+                        SetRegister(errstr, _exePathZenneliaAktuell)
+                    Catch ex As Exception
+                        ListBoxInfo.Items.Add("Fehler beim Ausführen der Registrierung ")
+                        ListBoxInfo.Items.Add(errstr)
+                        ListBoxInfo.Items.Add(ex.Message)
+                    End Try
                 Loop
                 tr.Close()
             Else
@@ -969,6 +974,8 @@ Public Class frmInstallAdaptation
             ListBoxInfo.Items.Add("Fehler beim Ausführen der Registrierung ")
             ListBoxInfo.Items.Add(errstr)
             ListBoxInfo.Items.Add(ex.Message)
+        Finally
+            If tr IsNot Nothing Then tr.Close()
         End Try
     End Sub
 
@@ -978,23 +985,24 @@ Public Class frmInstallAdaptation
         ' Entries of RegFiles.TXT with no matching file in the new program folder are skipped
         ' without a log line.
         If Not System.IO.File.Exists(RegSerPath) Then Exit Sub
-        Dim RegSerProc As New Process
-        RegSerProc.StartInfo.FileName = "regsvr32.exe"
-        ' /s suppresses regsvr32's message boxes. The quotes keep a path with spaces as one
-        ' argument.
-        RegSerProc.StartInfo.Arguments = "/s """ & RegSerPath & """"
-        RegSerProc.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
-        RegSerProc.EnableRaisingEvents = True
-        RegSerProc.Start()
-        ' WaitForExit returns False after 10 seconds and does not stop regsvr32. Reading ExitCode
-        ' of a process still running throws, and the catch in ExecuteRegBat then ends the
-        ' remaining registrations.
-        RegSerProc.WaitForExit(10000)
-        If RegSerProc.ExitCode = 0 Then
-            ListBoxInfo.Items.Add("register sucess : " & RegSerPath)
-        Else
-            ListBoxInfo.Items.Add("register failed : " & RegSerPath)
-        End If
+        Using RegSerProc As New Process
+            RegSerProc.StartInfo.FileName = "regsvr32.exe"
+            ' /s suppresses regsvr32's message boxes. The quotes keep a path with spaces as one
+            ' argument.
+            RegSerProc.StartInfo.Arguments = "/s """ & RegSerPath & """"
+            RegSerProc.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+            RegSerProc.EnableRaisingEvents = True
+            RegSerProc.Start()
+            ' WaitForExit returns False after 10 seconds and does not stop regsvr32. Reading ExitCode
+            ' of a process still running throws, and the catch in ExecuteRegBat then logs this
+            ' entry and goes on with the next one.
+            RegSerProc.WaitForExit(10000)
+            If RegSerProc.ExitCode = 0 Then
+                ListBoxInfo.Items.Add("register sucess : " & RegSerPath)
+            Else
+                ListBoxInfo.Items.Add("register failed : " & RegSerPath)
+            End If
+        End Using
         UpdateListbox()
     End Sub
 
@@ -1081,7 +1089,7 @@ Public Class frmInstallAdaptation
                     lb.Items.Add(ex.Message)
                     lb.Items.Add(filename & " --> " & ExeFilename)
                 End Try
-                If ListBoxInfo.Items.Count > ListBoxInfo.Top + 20 Then
+                If ListBoxInfo.Items.Count > ListBoxInfo.TopIndex + 20 Then
                     ListBoxInfo.TopIndex = ListBoxInfo.Items.Count - 20
                 End If
             End If
@@ -1171,9 +1179,11 @@ Public Class frmInstallAdaptation
         ' Prefers the first fixed drive whose root is not C:, then My Documents, then roaming
         ' AppData. Returns Nothing when the ZenneliaDir folder cannot be made in any of them.
         For Each mydrive In mydrives
-            mydrivepath = mydrive.RootDirectory.ToString
             If mydrive.DriveType = IO.DriveType.Fixed Then
-                If Not mydrivepath.Contains("C:") Then Exit For
+                If Not mydrive.RootDirectory.ToString.Contains("C:") Then
+                    mydrivepath = mydrive.RootDirectory.ToString
+                    Exit For
+                End If
             End If
         Next
         If Not mydrivepath Is Nothing Then
@@ -1268,15 +1278,15 @@ Public Class frmInstallAdaptation
                 Catch ex As Exception
                     lb.Items.Add(ex.Message)
                 End Try
-                If ListBoxInfo.Items.Count > ListBoxInfo.Top + 20 Then
+                If ListBoxInfo.Items.Count > ListBoxInfo.TopIndex + 20 Then
                     ListBoxInfo.TopIndex = ListBoxInfo.Items.Count - 20
                 End If
             End If
         Next
-        ' Only the top level of sourcePath is rescanned, not its subfolders. A non-recursive
+        ' sourcePath is rescanned with the same search option as the move. A non-recursive
         ' Delete throws while anything is left, and the empty catch keeps the folder, so partly
         ' moved sources stay in place.
-        arrFiles = System.IO.Directory.GetFiles(sourcePath, pattern)
+        arrFiles = System.IO.Directory.GetFiles(sourcePath, pattern, searchOption)
         If arrFiles.Length = 0 Then
             Try
                 If moveStatus And searchOption = IO.SearchOption.AllDirectories Then
