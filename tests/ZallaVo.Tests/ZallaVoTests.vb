@@ -11,8 +11,7 @@ Public Class ZallaVoTests
     Private Const HKCUDirs As String = "HKEY_CURRENT_USER\Software\Valsatec + Beldevan GmbH\Globals\Directories"
 
     ' Mono keeps the registry in files: its machine and user stores, the desktop and the local
-    ' application data go to folders of the tests' own before anything reads them. The desktop path
-    ' holds the user name, as ZallaVo derives the all-users desktop from it.
+    ' application data go to folders of the tests' own before anything reads them.
     Shared Sub New()
         Dim keyHandler As Type = GetType(Registry).Assembly.GetType("Microsoft.Win32.KeyHandler")
         keyHandler.GetField("machine_store", BindingFlags.Static Or BindingFlags.NonPublic).SetValue(Nothing, Path.Combine(Root, "machine"))
@@ -200,5 +199,35 @@ Public Class ZallaVoTests
         Assert.Contains("register sucess : " & n & "/flactiveb900.ocx", log)
         Assert.Equal(n & "/borlndmm.dll", New Zennelia.Common.ShellShortcut(link).Path)
         Assert.Contains("Start der Anpassung", File.ReadAllText(Path.Combine(o, "FileAdaptation.txt")))
+    End Sub
+
+    ' A help file that cannot move because the new folder already has one, and a link on the
+    ' all-users desktop, where the installer puts its links.
+    <Fact>
+    Public Sub Dialog_OK_KeepsLanguageFilesThatCouldNotMove_AndRewritesTheAllUsersDesktopLink()
+        StartClean()
+        Dim o As String = Path.Combine(Root, "keep")
+        Dim p As String = Path.Combine(o, "prog")
+        Dim n As String = Path.Combine(p, "Zennelia.Aktuell")
+        Directory.CreateDirectory(Path.Combine(p, "DEU", "hilfe"))
+        Directory.CreateDirectory(Path.Combine(n, "DEU", "hilfe"))
+        File.WriteAllText(Path.Combine(p, "DEU", "hilfe", "a.hlp"), "old")
+        File.WriteAllText(Path.Combine(n, "DEU", "hilfe", "a.hlp"), "new")
+        Registry.SetValue(HKLMDirs, "ExePath", p & "/")
+        Registry.SetValue(HKLMDirs, "RootPath", o & "/statik/")
+        Dim link As String = Path.Combine(Zennelia.Environment.GetSpecialFolderPath(Zennelia.Environment.SpecialFolder.CommonDesktopdirectory), "GalnoRio.lnk")
+        Dim shortcut As New Zennelia.Common.ShellShortcut(link)
+        shortcut.Path = p & "/GalnoRio.exe"
+        shortcut.Save()
+
+        Using f As New frmInstallAdaptation
+            f.Show()
+            _ZenneliaLogFile = Path.Combine(o, "FileAdaptation.txt")
+            f.cmdOK.PerformClick()
+            f.Close()
+        End Using
+
+        Assert.Equal("old", File.ReadAllText(Path.Combine(p, "DEU", "hilfe", "a.hlp")))
+        Assert.Equal(n & "/GalnoRio.exe", New Zennelia.Common.ShellShortcut(link).Path)
     End Sub
 End Class
