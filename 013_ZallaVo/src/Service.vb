@@ -64,13 +64,13 @@ Module Service
     ''' Earlier versions take the common programs special folder.
     ''' </summary>
     Public Function GetSpecialDir_AllUser_Programs() As String
-        Dim commonAppDir As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
-        Dim userAppDir As String
-        Dim commondir As String = Environment.GetFolderPath(Environment.SpecialFolder.Programs)
+        Dim userAppDir As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
+        Dim commonAppDir As String
+        Dim userProgramsDir As String = Environment.GetFolderPath(Environment.SpecialFolder.Programs)
 
 
-        userAppDir = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
-        Dim dirAll As String = commondir.Replace(commonAppDir, userAppDir)
+        commonAppDir = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
+        Dim dirAll As String = userProgramsDir.Replace(userAppDir, commonAppDir)
 
         If CheckVista() Then
             Return dirAll
