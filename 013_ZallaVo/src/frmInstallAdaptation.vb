@@ -1169,7 +1169,7 @@ Public Class frmInstallAdaptation
 
     ' Return the rootpath of the new Zennelia Data
     Public Function GetZenneliaDataRoot(ByVal lb As ListBox) As String
-        Dim windowsTempPath, myRootPath, result As String
+        Dim myRootPath, result As String
         Dim mydrives() As System.IO.DriveInfo = IO.DriveInfo.GetDrives()
         Dim mydrive As System.IO.DriveInfo
         Dim mydrivepath As String
@@ -1194,15 +1194,13 @@ Public Class frmInstallAdaptation
             End If
         End If
 
-        windowsTempPath = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
-        myRootPath = windowsTempPath
+        myRootPath = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
         result = CreateZenneliaDir(myRootPath, ZenneliaDir)
         If Not String.IsNullOrEmpty(result) Then
             Return (result)
         End If
 
-        windowsTempPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
-        myRootPath = windowsTempPath
+        myRootPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
         result = CreateZenneliaDir(myRootPath, ZenneliaDir)
         If Not String.IsNullOrEmpty(result) Then
             Return (result)
