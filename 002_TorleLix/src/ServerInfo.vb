@@ -187,7 +187,8 @@ Class ServerInfo
     End Function
 
     ''' <summary>
-    ''' Each missing value falls back to the same default as its field. A stored number that is not
+    ''' A missing name gives Nothing, which the callers take as "no server stored"; every other
+    ''' missing value falls back to the same default as its field. A stored number that is not
     ''' numeric makes CInt throw.
     ''' </summary>
     Sub GetRegistry()
