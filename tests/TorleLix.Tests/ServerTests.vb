@@ -67,4 +67,15 @@ Public Class ServerTests
         firebird.UnInstallService()
         Assert.False(New clsFBRunning().installed)
     End Sub
+
+    <Fact>
+    Public Sub ServerDialogOffersTheInstallWhereNoServerIsInstalled()
+        ' No instance is named and the installer's folder holds none, so the Firebird folder is unknown.
+        Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Firebird Project", False)
+        Dim dialog As New frmDialogServer
+        Dim shown = Installation.CloseWindows(Sub() dialog.Show())
+        Assert.Contains("Es ist noch kein Server installiert.", shown)
+        Assert.True(dialog.rbServerInstall.Checked)
+        dialog.Close()
+    End Sub
 End Class
