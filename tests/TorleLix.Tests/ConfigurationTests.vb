@@ -207,6 +207,21 @@ Public Class ConfigurationTests
         Assert.Equal(0, Registry.LocalMachine.OpenSubKey(Installation.DirectoriesKey).GetValue("Uninstall"))
     End Sub
 
+    <Fact>
+    Public Sub UninstallKeepsAnOptionUntickedWithTheKeyboard()
+        Dim dialog As New frmDeInstall
+        Installation.CloseWindows(Sub() dialog.Show())
+        Dim options = dialog.chkDeInstallOptions
+        Dim server = Function() options.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString() = Global.TorleLix.My.Resources.Resources.RemoceDatabaseServer)
+        options.SelectedIndex = server()
+        ' The space key toggles the selected item's check mark, with no change of selection.
+        options.SetItemChecked(options.SelectedIndex, False)
+        ' The list is built again from the options the uninstall runs.
+        dialog.rbDeInstall_Part.Checked = True
+        Assert.False(options.GetItemChecked(server()))
+        dialog.Close()
+    End Sub
+
     Private Shared Function Zugriff_ActiveInstallation() As String
         Return CStr(Registry.LocalMachine.OpenSubKey("Software\Valsatec + Beldevan GmbH\Globals\Backup").GetValue("activeInstallation"))
     End Function
