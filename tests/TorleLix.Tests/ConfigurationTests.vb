@@ -173,6 +173,18 @@ Public Class ConfigurationTests
     End Sub
 
     <Fact>
+    Public Sub StatusReportWithoutTheServiceFolderSaysWhatStoppedIt()
+        Dim service = Path.Combine(Installation.Root, "Zennelia.Service")
+        Directory.Move(service, service & ".away")
+        Try
+            diagnostic.Diagnostic_InstallationAnalysis()
+        Finally
+            Directory.Move(service & ".away", service)
+        End Try
+        Assert.Contains(service, File.ReadAllLines(Path.Combine(Installation.UserFolder, "ZenneliaStatus.TXT")).Last())
+    End Sub
+
+    <Fact>
     Public Sub LicenceManagerFindsNoLicenceWhereNoneIsInstalled()
         Dim manager As New frmLicenceManager
         Dim shown = Installation.CloseWindows(Sub() manager.Show())
