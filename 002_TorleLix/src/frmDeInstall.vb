@@ -634,7 +634,7 @@ Friend Class frmDeInstall
 
         Dim frm As New frmMessage
         Dim deInstall As deInstallOption
-        Dim nu As Integer
+        Dim answer As Integer
 
         ' For this status, the backup warning appears whether or not the backup option is checked.
         ' Answering No switches to partial mode so the user can deselect it.
@@ -652,9 +652,8 @@ Friend Class frmDeInstall
         End If
 
         If CheckNetPath(GetProgramPath(False)) = 1 Then
-            nu = MsgBox("Das ist eine Netzwerkinstallation!" + Chr(13) + Chr(10) + "Wollen Sie wirklich Zennelia vom Netzwerk deinstallieren?", MsgBoxStyle.YesNo)
-            ' 7 is the MsgBox result for No.
-            If nu = 7 Then Exit Sub
+            answer = MsgBox("Das ist eine Netzwerkinstallation!" + Chr(13) + Chr(10) + "Wollen Sie wirklich Zennelia vom Netzwerk deinstallieren?", MsgBoxStyle.YesNo)
+            If answer = MsgBoxResult.No Then Exit Sub
         End If
 
         ' The message list takes the checklist's place, and progress messages are written there.
