@@ -355,28 +355,28 @@ Module diagnostic
         Static boolInit = True
 
         Dim iLen As Integer
-        Dim debug As Process = New Process()
+        Dim gacUtility As Process = New Process()
         Dim s, sName, sVersion As String
         Dim a(), b() As String
 
-        debug.StartInfo.FileName = GetGACUtility()
+        gacUtility.StartInfo.FileName = GetGACUtility()
 
-        If (IO.File.Exists(debug.StartInfo.FileName) = False) Then
+        If (IO.File.Exists(gacUtility.StartInfo.FileName) = False) Then
             Exit Function
         End If
 
-        debug.StartInfo.Arguments = "/l"
-        debug.StartInfo.RedirectStandardOutput = True
-        debug.StartInfo.CreateNoWindow = True
-        debug.StartInfo.UseShellExecute = False
-        debug.Start()
+        gacUtility.StartInfo.Arguments = "/l"
+        gacUtility.StartInfo.RedirectStandardOutput = True
+        gacUtility.StartInfo.CreateNoWindow = True
+        gacUtility.StartInfo.UseShellExecute = False
+        gacUtility.Start()
 
         ' Get a StreamReader class that can be used to read the output stream.
-        Dim myStreamReader As System.IO.StreamReader = debug.StandardOutput
+        Dim myStreamReader As System.IO.StreamReader = gacUtility.StandardOutput
         ' ReadToEnd blocks until the utility closes its output, so the process has finished before
         ' it is closed.
         s = myStreamReader.ReadToEnd()
-        debug.Close()
+        gacUtility.Close()
         myStreamReader.Close()
 
 
