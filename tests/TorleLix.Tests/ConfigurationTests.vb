@@ -42,6 +42,20 @@ Public Class ConfigurationTests
     End Sub
 
     <Fact>
+    Public Sub MainWindowOpensWithAnEmptyInstallationHistory()
+        Dim history = Path.Combine(Installation.Programs, "Label.History")
+        File.WriteAllText(history, "")
+        Try
+            ' Mono ends a window whose Load throws; the program ended with it.
+            Dim form = OpenMainWindow()
+            Assert.False(form.IsDisposed)
+            form.Close()
+        Finally
+            File.Delete(history)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DatabaseModeRadioButtonsCopyTheProjectDll()
         Dim form = OpenMainWindow()
         Dim shown = Installation.CloseWindows(Sub() Invoke(form, "rb900_Click", form.rb900, EventArgs.Empty))
