@@ -223,6 +223,15 @@ Public Class ConfigurationTests
     End Sub
 
     <Fact>
+    Public Sub KillingAProcessThatHasEndedAsksNothing()
+        Dim ended = Process.Start("true")
+        ended.WaitForExit()
+        Dim form = OpenMainWindow()
+        Assert.Empty(Installation.CloseWindows(Sub() Invoke(form, "ProcessStop", CLng(ended.Id), True)))
+        form.Close()
+    End Sub
+
+    <Fact>
     Public Sub StartWithSlashUOrTheUninstallMarkOpensTheUninstallDialog()
         Dim main = Assembly.Load("ZenneliaConfig").GetType("ZenneliaConfig.Start").GetMethod("Main")
         Assert.Contains("frmDeInstall", Installation.CloseWindows(Sub() main.Invoke(Nothing, {New String() {"/u"}})))
