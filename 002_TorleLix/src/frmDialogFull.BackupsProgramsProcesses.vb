@@ -693,12 +693,12 @@ Partial Friend Class frmDialogFull
 
     Private Function GetProcessID(ByVal sender As Object) As Long
         Dim senderFlex As C1.Win.C1FlexGrid.C1FlexGrid
-        Dim hWnd As Long
+        Dim processID As Long
 
         senderFlex = CType(sender, C1.Win.C1FlexGrid.C1FlexGrid)
-        hWnd = CInt(senderFlex.Item(senderFlex.RowSel, 3))
+        processID = CInt(senderFlex.Item(senderFlex.RowSel, 3))
 
-        Return hWnd
+        Return processID
     End Function
 
     Private Sub popupAssemblyRemove_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles popupAssemblyRemove.Click
