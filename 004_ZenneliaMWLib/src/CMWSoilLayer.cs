@@ -459,6 +459,7 @@ namespace Zennelia.MWLib
             sl.k0ch = this.m_k0ch;
             sl.k0ph = this.m_k0ph;
             sl.k0vh = this.m_k0vh;
+            sl.kpgh = this.m_kpgh;
             sl.egi = this.m_egi;
             sl.egk = this.m_egk;
             sl.epi = this.m_epi;
@@ -507,6 +508,7 @@ namespace Zennelia.MWLib
             this.m_k0ch = 0.0;
             this.m_k0ph = 0.0;
             this.m_k0vh = 0.0;
+            this.m_kpgh = 0.0;
             this.m_egi = 0.0;
             this.m_egk = 0.0;
             this.m_epi = 0.0;

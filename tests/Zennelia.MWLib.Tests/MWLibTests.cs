@@ -166,6 +166,21 @@ namespace Zennelia.MWLib.Tests
 			Assert.True(copy.ResultSoilLayers.GetMaxEa() < 0.0025);
 		}
 
+		// A clone of a soil layer, or a copy onto another layer, takes every coefficient.
+		[Fact]
+		public void SoilLayerCloneTakesEveryCoefficient()
+		{
+			CMWSoilLayer sl = new CMWSoilLayer();
+			sl.kagh = 0.33; sl.kpgh = 3.0;
+			CMWSoilLayer target = new CMWSoilLayer();
+			target.kpgh = 5.0;
+			sl.Copy(target);
+
+			Assert.Equal(3.0, sl.Clone().kpgh);
+			Assert.Equal(3.0, target.kpgh);
+			Assert.Equal(0.33, target.kagh);
+		}
+
 		// The union of two earth-pressure diagrams over the depth (as CMWSoilLayerCollection.ToArray
 		// builds them: base line, then the ordinates) is their envelope, the intersection their minimum.
 		[Fact]
