@@ -41,6 +41,7 @@ namespace Zennelia.MWLib
         public CMWSupporting Copy(CMWSupporting sc)
         {
             sc.ID = this.m_ID;
+            sc.Point = this.m_Point;
             sc.u = this.m_u;
             sc.v = this.m_v;
             sc.w = this.m_w;
@@ -96,6 +97,7 @@ namespace Zennelia.MWLib
         protected virtual CMWSupporting OnCopy(CMWSupporting sc)
         {
             sc.ID = this.m_ID;
+            sc.Point = this.m_Point;
             sc.u = this.m_u;
             sc.v = this.m_v;
             sc.w = this.m_w;

@@ -5,6 +5,7 @@ using System.Windows.Forms;
 using JALDERO.Forms.TextBox;
 using Xunit;
 using Zennelia.MWLib;
+using Zennelia.MWLib.Calculation;
 using Zennelia.MWLib.Example;
 using Zennelia.MWLib.Helper;
 using Zennelia.MWLib.Material;
@@ -166,9 +167,9 @@ namespace Zennelia.MWLib.Tests
 			Assert.True(copy.ResultSoilLayers.GetMaxEa() < 0.0025);
 		}
 
-		// A clone of a soil layer, or a copy onto another layer, takes every coefficient.
+		// A clone of a soil layer, or a copy onto another layer, takes every coefficient; a support's clone every value.
 		[Fact]
-		public void SoilLayerCloneTakesEveryCoefficient()
+		public void ClonesTakeEveryValue()
 		{
 			CMWSoilLayer sl = new CMWSoilLayer();
 			sl.kagh = 0.33; sl.kpgh = 3.0;
@@ -179,6 +180,13 @@ namespace Zennelia.MWLib.Tests
 			Assert.Equal(3.0, sl.Clone().kpgh);
 			Assert.Equal(3.0, target.kpgh);
 			Assert.Equal(0.33, target.kagh);
+
+			// A support made at a point keeps that point in its clone.
+			CMWSupporting sup = new CMWSupporting(new PointXYZ(100.0, 0.0, 275.0), 0.0, -1.0, 0.0, 0.0, 0.0, 0.0);
+			CMWSupporting supClone = sup.Clone();
+			Assert.Equal(275.0, supClone.Point.Z);
+			Assert.Equal(100.0, supClone.Point.X);
+			Assert.Equal(-1.0, supClone.v);
 		}
 
 		// The union of two earth-pressure diagrams over the depth (as CMWSoilLayerCollection.ToArray
