@@ -49,7 +49,10 @@ namespace Zennelia.MWLib
 		public CMWSupportingCollection Copy(CMWSupportingCollection col)
 		{
 			col.Clear();
-			col.AddRange(this);
+			foreach (CMWSupporting s in this)
+			{
+				col.Add(s.Clone());
+			}
 			return col;
 		}
 

@@ -187,6 +187,14 @@ namespace Zennelia.MWLib.Tests
 			Assert.Equal(275.0, supClone.Point.Z);
 			Assert.Equal(100.0, supClone.Point.X);
 			Assert.Equal(-1.0, supClone.v);
+
+			// A list of supports clones its supports: a change in the clone leaves the original as it was.
+			CMWSupportingCollection col = new CMWSupportingCollection();
+			col.Add(sup);
+			CMWSupportingCollection colClone = col.Clone();
+			colClone[0].v = 0.0;
+			Assert.Equal(-1.0, col[0].v);
+			Assert.Equal(275.0, colClone[0].Point.Z);
 		}
 
 		// The union of two earth-pressure diagrams over the depth (as CMWSoilLayerCollection.ToArray
