@@ -348,6 +348,21 @@ namespace Zennelia.MWLib.Tests
 			}
 		}
 
+		// The material data of one selection follow the norm it is opened for: DIN 1053-1, then DIN 1053-100.
+		[Fact]
+		public void MaterialDataFollowTheNorm()
+		{
+			string db = TempFile("FLMatMW.db3");
+			Program.CreateMaterialDatabase(Path.Combine(Dir, "FLMatMW.sql"), db);
+			DBStream ds = new DBStream(db);
+
+			Assert.True(ds.InitializeDataSet(eMWNorm.DIN_1053_1));
+			Assert.True(ds.DataSet.Tables["Materialdaten"].Columns.Contains("Sigma0"));
+			Assert.True(ds.InitializeDataSet(eMWNorm.DIN_1053_100));
+			Assert.True(ds.DataSet.Tables["Materialdaten"].Columns.Contains("fk"));
+			Assert.Equal(3, ds.DataSet.Tables["Materialdaten"].Rows.Count);
+		}
+
 		[Fact]
 		public void MaterialDialogWithoutDatabaseDoesNotOpen()
 		{

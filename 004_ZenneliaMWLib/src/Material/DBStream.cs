@@ -13,6 +13,8 @@ namespace Zennelia.MWLib.Material
 		private DataSet m_DataSet;
 		// Dateiname
 		private string m_FileName;
+		// Tabelle der geladenen Materialdaten
+		private string m_MatTable;
 
 		// Konstruktor:
 		public DBStream()
@@ -264,8 +266,14 @@ namespace Zennelia.MWLib.Material
 					strMatTableA = "DIN1053100";
 					break;
 			}
+			// Materialdaten einer anderen Norm verwerfen
+			if (m_MatTable != strMatTableA && m_DataSet.Tables.Contains("Materialdaten"))
+			{
+				m_DataSet.Tables.Remove("Materialdaten");
+			}
 			if (!m_DataSet.Tables.Contains("Materialdaten"))
 			{
+				m_MatTable = strMatTableA;
 				string strSQL = "SELECT * FROM " + strMatTableA;
 				SqliteDataAdapter adp = new SqliteDataAdapter(strSQL, m_cn);
 				adp.Fill(m_DataSet, "Materialdaten");
