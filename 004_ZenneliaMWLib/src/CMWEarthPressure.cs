@@ -1154,11 +1154,11 @@ namespace Zennelia.MWLib
 
 				if (alphae >= 0)
 				{
-					K1i = System.Math.Pow(1 + 0.35 * alphae, 0.42 + 8.15 * slcol[i].phi);
+					K1i = System.Math.Pow(1 + 0.35 * DegToRad(alphae), 0.42 + 8.15 * DegToRad(slcol[i].phi));
 				}
 				else
 				{
-					K1i = System.Math.Pow(1 + 0.73 * alphae, 2.89);
+					K1i = System.Math.Pow(1 + 0.73 * DegToRad(alphae), 2.89);
 				}
 				K0i = K01 * K1i;
 

@@ -165,6 +165,19 @@ namespace Zennelia.MWLib.Tests
 			CMWEarthPressure copy = ep.Clone();
 			copy.CalcEP();
 			Assert.True(copy.ResultSoilLayers.GetMaxEa() < 0.0025);
+
+			// The compaction pressure grows down to the depth where Kp times the terrain factor of DIN 4085
+			// (angles in radians) times gamma z reaches it; Kp = 3 for phi = 30°.
+			double phi = Math.PI / 6, beta = Math.PI / 18;
+			foreach (double alphae in new[] { 10.0, -10.0 })
+			{
+				ep = Program.CreateSystem().EarthPressure;
+				ep.he = 150.0;
+				ep.alphae = alphae;
+				ep.CalcEP();
+				double k = 3.0 * (alphae > 0 ? Math.Pow(1 + 0.35 * beta, 0.42 + 8.15 * phi) : Math.Pow(1 - 0.73 * beta, 2.89));
+				Assert.Equal(0.0025 / (0.000018 * k), ep.ResultSoilLayers[0].xk, 6);
+			}
 		}
 
 		// A clone of a soil layer, or a copy onto another layer, takes every coefficient; a support's clone every value.
