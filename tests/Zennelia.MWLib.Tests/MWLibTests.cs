@@ -222,6 +222,15 @@ namespace Zennelia.MWLib.Tests
 			Assert.True(PolygonUnion.PolyUnion(linear, constant, out union, out intersection));
 			Assert.Equal(36.0 + 32.0, Math.Abs(Area(union)), 6);
 			Assert.Equal(18.0 + 24.0, Math.Abs(Area(intersection)), 6);
+
+			// One edge that crosses the other polygon twice: the right side of the rectangle through the triangle's tip.
+			Vector2[] rectangle = { new Vector2(0, 0), new Vector2(10, 0), new Vector2(10, 4), new Vector2(0, 4) };
+			Vector2[] triangle = { new Vector2(5, 2), new Vector2(12, 1), new Vector2(12, 3) };
+
+			Assert.True(PolygonUnion.PolyUnion(rectangle, triangle, out union, out intersection));
+			Assert.Equal(40.0 + 24.0 / 7.0, Math.Abs(Area(union)), 6);
+			Assert.Equal(25.0 / 7.0, Math.Abs(Area(intersection)), 6);
+			Assert.Equal(8, union.Length);
 		}
 
 		private static double Area(Vector2[] p)

@@ -76,6 +76,8 @@ namespace Zennelia.MWLib.Helper
 			public VNode bIn;
 			public VNode aOut;
 			public VNode bOut;
+			public VNode aNode;
+			public VNode bNode;
 			public Vector2 Position;
 
 			public Intersection(Vector2 position, VNode aIn, VNode bIn, VNode aOut, VNode bOut)
@@ -128,10 +130,30 @@ namespace Zennelia.MWLib.Helper
 			for (int i = 0; i < intersections.Count; i++)
 			{
 				Intersection intersection2 = intersections[i];
-				intersection2.aIn.Next = new VNode(intersection2.Position, intersection2.bOut, intersection2.aIn);
-				intersection2.bOut.Prev = intersection2.aIn.Next;
-				intersection2.bIn.Next = new VNode(intersection2.Position, intersection2.aOut, intersection2.bIn);
-				intersection2.aOut.Prev = intersection2.bIn.Next;
+				// Where the same edge was crossed nearer to its start, this crossing goes in after the node inserted there
+				VNode aIn = intersection2.aIn, bIn = intersection2.bIn;
+				double da = 0, db = 0;
+				for (int j = 0; j < i; j++)
+				{
+					Intersection before = intersections[j];
+					double d = (before.Position - intersection2.aIn.Value).Length();
+					if (before.aIn == intersection2.aIn && d > da && d < (intersection2.Position - intersection2.aIn.Value).Length())
+					{
+						da = d;
+						aIn = before.bNode;
+					}
+					d = (before.Position - intersection2.bIn.Value).Length();
+					if (before.bIn == intersection2.bIn && d > db && d < (intersection2.Position - intersection2.bIn.Value).Length())
+					{
+						db = d;
+						bIn = before.aNode;
+					}
+				}
+				VNode aOut = aIn.Next ?? intersection2.aOut, bOut = bIn.Next ?? intersection2.bOut;
+				intersection2.aNode = aIn.Next = new VNode(intersection2.Position, bOut, aIn);
+				bOut.Prev = aIn.Next;
+				intersection2.bNode = bIn.Next = new VNode(intersection2.Position, aOut, bIn);
+				aOut.Prev = bIn.Next;
 			}
 			union = a.ToArray();
 			intersection = b.ToArray();
