@@ -449,6 +449,13 @@ namespace AlvaNo.Tests
                 Assert.NotNull(frame.ViewManager.HeaderCollection["Kopf Nord"]);
                 Assert.Contains("Kopf Nord", File.ReadAllText(FileNames.HeaderFile));
 
+                // a section given that header keeps it when the project is saved and opened again
+                controller.Project.Index.Header = frame.ViewManager.HeaderCollection["Kopf Nord"];
+                controller.Project.SetModified();
+                controller.CloseProject();
+                Assert.True(controller.OpenProject(MainFrame.ProjectList.ProjectFromName("FL-Manager Beispiel")));
+                Assert.Equal("Kopf Nord", controller.Project.Index.Header.Name);
+
                 // "<PR>" on a page of the project: the project's name in the macro's mask
                 AlvaNo.Document.Page.Header header = (AlvaNo.Document.Page.Header)controller.Project.HeaderStandard.Clone();
                 AlvaNo.Document.Page.HeaderEntity.TextItem item = header.AddText(new System.Drawing.Rectangle(0, 0, 60, 6));

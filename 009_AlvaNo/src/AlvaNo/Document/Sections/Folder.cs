@@ -44,7 +44,9 @@ namespace AlvaNo.Document.Sections
 			bool loaded = base.Load( section );
 			if ( loaded )
 			{
-				section.ChildString( HEADER );
+				string headerName = section.ChildString( HEADER );
+				if ( headerName != null )
+					_header = _project.Controller.ViewManager.HeaderCollection[headerName];
 				_topID = section.ChildInt( TOPID, 1 );
 			}
 			return loaded;
