@@ -81,6 +81,15 @@ namespace AlvaNo.Tests
             Assert.True(Interface.Position.GetProperty(ref west, ref record) > 0);
             Assert.Equal("Pos. 8", record.Extend.Name);
 
+            // a creation time given to the position is written to its project
+            ProjectRecord westRecord = new ProjectRecord();
+            Assert.True(Interface.Project.GetProperty(ref west, ref westRecord) >= 0);
+            System.DateTime created = new System.DateTime(2020, 3, 4, 5, 6, 7);
+            foreach (Zennelia.DB.Position position in new Zennelia.DB.Project(ref westRecord, Zennelia.Common.Shared.ProgramList).Positions.Values)
+                position.CreateTime = created;
+            Assert.True(Interface.Position.GetProperty(ref west, ref record) > 0);
+            Assert.Equal(Interface.UnixTimeFromDateTime(created), record.Base.CreateTime);
+
             Assert.True(Interface.Position.Delete(ref renamed) >= 0);
             Assert.True(Interface.Position.GetProperty(ref renamed, ref record) < 0);
         }

@@ -199,6 +199,8 @@ namespace Zennelia.DB
 
                 _dbRecord.Base.CreateTime = unixTime;
 
+                EXCHANGE exchange = Exchange();
+                Interface.Position.SetCreateTime(ref exchange, unixTime);
                 Update();
             }
         }

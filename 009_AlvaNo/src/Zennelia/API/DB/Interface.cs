@@ -726,6 +726,20 @@ namespace Zennelia.API.DB
 				}
 			}
 
+			/// <summary>setzt die Erstellungszeit der Position</summary>
+			public static int SetCreateTime(ref EXCHANGE exchange, uint createTime)
+			{
+				short programKey = ProgramKey(exchange.ProgramName);
+				using (DataFile data = new DataFile(ProjectFile(ref exchange), false))
+				{
+					PositionRecord record = new PositionRecord();
+					if (!data.Valid || Find(data, exchange.PositionName, programKey, ref record) < 0)
+						return -1;
+					record.Base.CreateTime = createTime;
+					return data.Write(FLDB.K_POSINFO, programKey, (short)record.Base.Id, record) ? 0 : -1;
+				}
+			}
+
 			/// <summary>
 			/// Vorschaubild der Position als Handle einer Metadatei; die Datenbank-Engine hier liefert
 			/// keins (IntPtr.Zero), die Seitenbilder der Position liegen als Dateien im Projekt.
