@@ -274,7 +274,7 @@ namespace AlvaNo.Common
 			if (DockBar != null)
 			{
 				// Docking Control um verschieben
-				foreach(C1ToolBar ctrl in DockBar.Controls)
+				foreach(C1ToolBar ctrl in new ArrayList(DockBar.Controls))
 					((Control)MainFrame.DockingBar).Controls.Add(ctrl);
 				// floating controls wieder verstecken
 				foreach(C1ToolBar ctrl in _toolBars)
