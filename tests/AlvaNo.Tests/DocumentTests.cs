@@ -230,6 +230,25 @@ namespace AlvaNo.Tests
                     Assert.NotNull(position);
                     Assert.True(File.Exists(position.XmlFileName));
 
+                    // the document file cannot be written (a folder in its place): the save after the pages are
+                    // numbered anew names it in the status line
+                    WaitForIdle(frame, controller);
+                    string document = Path.Combine(controller.Project.DBProject.FilePath, Project.FileName);
+                    File.Delete(document);
+                    Directory.CreateDirectory(document);
+                    object status = Field(frame, "_statusMessage");
+                    try
+                    {
+                        controller.Project.SetModified();
+                        controller.Project.TaskManager.ReflowPages();
+                        WaitFor(delegate { return ((string)status.GetType().GetProperty("Text").GetValue(status, null)).Contains(Project.FileName); });
+                    }
+                    finally
+                    {
+                        Directory.Delete(document);
+                        frame.ShowTaskStatus("", false);
+                    }
+
                     // a document file cut short, without a backup: the project is opened with the error messages
                     controller.CloseProject();
                     string file = Path.Combine(MainFrame.ProjectList.ProjectFromName("FL-Manager Beispiel").FilePath, Project.FileName);

@@ -195,8 +195,8 @@ namespace AlvaNo.Document.Task
 							_project.Controller.SaveProject();
 							}
 						} // lock
-						catch( System.Exception )
-						{ _pendingCmdEvent.Set(); }
+						catch( System.Exception e )
+						{ ViewPage.MainFrame.ShowTaskStatus( e.GetBaseException().Message, false ); _pendingCmdEvent.Set(); }
 					}
 					if( _refreshPositions == true )
 					{
