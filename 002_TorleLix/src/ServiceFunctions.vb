@@ -41,8 +41,9 @@ Module ServiceFunctions
 
     ''' <summary>
     ''' Lists the error output first, then the standard output, dropping lines of two characters or
-    ''' fewer. p must have been started with both streams redirected. The error stream is read even
-    ''' when ml is Nothing.
+    ''' fewer. p must have been started with both streams redirected. The standard output is read
+    ''' alongside the error stream, so a child that fills either pipe does not block; both are read
+    ''' even when ml is Nothing.
     ''' </summary>
     Public Sub ShowProcessMessage(ByVal p As Process, ByVal ml As ListBox)
 
@@ -50,6 +51,7 @@ Module ServiceFunctions
         Dim txMessage As String
         Dim x As Integer
 
+        Dim outputReading As Tasks.Task(Of String) = p.StandardOutput.ReadToEndAsync()
         txMessage = p.StandardError.ReadToEnd()
         If ml Is Nothing Then Exit Sub
 
@@ -64,7 +66,7 @@ Module ServiceFunctions
             End If
         Next
 
-        txMessage = p.StandardOutput.ReadToEnd()
+        txMessage = outputReading.Result
         xx = SplitProcessMessage(txMessage)
         For x = 0 To xx.Length - 1
             If xx(x).Length > 2 Then
