@@ -563,7 +563,7 @@ Module ServiceFunctions
             Try
                 DemoProjectLoadToDB(demoFile, GlobalDefinition.m_PathBaseLM, "Demo", True)
             Catch ex
-                info.Items.Add(ex.Message)
+                AddInfo(ex.Message, info)
             End Try
         Next
         If demoFiles.Length > 0 Then

@@ -29,4 +29,29 @@ Public Class ServiceFunctionTests
             If Not tool.HasExited Then tool.Kill()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub DemoProjectsInstallWithoutAListPastAnImportThatFails()
+        ' A demo archive in the installer's folder and an import tool that cannot be started (it
+        ' is not executable); the machine's folders are left as they were found.
+        Dim demo = GlobalFunctions.GetInstallationDemoPath()
+        Dim madeFolder = Path.GetDirectoryName(demo)
+        If Directory.Exists(madeFolder) Then madeFolder = If(Directory.Exists(demo), Nothing, demo)
+        Directory.CreateDirectory(demo)
+        Dim archive = Path.Combine(demo, "TorleLix.Tests." & Guid.NewGuid().ToString("N") & ".archive")
+        File.WriteAllText(archive, "")
+        Dim tool = Path.Combine(Installation.Root, "Zennelia.Service", "FLImport.EXE")
+        File.WriteAllText(tool, "")
+        Try
+            GlobalFunctions.SetAllPathValues()
+            Dim installed As Boolean
+            Dim shown = Installation.CloseWindows(Sub() installed = ServiceFunctions.InstallDemoProjects(Nothing))
+            Assert.True(installed)
+            Assert.Equal({Global.TorleLix.My.Resources.Resources.DemoProjectsLoaded}, shown)
+        Finally
+            File.Delete(tool)
+            File.Delete(archive)
+            If madeFolder IsNot Nothing Then Directory.Delete(madeFolder, True)
+        End Try
+    End Sub
 End Class
