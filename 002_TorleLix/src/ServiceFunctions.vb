@@ -392,8 +392,9 @@ Module ServiceFunctions
         If mc.Count = 0 Then Exit Sub
 
         For Each mo In mc
+            ' An empty field comes as Nothing, which & joins as an empty text.
             GlobalDefinition.mInstalledProducts.Add( _
-              mo("name").ToString() & vbTab & mo("version").ToString & vbTab & mo("vendor").ToString & vbTab & mo("installstate").ToString)
+              mo("name") & vbTab & mo("version") & vbTab & mo("vendor") & vbTab & mo("installstate"))
         Next
     End Sub
 #End Region
