@@ -597,9 +597,10 @@ Module ServiceFunctions
             Return False
         End If
 
-        ' Only the archive path is quoted, so spaces in projectPath or fccFolder split them into
-        ' extra arguments. Example: "C:\Demo\a.archive" D:\Data Demo.
-        arguments = """" & archive & """ " & projectPath & " " & fccFolder
+        ' Each argument is quoted, so spaces stay inside it; a trailing backslash of projectPath is
+        ' doubled so that it does not escape the closing quote. Example: "C:\Demo\a.archive"
+        ' "D:\Data\\" "Demo".
+        arguments = """" & archive & """ """ & projectPath & If(Right(projectPath, 1) = "\", "\", "") & """ """ & fccFolder & """"
         p = StartProcessNoWindow(tool, arguments)
 
         ' The tool output is appended without a line break of its own.

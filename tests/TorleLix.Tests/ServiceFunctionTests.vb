@@ -54,4 +54,28 @@ Public Class ServiceFunctionTests
             If madeFolder IsNot Nothing Then Directory.Delete(madeFolder, True)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub DemoProjectImportGetsTheProjectPathWithItsSpacesAsOneArgument()
+        ' The import tool notes each argument it gets in brackets and succeeds with three.
+        Dim tool = Path.Combine(Installation.Root, "Zennelia.Service", "FLImport.EXE")
+        File.WriteAllText(tool, "#!/bin/sh" & vbLf & "printf '[%s]' ""$@""" & vbLf & "[ $# -eq 3 ]" & vbLf)
+        Process.Start("chmod", "+x " & tool).WaitForExit()
+        Dim archive = Path.Combine(Installation.Root, "Demo Projekt.archive")
+        File.WriteAllText(archive, "")
+        Dim log = Path.Combine(Installation.UserFolder, "ZenneliaConfig.Log")
+        Try
+            GlobalFunctions.SetAllPathValues()
+            ' The folder as the installer writes it, ending with a separator.
+            Dim projects = Path.Combine(Installation.Root, "Demo Daten") & "/"
+            Assert.True(ServiceFunctions.DemoProjectLoadToDB(archive, projects, "Demo", True))
+            Assert.EndsWith("[" & archive & "][" & projects & "][Demo]", File.ReadAllText(log))
+            ' A Windows folder ends with a backslash, which must not take the closing quote along.
+            Assert.True(ServiceFunctions.DemoProjectLoadToDB(archive, "D:\Demo Daten\", "Demo", True))
+            Assert.EndsWith("[" & archive & "][D:\Demo Daten\][Demo]", File.ReadAllText(log))
+        Finally
+            File.Delete(tool)
+            File.Delete(archive)
+        End Try
+    End Sub
 End Class
