@@ -658,12 +658,16 @@ Partial Friend Class frmDialogFull
         ' Under Mono WaitForExit does not see the end of a process this program did not start; a
         ' killed one ends for certain (Kill throws where it cannot), so it is not waited for.
         Me.Hide()
-        If absolute Then
-            myProcess.Kill()
-        Else
-            myProcess.CloseMainWindow()
-            myProcess.WaitForExit(36000)
-        End If
+        Try
+            If absolute Then
+                myProcess.Kill()
+            Else
+                myProcess.CloseMainWindow()
+                myProcess.WaitForExit(36000)
+            End If
+        Catch ex As InvalidOperationException
+            ' The process has ended while the question was shown.
+        End Try
         Me.Show()
 
         ' True is returned only if the process was killed or has exited. The caller reloads the

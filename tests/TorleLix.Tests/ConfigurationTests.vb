@@ -228,6 +228,28 @@ Public Class ConfigurationTests
         ended.WaitForExit()
         Dim form = OpenMainWindow()
         Assert.Empty(Installation.CloseWindows(Sub() Invoke(form, "ProcessStop", CLng(ended.Id), True)))
+
+        ' One that ends while the question is shown is reported as ended, for a kill and a close.
+        For Each absolute In {True, False}
+            Dim running = Process.Start("sleep", "300")
+            Dim boxes = 0
+            Dim answer As New Timer With {.Interval = 100}
+            AddHandler answer.Tick, Sub()
+                                        For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f IsNot form).ToList()
+                                            If Not running.HasExited Then running.Kill() : running.WaitForExit()
+                                            boxes += 1
+                                            box.Close()
+                                        Next
+                                    End Sub
+            answer.Start()
+            Try
+                Assert.True(CBool(form.GetType().GetMethod("ProcessStop", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {CLng(running.Id), absolute})))
+            Finally
+                answer.Dispose()
+            End Try
+            Assert.Equal(2, boxes)
+            Assert.True(form.Visible)
+        Next
         form.Close()
     End Sub
 
