@@ -133,11 +133,24 @@ Public Class ConfigurationTests
             key.SetValue("activeInstallation", "Release-2026")
         End Using
 
+        ' A folder of the installation's name is there already (no backup: it has no FLDISK.BIN);
+        ' it is moved aside under a name with the time, here in a culture whose dates have slashes.
+        Dim sameName = Directory.CreateDirectory(Path.Combine(Installation.Root, "Zennelia.Backup", "Release-2026")).FullName
+        File.WriteAllText(Path.Combine(sameName, "kept.txt"), "")
+
         Dim form = OpenMainWindow()
         Assert.Equal({"Release-2025"}, form.comboBackup.Items.Cast(Of Object).Select(Function(item) item.ToString()))
-        Installation.CloseWindows(Sub() Invoke(form, "BackupActivate"))
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            Installation.CloseWindows(Sub() Invoke(form, "BackupActivate"))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
         Assert.Equal("backup", File.ReadAllText(Path.Combine(Installation.Programs, "FLDISK.BIN")))
         Assert.Equal("Release-2025", Zugriff_ActiveInstallation())
+        Dim aside = Assert.Single(Directory.GetDirectories(Path.Combine(Installation.Root, "Zennelia.Backup"), "Release-2026-*"))
+        Assert.True(File.Exists(Path.Combine(aside, "kept.txt")))
 
         ' The former installation is listed now, and activating it swaps back.
         form.comboBackup.SelectedItem = form.comboBackup.Items.Cast(Of Object).Single(Function(item) item.ToString() = "Release-2026")
