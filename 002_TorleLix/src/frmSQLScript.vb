@@ -67,10 +67,11 @@ Friend Class frmSQLScript
             runProcess.StartInfo.Arguments = args
 
             runProcess.Start()
-            ' Waits at most 60000 ms, one minute, and the return value is ignored, so the output
-            ' and the completion line below follow a timeout too.
-            runProcess.WaitForExit(mC_ProcessWaitTimeMax)
+            ' The output is read while isql runs, so a long listing cannot fill the pipe and stop
+            ' it. The wait then lets isql end, at most 60000 ms, one minute, and its return value
+            ' is ignored, so the completion line below follows a timeout too.
             ShowProcessMessage(runProcess, ListSQLResults)
+            runProcess.WaitForExit(mC_ProcessWaitTimeMax)
             runProcess.Close()
             runProcess.Dispose()
             ListSQLResults.Items.Add("SQL-Script <" & sqlScript & "> wurde ausgeführt.")

@@ -59,6 +59,22 @@ Public Class ServerTests
             runner.cmdSQLExecute.PerformClick()
             Dim results = runner.ListSQLResults.Items.Cast(Of String).ToList()
             Assert.True(results.Any(Function(line) line.Contains("torlelix-script")), String.Join(vbLf, results))
+
+            ' A script for a database that joins adjacent strings fails in each statement, and its
+            ' error listing, which repeats each long text, is more than a pipe holds; the run still
+            ' ends well within the minute that the runner waits for isql.
+            Dim longText = "'" & New String("x"c, 1000) & "'"
+            Dim longScript = Path.Combine(Installation.Root, "long.sql")
+            File.WriteAllText(longScript, String.Concat(Enumerable.Repeat("SELECT 'Text' " & longText & " FROM RDB$DATABASE;" & vbLf, 80)) &
+                                          "SELECT 'torlelix-long' FROM RDB$DATABASE;" & vbLf)
+            runner.listSQLScriptFiles.Items.Add(longScript)
+            runner.listSQLScriptFiles.SelectedIndex = 1
+            Dim watch = Stopwatch.StartNew()
+            runner.cmdSQLExecute.PerformClick()
+            results = runner.ListSQLResults.Items.Cast(Of String).ToList()
+            Assert.True(watch.ElapsedMilliseconds < GlobalDefinition.mC_ProcessWaitTimeMax \ 2, watch.Elapsed.ToString())
+            Assert.Equal(80, results.Where(Function(line) line.Contains(longText)).Count())
+            Assert.Contains(results, Function(line) line.Contains("torlelix-long"))
             runner.Close()
         Finally
             FirebirdSql.Data.FirebirdClient.FbConnection.DropDatabase(connection)
