@@ -52,7 +52,9 @@ Friend Class clsFirebird
     Sub New(ByVal fbInstallPath As String, ByVal mbox As ListBox)
         _MessageBox = mbox
         _errorCount = 0
-        If fbInstallPath Is Nothing AndAlso GetFBRunningPath() Is Nothing Then
+        ' Without an install path the running server's folder is taken.
+        If fbInstallPath Is Nothing Then fbInstallPath = GetFBRunningPath()
+        If fbInstallPath Is Nothing Then
             MsgBox("Kann Firebird-Objekt nicht erstellen - keinen aktiven Server gefunden.")
             _firebirdPath = Nothing
             Exit Sub

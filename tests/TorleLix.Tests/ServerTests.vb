@@ -43,6 +43,8 @@ Public Class ServerTests
         Assert.True(running.installed)
         Assert.Equal("running", running.status)
         Assert.Equal(GlobalFunctions.GetFBInstallPath(), GlobalFunctions.GetFBRunningPath())
+        ' Made without an install path, the object works on the running server's folder.
+        Assert.Equal(clsFirebird.EnumServerStatus.Running, New clsFirebird(Nothing, messages).ServerRunning())
 
         ' A database of the test's own, and a script in a folder as the runner's file dialog lists it.
         Dim database = Path.Combine(Path.GetTempPath(), "TorleLix.Tests." & Guid.NewGuid().ToString("N") & ".fdb")
