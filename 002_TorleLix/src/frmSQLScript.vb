@@ -46,6 +46,12 @@ Friend Class frmSQLScript
             Dim runProcess As New Process
 
             runProcess.StartInfo.FileName = Addpath(GetFBRunningPath, IO.Path.Combine("bin", "isql.exe"))
+            ' Without an installed server there is no isql to start.
+            If Not System.IO.File.Exists(runProcess.StartInfo.FileName) Then
+                ListSQLResults.Items.Add("Das Programm <" & runProcess.StartInfo.FileName & "> ist nicht vorhanden.")
+                ListSQLResults.Items.Add("Keine Ausführung möglich.")
+                Return False
+            End If
             runProcess.StartInfo.CreateNoWindow = True
             runProcess.StartInfo.RedirectStandardOutput = True
             runProcess.StartInfo.RedirectStandardError = True

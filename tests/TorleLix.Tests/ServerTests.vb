@@ -84,6 +84,14 @@ Public Class ServerTests
 
         firebird.UnInstallService()
         Assert.False(New clsFBRunning().installed)
+
+        ' With the server removed, the runner lists that it cannot run the script.
+        Dim withoutServer As New frmSQLScript
+        withoutServer.Show()
+        withoutServer.listSQLScriptFiles.Items.Add(script)
+        withoutServer.cmdRunAll.PerformClick()
+        Assert.Contains("Keine Ausführung möglich.", withoutServer.ListSQLResults.Items.Cast(Of String))
+        withoutServer.Close()
     End Sub
 
     <Fact>
