@@ -69,6 +69,8 @@ namespace Zennelia.UI.Tests
                 Key(form, "FLRibbonForm_KeyDown", Keys.Return);
             });
             WhileModal(() => warning = Messages.ShowWarning("Programm beenden?", MessageBoxButtons.OKCancel), form => Key(form, "FLRibbonForm_KeyDown", Keys.Escape));
+            DialogResult abort = DialogResult.None;
+            WhileModal(() => abort = Zennelia.UI.Dialogs.MessageBox.Show("Speichern fehlgeschlagen.", "Fehler", MessageBoxButtons.AbortRetryIgnore), form => Field<RibbonButton>(form, "_rbnBtn1").PerformClick());
             string demo = null;
             WhileModal(() => Messages.ShowDemoMessage("Balken"), form => { demo = form.Text; form.Close(); });
 
@@ -76,6 +78,7 @@ namespace Zennelia.UI.Tests
             Assert.Equal(DialogResult.Yes, question);
             Assert.True(all);
             Assert.Equal(DialogResult.Cancel, warning);
+            Assert.Equal(DialogResult.Abort, abort);
             Assert.Equal("Demoversion", demo);
         }
 

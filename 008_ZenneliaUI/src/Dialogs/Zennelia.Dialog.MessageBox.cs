@@ -98,14 +98,14 @@ namespace Zennelia.UI.Dialogs
                 case MessageBoxButtons.AbortRetryIgnore:
                     RbnAcceptButton = _rbnBtn1;
                     RbnCancelButton = _rbnBtn1;
-                    RbnAcceptResult = RbnCancelResult = DialogResult.Cancel;
-                    _rbnBtn1.Text = Resources.BTN_Cancel;
+                    RbnAcceptResult = RbnCancelResult = DialogResult.Abort;
+                    _rbnBtn1.Text = Resources.BTN_Abort;
                     _rbnBtn1.Tag = RbnAcceptResult;
                     _rbnBtn2.Text = Resources.BTN_Retry;
                     _rbnBtn2.Tag = DialogResult.Retry;
                     _rbnBtn3.Text = Resources.BTN_Ignore;
                     _rbnBtn3.Tag = DialogResult.Ignore;
-                    DialogResult = DialogResult.Cancel;
+                    DialogResult = DialogResult.Abort;
                     break;
 
                 case MessageBoxButtons.OK:
