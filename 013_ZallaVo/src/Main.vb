@@ -140,9 +140,9 @@ Module Main
                         Environment.ExitCode = -1
                     End Try
                 Case "/c", "/C"
-                    ' Unlike the installer, this name is relative. It is not checked for existence
-                    ' first.
-                    pr.StartInfo.FileName = "ZenneliaConfig.exe"
+                    ' Looked up next to this executable like the installer, but not checked for
+                    ' existence first.
+                    pr.StartInfo.FileName = Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "ZenneliaConfig.exe")
                     pr.Start()
                     Environment.ExitCode = 0
                 Case Else

@@ -28,16 +28,16 @@ Public Class ZallaVoTests
     End Sub
 
     ' Runs ZallaVo.exe as its user does, from a folder of its own that holds copies of the built
-    ' files and the two programs it starts (scripts that leave started.txt), with a registry and a
-    ' home of its own. Returns the exit code.
-    Private Shared Function RunZallaVo(name As String, arg As String, Optional licenceHint As Boolean = False) As Integer
+    ' files and the two programs it starts (scripts that leave started.txt beside them), with a
+    ' registry and a home of its own, started in that folder or in workDir. Returns the exit code.
+    Private Shared Function RunZallaVo(name As String, arg As String, Optional licenceHint As Boolean = False, Optional workDir As String = Nothing) As Integer
         Dim d As String = Path.Combine(Root, name)
         Directory.CreateDirectory(d)
         For Each f In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory)
             File.Copy(f, Path.Combine(d, Path.GetFileName(f)), True)
         Next
         For Each program In {"JalbeRa.exe", "ZenneliaConfig.exe"}
-            File.WriteAllText(Path.Combine(d, program), "#!/bin/sh" & vbLf & "echo $0 > started.txt" & vbLf)
+            File.WriteAllText(Path.Combine(d, program), "#!/bin/sh" & vbLf & "echo $0 > ""$(dirname ""$0"")/started.txt""" & vbLf)
             Process.Start("chmod", "+x """ & Path.Combine(d, program) & """").WaitForExit()
         Next
         If licenceHint Then
@@ -47,7 +47,7 @@ Public Class ZallaVoTests
         End If
         Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(d, "ZallaVo.exe") & """ " & arg)
         psi.UseShellExecute = False
-        psi.WorkingDirectory = d
+        psi.WorkingDirectory = If(workDir, d)
         psi.EnvironmentVariables("MONO_REGISTRY_PATH") = Path.Combine(d, "reg")
         psi.EnvironmentVariables("HOME") = d
         Using pr As Process = Process.Start(psi)
@@ -96,9 +96,13 @@ Public Class ZallaVoTests
     End Sub
 
     <Fact>
-    Public Sub SwitchC_StartsZenneliaConfigFromTheCurrentFolder()
+    Public Sub SwitchC_StartsZenneliaConfigBesideZallaVo_AlsoFromAnotherFolder()
         Assert.Equal(0, RunZallaVo("config", "/c"))
         Assert.EndsWith("ZenneliaConfig.exe", Started("config"))
+        Dim elsewhere As String = Path.Combine(Root, "elsewhere")
+        Directory.CreateDirectory(elsewhere)
+        Assert.Equal(0, RunZallaVo("config2", "/c", workDir:=elsewhere))
+        Assert.EndsWith("/config2/ZenneliaConfig.exe", Started("config2"))
     End Sub
 
     <Fact>
