@@ -448,5 +448,25 @@ namespace Zennelia.MWLib.Tests
 				Assert.Equal(message == null, other.Focused);
 			}
 		}
+
+		// A property with the thermal conductivity converter takes a number or an expression in its
+		// unit and rejects other text, so that the grid keeps the old value.
+		private class Layer
+		{
+			[System.ComponentModel.TypeConverter(typeof(JALDERO.Forms.Tools.LambdaConverter))]
+			public double Lambda { get; set; }
+		}
+
+		[Fact]
+		public void LambdaInputTakesNumbersAndExpressionsAndRejectsOtherText()
+		{
+			System.Threading.Thread.CurrentThread.CurrentCulture = new System.Globalization.CultureInfo("de-DE");
+			System.ComponentModel.TypeConverter converter = System.ComponentModel.TypeDescriptor.GetProperties(typeof(Layer))["Lambda"].Converter;
+
+			Assert.Equal(50.0, (double)converter.ConvertFromString("0,5 W/(m*K)"), 6);
+			Assert.Equal(70.0, (double)converter.ConvertFromString("0,5+0,2"), 6);
+			Assert.Equal("0,500 W/(m*K)", converter.ConvertToString(50.0));
+			Assert.ThrowsAny<Exception>(() => converter.ConvertFromString("abc"));
+		}
 	}
 }

@@ -78,7 +78,7 @@ namespace JALDERO.Forms.Tools
                     if (m_MathExpressionCalculator.Evaluate(strInputValue))
                         return m_DimFac != 0 ? m_MathExpressionCalculator.Value / m_DimFac : 0;
                     else
-                        return 0;
+                        throw;
                 }
             }
             else
